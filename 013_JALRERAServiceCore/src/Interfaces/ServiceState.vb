@@ -1,0 +1,11 @@
+Namespace Interfaces
+
+    Public Enum ServiceState As Integer
+        Undefined = 0
+        Initialized = 1
+        Running = 2
+        Stopped = 3
+        Killed = 4
+        Crashed = 5
+    End Enum
+End Namespace
