@@ -149,8 +149,8 @@ Public Class PluginManager
 
         Try
             'Find AppFolder
-            If (Not Settings.m_sqSettings.Item("sqDataChannel") Is Nothing) Then
-                FilePath = Settings.m_sqSettings.Item("sqDataChannel").Item("ConfigFile")
+            If (Not Settings.m_sqSettings.Category("sqDataChannel") Is Nothing) Then
+                FilePath = Settings.m_sqSettings.Category("sqDataChannel").Entry("ConfigFile")
             End If
 
             If File.Exists(FilePath) Then
@@ -445,7 +445,7 @@ Public Class PluginManager
             ' RemoteLoader is created inside the new domain, so the plugin assembly is loaded
             ' there rather than in the host and goes away with AppDomain.Unload.
             ' SQ.Service.Core.dll must be present in the host's base directory.
-            Dim remoteLoader = TryCast(ad.CreateInstanceFromAndUnwrap(remoteLoaderName, "SQ.Service.Core.RemoteLoader"), RemoteLoader)
+            Dim remoteLoader = TryCast(ad.CreateInstanceFromAndUnwrap(remoteLoaderName, "JALRERA.Service.Core.RemoteLoader"), RemoteLoader)
             res = remoteLoader.LoadPlugin(pluginPath, fullPluginClassName)
         Catch ex As Exception
             Log.Error(ex)

@@ -75,7 +75,7 @@ Public Class SqServiceApi
             Dim n = CInt(nr)
             Dim l = GetLogFileNames()
             If -1 < n AndAlso n < l.Length Then
-                Using reader As New StreamReader(l(n))
+                Using reader As New StreamReader(New FileStream(l(n), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
                     content = reader.ReadToEnd()
                 End Using
             End If

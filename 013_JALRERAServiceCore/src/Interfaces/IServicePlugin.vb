@@ -24,5 +24,6 @@ Namespace Interfaces
         '-----------------------------------------------------------------
         ReadOnly Property ConfigCategories() As List(Of String)
         ReadOnly Property IsAlive() As Boolean
+        Default ReadOnly Property Item(ByVal category As String) As List(Of ConfigEntry)
     End Interface
 End Namespace

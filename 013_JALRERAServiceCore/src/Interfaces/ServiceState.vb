@@ -7,5 +7,7 @@ Namespace Interfaces
         Stopped = 3
         Killed = 4
         Crashed = 5
+        Starting = 6
+        Restart_requested = 7
     End Enum
 End Namespace
