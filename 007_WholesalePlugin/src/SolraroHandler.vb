@@ -209,7 +209,7 @@ Public Class SolraroHandler
             For Each l In document2.<Request>.<Details>.<Position>
                 Dim PharmaCentralNumber As String = l.Element("DrugCode").Value
                 Dim MenuItemNumber As String = l.Element("Quantity").Value
-                querypositions.Add(New Position() With {.DrugCode = PharmaCentralNumber, .Quantity = CDec(MenuItemNumber.Replace(".", ","))})
+                querypositions.Add(New Position() With {.DrugCode = PharmaCentralNumber, .Quantity = Decimal.Parse(MenuItemNumber, Globalization.CultureInfo.InvariantCulture)})
             Next
         Catch ex As Exception
             Return Xmltools.ResultErrorXml("Bestandsabfrage", "SOLRARO", ex.Message)
@@ -347,7 +347,7 @@ Public Class SolraroHandler
             For Each l In document2.<Request>.<Details>.<Position>
                 Dim PharmaCentralNumber As String = l.Element("DrugCode").Value
                 Dim MenuItemNumber As String = l.Element("Quantity").Value
-                querypositions.Add(New Position() With {.DrugCode = PharmaCentralNumber, .Quantity = CDec(MenuItemNumber.Replace(".", ","))})
+                querypositions.Add(New Position() With {.DrugCode = PharmaCentralNumber, .Quantity = Decimal.Parse(MenuItemNumber, Globalization.CultureInfo.InvariantCulture)})
             Next
         Catch ex As Exception
             Return Xmltools.ResultErrorXml("Bestellung", "SOLRARO", ex.Message)

@@ -504,7 +504,7 @@ Public Class WholesaleHandler
 
         ' Only status OK counts as already ordered. Any other status leads to a new order
         ' attempt with the same Id.
-        If statusAntwort.Status = Msv3.Services.BestellstatusAbfragen.Bestellstatus.OK Then
+        If statusAntwort.Status = Msv3.Services.BestellstatusAbfragen.Bestellstatus.BestellantwortVerfuegbar Then
           For Each bestellAuft In statusAntwort.Auftraege
             If Not CreateBestellungAuftragAntwort(bestellAuft, xAntwort) Then
               success = False
@@ -700,7 +700,7 @@ Public Class WholesaleHandler
       If Not IsNothing(statusAntwort) Then
         JALRERA.Common.Log.ExtendedInfo(meth.ToString + ": " & "statusAntwort.Status = " & statusAntwort.Status.ToString() & ", bestellauftrag.id: " & bestellauftrag.Id, "", "")
 
-        If statusAntwort.Status = Msv3.Services.V2BestellstatusAbfragen.Bestellstatus.OK Then
+        If statusAntwort.Status = Msv3.Services.V2BestellstatusAbfragen.Bestellstatus.BestellantwortVerfuegbar Then
           For Each bestellAuft In statusAntwort.Auftraege
             If Not CreateBestellungAuftragAntwort(bestellAuft, xAntwort) Then
               success = False
@@ -968,11 +968,11 @@ Public Class WholesaleHandler
         liefervorgabe = [Enum].Parse(GetType(Msv3.Services.Bestellen.Liefervorgabe), bestellPos.Elements("Liefervorgabe").Value)
       End If
 
-      ' The dot in Quantity is replaced by a comma before the late-bound conversion into Menge,
-      ' e.g. "2.5" becomes "2,5". The conversion is culture-dependent.
+      ' Quantity is read with the invariant culture ("2.0000" is 2) and converted late-bound into
+      ' the Integer Menge.
       bestellposition.Add(New Msv3.Services.Bestellen.BestellungPosition With {
                           .Pzn = bestellPos.Elements("DrugCode").Value,
-                          .Menge = bestellPos.Elements("Quantity").Value.Replace(".", ","),
+                          .Menge = Decimal.Parse(bestellPos.Elements("Quantity").Value, Globalization.CultureInfo.InvariantCulture),
                           .Liefervorgabe = liefervorgabe
                           })
     Next
@@ -1038,7 +1038,7 @@ Public Class WholesaleHandler
 
       bestellposition.Add(New Msv3.Services.V2Bestellen.BestellungPosition With {
                           .Pzn = bestellPos.Elements("DrugCode").Value,
-                          .Menge = bestellPos.Elements("Quantity").Value.Replace(".", ","),
+                          .Menge = Decimal.Parse(bestellPos.Elements("Quantity").Value, Globalization.CultureInfo.InvariantCulture),
                           .Liefervorgabe = liefervorgabe
                           })
     Next
@@ -1075,7 +1075,7 @@ Public Class WholesaleHandler
       End If
       positionOutList.Add(New Msv3.Services.Bestellen.BestellungPosition With {
             .Pzn = position.Elements("DrugCode").Value,
-            .Menge = position.Elements("Quantity").Value.Replace(".", ","),
+            .Menge = Decimal.Parse(position.Elements("Quantity").Value, Globalization.CultureInfo.InvariantCulture),
             .Liefervorgabe = liefervorgabe
           })
     Next
@@ -1218,7 +1218,7 @@ Public Class WholesaleHandler
         For Each position In abfragePositions
           artikelmengeList.Add(New Msv3.Services.VerfuegbarkeitAnfragen.ArtikelMenge With {
                                  .Pzn = position.Elements("DrugCode").Value,
-                                 .Menge = position.Elements("Quantity").Value.Replace(".", ",")
+                                 .Menge = Decimal.Parse(position.Elements("Quantity").Value, Globalization.CultureInfo.InvariantCulture)
                                })
           ' Closes a batch exactly when the count reaches a multiple of the batch size, then
           ' starts a new list.
@@ -1243,7 +1243,7 @@ Public Class WholesaleHandler
           ' V2 articles additionally carry Bedarf, always set to 0.
           artikelmengeListV2.Add(New Msv3.Services.V2VerfuegbarkeitAnfragen.VerfuegbarkeitsanfrageEinzelneArtikel With {
                                  .Pzn = position.Elements("DrugCode").Value,
-                                 .Menge = position.Elements("Quantity").Value.Replace(".", ","),
+                                 .Menge = Decimal.Parse(position.Elements("Quantity").Value, Globalization.CultureInfo.InvariantCulture),
                                  .Bedarf = 0
                                })
           If artikelmengeListV2.Count Mod maxElementsVerfuegbarkeitPerGUID = 0 Then

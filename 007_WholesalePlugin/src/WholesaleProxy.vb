@@ -28,7 +28,7 @@ Public Class WholesaleProxy
     End Enum
 
     Private WithEvents m_httpServer As HttpServer
-    Private m_Server As sq.Common.Server
+    Private m_Server As JALRERA.Common.Server
     Private m_nPort As Integer = 8020
     Private Shared m_outerResponse
     Private xPartnerResponse
@@ -62,7 +62,7 @@ Public Class WholesaleProxy
     Public Function Init() As Boolean
         Try
             If m_Server Is Nothing Then
-                m_Server = New sq.Common.Server(m_nPort)
+                m_Server = New JALRERA.Common.Server(m_nPort)
                 m_httpServer = New HttpServer(m_Server)
                 RemoveHandler m_httpServer.OnProcessRequest, AddressOf HandleRequest
                 AddHandler m_httpServer.OnProcessRequest, AddressOf HandleRequest

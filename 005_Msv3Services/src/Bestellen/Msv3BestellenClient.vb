@@ -51,7 +51,7 @@ Namespace Bestellen
             ' above, not back into this one.
             Dim retVal As Msv3.Services.Bestellen.bestellenResponse = CType(Me,Msv3.Services.Bestellen.Msv3Bestellen).bestellen(inValue)
             ' Only the wrapped answer is returned. The rest of the response message is dropped.
-            Return retVal.@return
+            Return retVal.[return]
         End Function
     End Class
 End Namespace

@@ -52,7 +52,7 @@ Namespace BestellstatusAbfragen
             ' communication errors from the channel reach the caller, because nothing here catches
             ' them.
             Dim retVal As Msv3.Services.BestellstatusAbfragen.bestellstatusAbfragenResponse = CType(Me,Msv3.Services.BestellstatusAbfragen.Msv3BestellstatusAbfragen).bestellstatusAbfragen(inValue)
-            Return retVal.@return
+            Return retVal.[return]
         End Function
     End Class
 End Namespace

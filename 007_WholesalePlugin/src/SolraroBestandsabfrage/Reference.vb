@@ -319,8 +319,8 @@ Namespace SolraroBestandsabfrage
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.Diagnostics.DebuggerStepThroughAttribute()>  _
     Public Class WebServiceBestandsabfrageApothekePortClient
-        Inherits System.ServiceModel.ClientBase(Of WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort)
-        Implements WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort
+        Inherits System.ServiceModel.ClientBase(Of Global.WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort)
+        Implements Global.WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort
         
         ''' <summary>
         ''' Uses the single endpoint configured for this contract, and fails if none or several are
@@ -355,18 +355,18 @@ Namespace SolraroBestandsabfrage
         ''' Transport errors and SOAP faults surface here as exceptions, and after a fault this
         ''' client's channel cannot be reused: abort it and create a new client.
         ''' </summary>
-        Public Function bestandsabfrageApotheke(ByVal longVal As Long, ByVal bestandsabfrageApothekeArtikelRequests() As WholesalePlugin.SolraroBestandsabfrage.BestandsabfrageApothekeArtikelRequest) As WholesalePlugin.SolraroBestandsabfrage.BestandsabfrageApothekeResponse Implements WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort.bestandsabfrageApotheke
+        Public Function bestandsabfrageApotheke(ByVal longVal As Long, ByVal bestandsabfrageApothekeArtikelRequests() As Global.WholesalePlugin.SolraroBestandsabfrage.BestandsabfrageApothekeArtikelRequest) As Global.WholesalePlugin.SolraroBestandsabfrage.BestandsabfrageApothekeResponse Implements Global.WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort.bestandsabfrageApotheke
             Return MyBase.Channel.bestandsabfrageApotheke(longVal, bestandsabfrageApothekeArtikelRequests)
         End Function
         
-        Public Function getVersion() As String Implements WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort.getVersion
+        Public Function getVersion() As String Implements Global.WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort.getVersion
             Return MyBase.Channel.getVersion
         End Function
         
         ''' <summary>
         ''' Returns no data; success is shown only by the call finishing without an exception.
         ''' </summary>
-        Public Sub ping() Implements WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort.ping
+        Public Sub ping() Implements Global.WholesalePlugin.SolraroBestandsabfrage.WebServiceBestandsabfrageApothekePort.ping
             MyBase.Channel.ping
         End Sub
     End Class

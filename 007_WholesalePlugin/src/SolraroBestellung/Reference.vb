@@ -329,8 +329,8 @@ Namespace SolraroBestellung
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0"),  _
      System.Diagnostics.DebuggerStepThroughAttribute()>  _
     Public Class WebServiceBestellungApothekePortClient
-        Inherits System.ServiceModel.ClientBase(Of WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort)
-        Implements WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort
+        Inherits System.ServiceModel.ClientBase(Of Global.WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort)
+        Implements Global.WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort
         
         ''' <summary>
         ''' Fails unless exactly one endpoint is configured for this contract.
@@ -363,7 +363,7 @@ Namespace SolraroBestellung
         ''' surface here as exceptions, and a faulted client must be aborted and replaced before the
         ''' next call.
         ''' </summary>
-        Public Function bestellungApotheke(ByVal wawiKennung As Integer, ByVal kdBestellNummer As Integer, ByVal btmNummer As Long, ByVal bestellungApothekeArtikelRequests() As WholesalePlugin.SolraroBestellung.BestellungApothekeArtikelRequest) As WholesalePlugin.SolraroBestellung.BestellungApothekeResponse Implements WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort.bestellungApotheke
+        Public Function bestellungApotheke(ByVal wawiKennung As Integer, ByVal kdBestellNummer As Integer, ByVal btmNummer As Long, ByVal bestellungApothekeArtikelRequests() As Global.WholesalePlugin.SolraroBestellung.BestellungApothekeArtikelRequest) As Global.WholesalePlugin.SolraroBestellung.BestellungApothekeResponse Implements Global.WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort.bestellungApotheke
             Return MyBase.Channel.bestellungApotheke(wawiKennung, kdBestellNummer, btmNummer, bestellungApothekeArtikelRequests)
         End Function
         
@@ -371,18 +371,18 @@ Namespace SolraroBestellung
         ''' Uses the same three keys as the order call, so they must be the values sent when the
         ''' order was placed. The result has the same shape as an order response.
         ''' </summary>
-        Public Function ueberpruefeBestellungApotheke(ByVal wawiKennung As Integer, ByVal kdBestellNummer As Integer, ByVal btmNummer As Long) As WholesalePlugin.SolraroBestellung.BestellungApothekeResponse Implements WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort.ueberpruefeBestellungApotheke
+        Public Function ueberpruefeBestellungApotheke(ByVal wawiKennung As Integer, ByVal kdBestellNummer As Integer, ByVal btmNummer As Long) As Global.WholesalePlugin.SolraroBestellung.BestellungApothekeResponse Implements Global.WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort.ueberpruefeBestellungApotheke
             Return MyBase.Channel.ueberpruefeBestellungApotheke(wawiKennung, kdBestellNummer, btmNummer)
         End Function
         
-        Public Function getVersion() As String Implements WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort.getVersion
+        Public Function getVersion() As String Implements Global.WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort.getVersion
             Return MyBase.Channel.getVersion
         End Function
         
         ''' <summary>
         ''' Success is shown only by the call returning without an exception.
         ''' </summary>
-        Public Sub ping() Implements WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort.ping
+        Public Sub ping() Implements Global.WholesalePlugin.SolraroBestellung.WebServiceBestellungApothekePort.ping
             MyBase.Channel.ping
         End Sub
     End Class
