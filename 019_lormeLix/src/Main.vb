@@ -3,6 +3,11 @@ Imports System.Xml.Linq
 Imports JALRERA.Common
 
 Module Main
+    Sub Main()
+        RunProxyTest()
+        HTTPProxyServer.ProxyServer.Server.Stop()
+    End Sub
+
     <STAThread>
     Sub RunProxyTest()
         Dim webenv As String = ""
@@ -29,32 +34,8 @@ Module Main
         Console.WriteLine("(c) {0} OBBETOR.DE ", Now.Year)
         Console.WriteLine()
         Try
-            ' Defaults are only written, not read back, so this run keeps every setting empty.
-            If System.IO.File.Exists(paramfile) Then
-                Dim doc As New XmlDocument
-                Dim nodelist As XmlNodeList
-                Dim node As XmlNode
-                doc.Load(paramfile)
-                nodelist = doc.GetElementsByTagName("sqAmdProxyTest")
-                ' Zero or several root elements leave all settings at their empty defaults.
-                If nodelist.Count = 1 Then
-                    node = nodelist.Item(0)
-                    HttpProxyPort = node.InnerValue("HttpProxyPort")
-                    RemotePort = node.InnerValue("RemotePort")
-                    RemoteSite = node.InnerValue("RemoteSite")
-                    CertFile = node.InnerValue("CertFile")
-
-                    DumpHeaders = node.BoolValue("DumpHeaders")
-                    DumpPostData = node.BoolValue("DumpPostData")
-                    DumpResponseData = node.BoolValue("DumpResponseData")
-                    ForceCaching = node.BoolValue("ForceCaching")
-
-                    OnSiteProxyServerAddress = node.InnerValue("OnSiteProxyServerAddress")
-                    OnSiteProxyServerPort = node.InnerValue("OnSiteProxyServerPort")
-                    OnSiteProxyServerUser = node.InnerValue("OnSiteProxyServerUser")
-                    OnSiteProxyServerPwd = node.InnerValue("OnSiteProxyServerPwd")
-                End If
-            Else
+            ' A missing parameter file is first written with the defaults, then read like any other.
+            If Not System.IO.File.Exists(paramfile) Then
                 Dim s As String
                 Dim t As New XElement("sqAmdProxyTest")
                 ' XElement.ToString emits no XML declaration, so it is prepended here.
@@ -79,6 +60,31 @@ Module Main
                 s += t.ToString
                 ' False means an existing file is overwritten, not appended to.
                 My.Computer.FileSystem.WriteAllText(paramfile, s, False)
+            End If
+            If System.IO.File.Exists(paramfile) Then
+                Dim doc As New XmlDocument
+                Dim nodelist As XmlNodeList
+                Dim node As XmlNode
+                doc.Load(paramfile)
+                nodelist = doc.GetElementsByTagName("sqAmdProxyTest")
+                ' Zero or several root elements leave all settings at their empty defaults.
+                If nodelist.Count = 1 Then
+                    node = nodelist.Item(0)
+                    HttpProxyPort = node.InnerValue("HttpProxyPort")
+                    RemotePort = node.InnerValue("RemotePort")
+                    RemoteSite = node.InnerValue("RemoteSite")
+                    CertFile = node.InnerValue("CertFile")
+
+                    DumpHeaders = node.BoolValue("DumpHeaders")
+                    DumpPostData = node.BoolValue("DumpPostData")
+                    DumpResponseData = node.BoolValue("DumpResponseData")
+                    ForceCaching = node.BoolValue("ForceCaching")
+
+                    OnSiteProxyServerAddress = node.InnerValue("OnSiteProxyServerAddress")
+                    OnSiteProxyServerPort = node.InnerValue("OnSiteProxyServerPort")
+                    OnSiteProxyServerUser = node.InnerValue("OnSiteProxyServerUser")
+                    OnSiteProxyServerPwd = node.InnerValue("OnSiteProxyServerPwd")
+                End If
             End If
         Catch ex As Exception
             ' On a settings error nothing is configured or started.

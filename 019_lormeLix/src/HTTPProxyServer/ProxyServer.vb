@@ -35,11 +35,11 @@ Namespace HTTPProxyServer
   Private m_DumpPostData As Boolean
   Private m_DumpResponseData As Boolean
   Private Shared m_bForceCaching As Boolean
-  Private m_nTimeoutGetRequest As Integer
-  Private m_nTimeoutPostRequest As Integer
+  Private m_nTimeoutGetRequest As Integer = 20
+  Private m_nTimeoutPostRequest As Integer = 1200
   Private m_nBufferSize As Integer
   Private m_bActivateLogging As Boolean
-  Private m_nAttemptsWebRequest As Integer
+  Private m_nAttemptsWebRequest As Integer = 1
   Private m_sOnSiteProxyServerAddress As String = ""
   Private m_OnSiteProxyServerPort As Integer
   Private m_sOnSiteProxyServerUser As String = ""

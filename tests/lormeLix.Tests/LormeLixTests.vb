@@ -1,0 +1,65 @@
+' The proxy program 019 (out/lormeLix.exe), run from a folder of its own, against the stand-in
+' stubs/AmdbSite.
+Public Class LormeLixTests
+    Implements IClassFixture(Of AmdbSiteHost)
+
+    Private ReadOnly m_site As AmdbSiteHost
+
+    Public Sub New(site As AmdbSiteHost)
+        m_site = site
+    End Sub
+
+    Private Shared Function Start(folder As String) As Process
+        Return AmdbSiteHost.Run("mono", """" & Path.Combine(AmdbSiteHost.OutFolder, "lormeLix.exe") & """", folder)
+    End Function
+
+    Private Shared Function NewFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "lormelix-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    <Fact>
+    Public Sub WithItsParameterFile_ProxiesToTheSite()
+        Dim folder = NewFolder()
+        Dim port = AmdbSiteHost.FreePort()
+        File.WriteAllText(Path.Combine(folder, "lormeLixParam.xml"),
+            <sqAmdProxyTest>
+                <HttpProxyPort><%= port %></HttpProxyPort>
+                <RemotePort><%= m_site.SitePort %></RemotePort>
+                <RemoteSite>https://localhost:<%= m_site.SitePort %>/</RemoteSite>
+                <DumpHeaders>False</DumpHeaders>
+            </sqAmdProxyTest>.ToString())
+        Dim p = Start(folder)
+        Try
+            AmdbSiteHost.WaitForPort(port)
+            Dim first = AmdbSiteHost.ThroughProxy(port, "/")
+            Assert.Contains("Arzneimitteldatenbank", first)
+            Assert.Equal(first, AmdbSiteHost.ThroughProxy(port, "/"))
+            Assert.Contains("<Feld Name=""pzn"">0815</Feld>", AmdbSiteHost.ThroughProxy(port, "/suche", "pzn=0815"))
+            ' Enter ends the program.
+            p.StandardInput.WriteLine()
+            Assert.True(p.WaitForExit(20000))
+        Finally
+            If Not p.HasExited Then p.Kill()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WithoutTheFile_WritesTheDefaultsAndRunsOnThem()
+        Dim folder = NewFolder()
+        Dim p = Start(folder)
+        Try
+            Dim line As String
+            Do
+                line = p.StandardOutput.ReadLine()
+            Loop Until line Is Nothing OrElse line.Contains("started")
+            Assert.Equal("LfAmdb HTTP(s)-ProxyServer Test started 127.0.0.1:8081", line)
+            Assert.Equal("8081", XElement.Load(Path.Combine(folder, "lormeLixParam.xml")).<HttpProxyPort>.Value)
+        Finally
+            If Not p.HasExited Then p.Kill()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+End Class
