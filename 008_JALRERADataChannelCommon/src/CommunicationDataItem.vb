@@ -15,6 +15,13 @@
   Public MelleraURL As String
   Public Zentenor3ExePath As String
   Public TempPdfPath As String
+  Public userpwdcrypt As String
+  Public userForFile As String
+  Public pwdForFile As String
+  Public urlfilePing As String
+  Public urlfileLogin As String
+  Public urlfiledoc As String
+  Public urlfilelogout As String
   Private m_partnerIDs As Collection = New Collection ' Store unique ids to map incoming message to CommunicationDataItem
   Public Function GetFullMessageAddress() As String
     Dim Result As String = Nothing

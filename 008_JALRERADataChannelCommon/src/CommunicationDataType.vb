@@ -48,6 +48,12 @@ Public Enum CommunicationDataType
   <EnumDescriptionAttribute("BARCODE")>
   BARCODE
 
+  MuseHannes
+  Ws
+  Spm
+  Idpharma
+  Unknown
+
 
   <EnumDescriptionAttribute("NULL")>
   NULL = 99

@@ -38,7 +38,7 @@ Public Interface ISQDataChannelAddOn
   ''' This message will be called after a message was generated and the destination Item is stored hier
   ''' </summary>
   ''' <param name="Item"></param>
-  Function InitPartner(ByVal Item As CommunicationDataItem) As Long
+  Function InitPartner(ByRef Item As CommunicationDataItem) As Long
 
   ''' <summary>
   ''' message to the addon for processing.
@@ -86,4 +86,7 @@ Public Interface ISQDataChannelAddOn
   ''' Takes a single MessageRecord, the same type returned by the two list functions.
   ''' </summary>
   Sub Reactivate(m As JALRERA.DataChannel.Common.MessageRecord)
+
+  Function WorkNotify(xmldoc As XmlDocument) As Boolean
+  Function DoExtendedMessageHandling(doc As XmlDocument) As Boolean
 End Interface

@@ -84,4 +84,11 @@ Public Interface ISqDataChannelHost
   ''' </summary>
   Property AgentCount As Integer
 
+  Property AddOnPath As String
+  Property Zentenor3ExePath As String
+  Property Zentenor3DBSection As String
+  Property TimerIntervall As Integer
+  ReadOnly Property PlugInCount As Integer
+  ReadOnly Property MQThreadNeeded As Boolean
+
 End Interface

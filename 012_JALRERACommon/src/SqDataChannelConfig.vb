@@ -12,8 +12,8 @@ Public Class SqDataChannelConfig
   Private m_xmlDocument As XmlDocument
 
   Public Sub New()
-    If File.Exists("Settings.xml") Then
-      Dim sPath As String = Tools.GetXPathInnerTextFromXmlFile("/SqSettings/Categories/Category[@Name='sqDataChannel']/Entries/Entry/Value", "Settings.xml", Nothing, "", True)
+    If File.Exists("settings.xml") Then
+      Dim sPath As String = Tools.GetXPathInnerTextFromXmlFile("/SqSettings/Categories/Category[@Name='sqDataChannel']/Entries/Entry/Value", "settings.xml", Nothing, "", True)
       If File.Exists(sPath) Then
         m_xmlDocument = New XmlDocument
         m_xmlDocument.Load(sPath)

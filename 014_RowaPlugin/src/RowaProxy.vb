@@ -216,7 +216,7 @@ Public Class RowaProxy
         Return xePack
     End Function
 
-    Private Function InputGetOneInputPack(ByVal articleId As String, ByVal pack As CareFusion.Lib.StorageSystem.Input.IInputPack) As XElement
+    Private Function InputGetOneInputPack(ByVal articleId As String, ByVal pack As IPack) As XElement
         Dim expiryDate As String
         Dim batchno As String = pack.BatchNumber
         Dim serialNo As String = pack.ExternalId
@@ -507,7 +507,7 @@ Public Class RowaProxy
             Log.ErrorFormat("RowaProxy: {0} konnte nicht an das ZENTENOR-Service versendet werden. Der Response ist leer. ", msgType)
             Return RET_NOK
         End If
-        xelReturnStatus = XDocument.Parse(response).Root.Element("Return").Element("Status")
+        xelReturnStatus = XDocument.Parse(response).Root.Element("Return")?.Element("Status")
 
         If Not IsNothing(xelReturnStatus) Then
             If xelReturnStatus.Value > 0 Then
@@ -525,6 +525,7 @@ Public Class RowaProxy
             Log.ErrorFormat("RowaProxy: {0} konnte vom ZENTENOR Service nicht verarbeitet werden. {1} ", msgType, xelReturnStatus.Parent.Element("ReturnMessage").Value)
             Return RET_NOK
         End If
+        Return RET_NOK
     End Function
 
     Private Sub Re_ConnectRowa()
@@ -561,11 +562,15 @@ Public Class RowaProxy
     End Function
 
     Private Function SendToZentenorService(ByVal request As String, ByRef response As String, ByRef statusDescription As String)
-        Tools.SendToServer("POST", GetZENTENORServiceURL, request, response, statusDescription, Settings.String("Rowa-Plugin", "Rowa-Plugin", ""), m_timeoutZentenorSrv)
+        Tools.SendToServer("POST", GetZENTENORServiceURL, request, response, statusDescription, "Rowa-Plugin", m_timeoutZentenorSrv)
 
         Log.InfoFormat("HTTP-Post Status: {0}", statusDescription)
         Log.InfoFormat("HTTP-Post Request: {0}", MaskPassword(request))
         Log.InfoFormat("HTTP-Post Response: {0}", response)
+    End Function
+
+    Private Function GetZENTENORServiceURL() As String
+        Return "http://localhost:" & (New SqDataChannelConfig).GetHostPorts("ZENTENOR3Service").FirstOrDefault() & "/ZENTENOR3Service/message"
     End Function
 
     Private Function MaskPassword(ByVal text As String) As String
