@@ -16,6 +16,7 @@ Public Class MainForm
 
     Sub InitServer()
         Try
+            If m_httpServer IsNot Nothing Then m_httpServer.Server.Close()
             m_httpServer = Nothing
             GC.Collect()
             ' Non-numeric port text makes CInt throw; the error is shown and m_httpServer stays

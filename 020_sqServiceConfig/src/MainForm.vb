@@ -28,7 +28,7 @@ Public Class MainForm
 
             JALRERA.Common.FileLogging.Init("sqServiceConfig", True)
 
-            m_SettingsFile = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Settings.xml")
+            m_SettingsFile = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "settings.xml")
             m_DataBaseTypeBindingSource.DataSource = m_databaseTypes
 
             ' Zunächst einmal die letzte Konfigurationsdatei laden
@@ -110,7 +110,7 @@ Public Class MainForm
     Public Shared Function RemovePathIfLocalFile(sValue As String) As String
         If sValue.StartsWith(Application.StartupPath) Then
             sValue = sValue.Replace(Application.StartupPath, "")
-            If sValue.StartsWith("\") Then
+            If sValue.StartsWith("\") OrElse sValue.StartsWith(IO.Path.DirectorySeparatorChar) Then
                 sValue = sValue.Substring(1)
             End If
         End If
