@@ -57,6 +57,7 @@ Public Class SecurPharmPlugin
         AddConfigEntry(PluginCategory, New ConfigEntry() With {.Name = OnSiteProxyServerPort, .Description = "Port des mglw. vorhandenen internen Proxy Servers.", .DefaultValue = ""})
         AddConfigEntry(PluginCategory, New ConfigEntry() With {.Name = OnSiteProxyServerUser, .Description = "", .DefaultValue = ""})
         AddConfigEntry(PluginCategory, New ConfigEntry() With {.Name = OnSiteProxyServerPwd, .Description = "", .DefaultValue = ""})
+        AddConfigEntry(PluginCategory, New ConfigEntry() With {.Name = NotificationWaitingTime, .Description = "Wartezeit in Sekunden für zwischengespeicherte Notifications (2 bis 900)", .DefaultValue = "90"})
         AddConfigEntry(PluginCategory, New ConfigEntry() With {.Name = LogIncommingOutgoingMessage, .Description = "Logging der ein- und ausgehenden Nachrichten (für externe Anbindung): true/false", .DefaultValue = "false"})
         AddConfigEntry(PluginCategory, New ConfigEntry() With {.Name = LogNGDAMessage, .Description = "Logging der Nachrichten von/zu NGDA: true/false", .DefaultValue = "false"})
         AddConfigEntry(PluginCategory, New ConfigEntry() With {.Name = LogDebugMessage, .Description = "Zusätzliches Logging für Problemanalyse", .DefaultValue = "false"})
@@ -76,6 +77,8 @@ Public Class SecurPharmPlugin
 
     Public Overrides Sub [Stop]()
         Log.Info("Stopping SecurPharmPlugin...")
+        If m_sp IsNot Nothing Then m_sp.Dispose()
+        m_sp = Nothing
         MyBase.[Stop]()
     End Sub
 

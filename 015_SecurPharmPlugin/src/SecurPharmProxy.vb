@@ -152,7 +152,7 @@ Public Class SecurPharmProxy
                     JALRERA.Common.Log.LogSecurPharmDebug("Beginn Abruf: " & a.ToLongTimeString() & "." & a.Millisecond.ToString, "", "")
                     Dim beginUsedMemory = (Process.GetCurrentProcess().WorkingSet64 / 1024)
                     JALRERA.Common.Log.LogSecurPharmDebug("UsedMemory (KB): " & beginUsedMemory.ToString, "", "")
-                    zentenorNotificationString = m_db.GetCachedNotifications(NotificationTimeout, config.ClientId)
+                    zentenorNotificationString = m_db.GetCachedNotifications(-NotificationTimeout, config.ClientId)
                     Dim b = DateTime.Now
                     JALRERA.Common.Log.LogSecurPharmDebug("Ende Abruf: " & b.ToLongTimeString() & "." & b.Millisecond.ToString & " Dauer: " & (b - a).TotalMilliseconds.ToString & "ms", "", "")
                     Dim afterGetCachedNotificationsUsedMemory = (Process.GetCurrentProcess().WorkingSet64 / 1024)
@@ -248,6 +248,9 @@ Public Class SecurPharmProxy
     Friend Sub Dispose()
         m_handlingRefresherRunning = False
         m_cachedNotificationHandlerRunning = False
+        If m_Server IsNot Nothing Then m_Server.Close()
+        If m_handlingRefreshThread IsNot Nothing Then m_handlingRefreshThread.Abort()
+        If m_cachedNotificationThread IsNot Nothing Then m_cachedNotificationThread.Abort()
     End Sub
 
 

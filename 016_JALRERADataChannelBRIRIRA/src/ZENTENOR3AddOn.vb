@@ -70,7 +70,7 @@ Public Class ZENTENOR3AddOn
         setup.ApplicationName = "BRIRIRA" + Guid.NewGuid.ToString
 
         m_AppDomain = System.AppDomain.CreateDomain(setup.ApplicationName, System.AppDomain.CurrentDomain.Evidence, setup)
-        m_ZENTENOR3AppDom = TryCast(m_AppDomain.CreateInstanceAndUnwrap("SQ.DataChannel.BRIRIRA.AppDomain", "SQ.DataChannel.BRIRIRA.AppDomain.ZENTENOR3AppDomainWrapper"), ZENTENOR3AppDomainWrapper)
+        m_ZENTENOR3AppDom = TryCast(m_AppDomain.CreateInstanceAndUnwrap("JALRERA.DataChannel.BRIRIRA.AppDomain", "JALRERA.DataChannel.BRIRIRA.AppDomain.ZENTENOR3AppDomainWrapper"), ZENTENOR3AppDomainWrapper)
         m_ZENTENOR3AppDom.InitLog(JALRERA.Common.Log.GetLogImpl())
         AddHandler m_AppDomain.AssemblyResolve, AddressOf ZENTENOR3AddOn.LoadFromZentenorFolder
 
@@ -131,7 +131,7 @@ Public Class ZENTENOR3AddOn
   ''' result in only sending messages every second loop.
   ''' </summary>
   ''' <remarks></remarks>
-  Sub CheckMessageQueue()
+  Sub CheckMessageQueue() Implements ISQDataChannelAddOn.CheckMessageQueue
 
     If SupportsMqStatusFields Then
       Dim stopwatch = New System.Diagnostics.Stopwatch()
@@ -342,11 +342,11 @@ Public Class ZENTENOR3AddOn
 
   Protected m_MessagetypesToFilter As New Dictionary(Of String, Boolean)
 
-  Public Sub FilterMessage(msgType As String)
+  Public Sub FilterMessage(msgType As String) Implements ISQDataChannelAddOn.FilterMessage
     m_MessagetypesToFilter(msgType) = True
   End Sub
 
-  Public Sub GetMessageFilteredLS(ByRef dic As Dictionary(Of String, Boolean))
+  Public Sub GetMessageFilteredLS(ByRef dic As Dictionary(Of String, Boolean)) Implements ISQDataChannelAddOn.GetMessageFilteredLS
   End Sub
 
   Public Function IsMessageFiltered(msg As String) As Boolean

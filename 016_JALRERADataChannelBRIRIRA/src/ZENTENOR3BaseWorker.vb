@@ -6,7 +6,7 @@ Imports JALRERA.Common
 ''' its own log context with prefix A.
 ''' </summary>
 Public MustInherit Class ZENTENOR3BaseWorker
-  Inherits Work
+  Inherits SqDataChannelWork
 
   Private m_Zentenor3Addon As ZENTENOR3AddOn
   Private m_ZENTENOR3AppDom As BRIRIRA.AppDomain.ZENTENOR3AppDomainWrapper

@@ -1324,12 +1324,14 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 		return as_where;
 	}
 	
+#if false // repeats of_getfromtoclause(PBInt, PBInt, PBString, PBString) declared above
 	public virtual PBString of_getfromtoclause(PBInt ai_coltype, PBInt ai_intlen, PBString as_col, PBString as_token)
 	{
 		PBString as_where = PBString.DefaultValue;
 		as_where = this.of_getfromtoclause(ai_coltype, ai_intlen, as_col, as_token, new PBBoolean(false));
 		return as_where;
 	}
+#endif
 	
 	public virtual PBString of_getfromclause(PBInt ai_coltype, PBInt ai_intlen, PBString as_col, PBString as_token, PBBoolean ab_normcode)
 	{

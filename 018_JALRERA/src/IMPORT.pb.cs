@@ -1,6 +1,5 @@
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.WinWebDataWindowCommon;
-using JALRERA.DataService.Common;
 
 
     /// <summary>

@@ -1,7 +1,9 @@
 using Sybase.PowerBuilder;
+using static c__const;
+using static c__sqdataserviceamor3;
 
 [PBGroup("n_mwi_artikelchecksrv", PBGroupType.Standard, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\net_imports.pbl", null, "sqdataserviceamor3")]
-internal partial class n_mwi_artikelchecksrv : n_sys_basesrv
+internal partial class c__n_mwi_artikelchecksrv : n_sys_basesrv
 {
 	[PBEvent("n_mwi_artikelchecksrv")]
 	public virtual PBInt n_mwi_artikelchecksrv()

@@ -86,7 +86,7 @@ internal partial class c__ds_mwi_s6800gsp : c__ds_sys_dddwdata
 
         ret = c__const.error;
         // A null tax code or date returns error without touching the cache or the database.
-        if (as_tax.IsNull() || adtm_datum.IsNull()) return ret;
+        if (as_tax.IsNull || adtm_datum.IsNull) return ret;
         // The date is turned into a string for the Find expression. Find compares DATF and DATT
         // against it.
         ls_datum = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv().of_pbdatetimetostring(adtm_datum);
@@ -161,7 +161,7 @@ internal partial class c__ds_mwi_s6800gsp : c__ds_sys_dddwdata
         ldtm_vondate = this.GetItemDateTime((PBLong)1, "datcurnew");
         // The changeover is inclusive, so on datcurnew itself the new currency is used. A null
         // datcurnew always means the old currency "cur".
-        if (!ldtm_vondate.IsNull() && adtm_date >= ldtm_vondate)
+        if (!ldtm_vondate.IsNull && adtm_date >= ldtm_vondate)
         {
             as_cur = this.GetItemString((PBLong)1, "curnew");
         }
@@ -197,7 +197,7 @@ internal partial class c__ds_mwi_s6800gsp : c__ds_sys_dddwdata
                          .of_create(this, "ds_mwi_euro", ""));
         ldtm_vondate = this.GetItemDateTime((PBLong)1, "datcurnew");
         //wenn das adtm_date>= als datum ist,ab dem die neue Währung feststeht
-        if (!ldtm_vondate.IsNull() && (adtm_date >= ldtm_vondate))
+        if (!ldtm_vondate.IsNull && (adtm_date >= ldtm_vondate))
         {
             // From the changeover onward, ad_rat holds the rate of the old currency "cur" and
             // ad_rateur is 1. Before it, the two values are swapped.
@@ -209,7 +209,7 @@ internal partial class c__ds_mwi_s6800gsp : c__ds_sys_dddwdata
         {
             ad_rat = 1;
             // With no changeover date both factors are 1, so no rate lookup is made.
-            if (ldtm_vondate.IsNull())
+            if (ldtm_vondate.IsNull)
             {
                 ad_rateur = 1;
             }
@@ -234,7 +234,7 @@ internal partial class c__ds_mwi_s6800gsp : c__ds_sys_dddwdata
         ldtm_vondate = this.GetItemDateTime((PBLong)1, "datcurnew");
         // This uses the same inclusive date test as of_getaktcur and of_getaktcurandrate. It
         // should be kept in line with them.
-        if (!ldtm_vondate.IsNull() && adtm_date >= ldtm_vondate)
+        if (!ldtm_vondate.IsNull && adtm_date >= ldtm_vondate)
         {
             ret = true;
         }
@@ -252,7 +252,7 @@ internal partial class c__ds_mwi_s6800gsp : c__ds_sys_dddwdata
         PBString ls_cur = PBString.DefaultValue;
 
         ldtm_vondate = this.GetItemDateTime((PBLong)1, "datcurnew");
-        if (!ldtm_vondate.IsNull() && adtm_stichtag >= ldtm_vondate)
+        if (!ldtm_vondate.IsNull && adtm_stichtag >= ldtm_vondate)
         {
             ls_cur = this.GetItemString((PBLong)1, "curnew");
         }

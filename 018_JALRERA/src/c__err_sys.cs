@@ -5,7 +5,6 @@ using Sybase.PowerBuilder.Win;
 using Sybase.PowerBuilder.WinWebDataWindowCommon;
 using w = Sybase.PowerBuilder.Win;
 using System.Runtime.InteropServices;
-using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 
 [PBGroup("err_sys", PBGroupType.UserObject, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\pab_dotnet.pbl", null, "sqdataserviceamor3")]
 internal partial class c__err_sys : Sybase.PowerBuilder.PBError

@@ -2,7 +2,6 @@ using System;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Win;
 using Sybase.PowerBuilder.WinWebDataWindowCommon;
-using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 using PBWinSystemFunctions = Sybase.PowerBuilder.Win.PBSystemFunctions;
 
 [PBGroupAttribute("msg_sys", PBGroupType.UserObject, "", "c:\\valvivex zentenor\\work\\new\\svn\\zentenor 24.0\\service\\sq.bririra\\sq.service.bririra\\sq.service.plugins\\sq.datachannel\\sq.datachannel.addon\\sq.datachannel.bririra.pb\\src\\pbl\\pab_dotnet.pbl", null, "sqdataserviceamor3")]

@@ -49,7 +49,7 @@ internal partial class c__mwi_abg_auart : PBNonVisualObject
    /// Accepts either an unbounded any-array, which is unpacked into a new instance, or a value
    /// already of this type; anything else fails in the final cast.
    /// </summary>
-   new public static explicit operator c__mwi_abg_auart(PBAny v)
+   public static explicit operator c__mwi_abg_auart(PBAny v)
    {
       PBUnboundedAnyArray pba;
       c__mwi_abg_auart    temp;

@@ -90,7 +90,7 @@ internal partial class c__mwi_abg_buart : PBNonVisualObject
    /// An any-array is unpacked into a fresh instance; other values are cast directly, so a wrong
    /// type throws rather than returning null.
    /// </summary>
-   new public static explicit operator c__mwi_abg_buart(PBAny v)
+   public static explicit operator c__mwi_abg_buart(PBAny v)
    {
       PBUnboundedAnyArray pba;
       c__mwi_abg_buart    temp;

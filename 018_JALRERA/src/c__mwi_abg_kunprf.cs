@@ -48,7 +48,7 @@ internal partial class c__mwi_abg_kunprf : PBNonVisualObject
    /// Converts a generic value either by unpacking an any-array into a new instance or by a direct
    /// cast.
    /// </summary>
-   new public static explicit operator c__mwi_abg_kunprf(PBAny v)
+   public static explicit operator c__mwi_abg_kunprf(PBAny v)
    {
       PBUnboundedAnyArray pba;
       c__mwi_abg_kunprf   temp;

@@ -83,7 +83,7 @@ internal partial class c__mwi_abg_preiskennz : PBNonVisualObject
    /// An any-array is unpacked into a new instance; any other value is cast directly and throws if
    /// it is not of this type.
    /// </summary>
-   new public static explicit operator c__mwi_abg_preiskennz(PBAny v)
+   public static explicit operator c__mwi_abg_preiskennz(PBAny v)
    {
       PBUnboundedAnyArray pba;
       c__mwi_abg_preiskennz temp;

@@ -489,8 +489,8 @@ internal class c__n_mwi_basebestandssrv : c__n_sys_basesrv
 		ads_bestand.Modify (new PBString ("cf_Group.Expression = '") + ls_expression + new PBString ("'"));
 		// The computed key is copied into the plain column dcf_group. Its values then stay fixed
 		// in the rows rather than being recalculated.
-		ldw_group.AssignFrom (ads_bestand.Object["cf_group", new PBBoolean (false)].Value["primary",new PBBoolean (true)]);
-		ads_bestand.Object["dcf_group", new PBBoolean (false)].Value["primary"] = ldw_group;
+		ldw_group.AssignFrom ((PBArray)((PBExtObject)ads_bestand.Object["cf_group", new PBBoolean (false)].Value)["primary",new PBBoolean (true)]);
+		((PBExtObject)ads_bestand.Object["dcf_group", new PBBoolean (false)].Value)["primary"] = ldw_group;
 		// Sort runs before GroupCalc, so groups are built from adjacent rows with equal keys.
 		ads_bestand.Sort ();
 		ads_bestand.GroupCalc ();

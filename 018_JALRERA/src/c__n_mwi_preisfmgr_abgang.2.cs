@@ -21,7 +21,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 
 		PBString ls_proc = "n_mwi_preisfmgr_abgang::of_Getgrtforaufschlag";
 
-		PBLong ll_find, ll_return;
+		PBLong ll_find = PBLong.DefaultValue, ll_return = PBLong.DefaultValue;
 
 		// Local Objects
 		c__ds_mwi_base lds_grt;
@@ -98,21 +98,21 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 
 		// Init
 		of_resetds();
-		ids_preisgdp.of_resetbeforeretrieve( new PBBoolean( base.True ) );
-		ids_preisprl.of_resetbeforeretrieve( new PBBoolean( base.True ) );
-		ids_preisfvk.of_resetbeforeretrieve( new PBBoolean( base.True ) );
-		ids_preiskond.of_resetbeforeretrieve( new PBBoolean( base.True ) );
-		ids_aufauart.of_resetbeforeretrieve( new PBBoolean( base.True ) );
-		ids_aufagp.of_resetbeforeretrieve( new PBBoolean( base.True ) );
-		ids_aufkoa.of_resetbeforeretrieve( new PBBoolean( base.True ) );
-		ids_aufbegschl.of_resetbeforeretrieve( new PBBoolean( base.True ) );
-		ids_agr.of_resetbeforeretrieve( new PBBoolean( base.True ) );
+		ids_preisgdp.of_resetbeforeretrieve( new PBBoolean( true ) );
+		ids_preisprl.of_resetbeforeretrieve( new PBBoolean( true ) );
+		ids_preisfvk.of_resetbeforeretrieve( new PBBoolean( true ) );
+		ids_preiskond.of_resetbeforeretrieve( new PBBoolean( true ) );
+		ids_aufauart.of_resetbeforeretrieve( new PBBoolean( true ) );
+		ids_aufagp.of_resetbeforeretrieve( new PBBoolean( true ) );
+		ids_aufkoa.of_resetbeforeretrieve( new PBBoolean( true ) );
+		ids_aufbegschl.of_resetbeforeretrieve( new PBBoolean( true ) );
+		ids_agr.of_resetbeforeretrieve( new PBBoolean( true ) );
         il_buffer = nobuffer_0;
 		il_message = 1;
 
-		ib_fvkforartlistloaded = new PBBoolean( base.False );
-		ib_gdpforartlistloaded = new PBBoolean( base.False );
-		ib_prlforartlistloaded = new PBBoolean( base.False );
+		ib_fvkforartlistloaded = new PBBoolean( false );
+		ib_gdpforartlistloaded = new PBBoolean( false );
+		ib_prlforartlistloaded = new PBBoolean( false );
 
 		// The profile is reset before the parameters are read again, so the next load computes the
 		// profile afresh.
@@ -150,9 +150,9 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 		lnv_dssrv = (c__n_mwi_dssrv)c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getdssrv();
 		lds_prf = lnv_dddwmgr.of_gets6612prf();
 
-		ib_fvkforartlistloaded = new PBBoolean( base.False );
-		ib_gdpforartlistloaded = new PBBoolean( base.False );
-		ib_prlforartlistloaded = new PBBoolean( base.False );
+		ib_fvkforartlistloaded = new PBBoolean( false );
+		ib_gdpforartlistloaded = new PBBoolean( false );
+		ib_prlforartlistloaded = new PBBoolean( false );
 
 		// Marks the buffers as loaded by retrieve. of_reset sets this back to nobuffer_0.
 		il_buffer = bufferwithretrieve_2;
@@ -191,7 +191,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 			
 			// The loaded flags tell later price lookups that the data for this article list is
 			// already in memory. They are cleared at the start of each load and in of_reset.
-			ib_gdpforartlistloaded = new PBBoolean( base.True );
+			ib_gdpforartlistloaded = new PBBoolean( true );
 			
 			if (of_getpreissys_ext( an_preisini ) == c__mwi_preissys.fvk__2)
 			{
@@ -203,14 +203,14 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 					// The price list is loaded only when the customer or branch has one. Otherwise
 					// ib_prlforartlistloaded stays false.
 					ll_artp = of_retrievearray_5_1746598010_345412925( lnv_dssrv, (PBUnboundedLongArray)((PBArray)(al_artikel)).ToUnbounded(typeof(PBLong)), "S9191ASA.ART", "S9191ASA.ASM = " + ((PBString)ll_artasm), ls_proc + "-PRL", ids_preisprl );
-					ib_prlforartlistloaded = new PBBoolean( base.True );
+					ib_prlforartlistloaded = new PBBoolean( true );
 				}
 
 				// ASM-FVK
 				ls_datbel = c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_datetimetodbstring( an_preisini.idtm_datbel );
 				ll_artf = of_retrievearray_5_1746598010_345412925( lnv_dssrv, (PBUnboundedLongArray)((PBArray)(al_artikel)).ToUnbounded(typeof(PBLong)), "S1010FVK.ART", "S1010FVK.DATF <= " + ls_datbel + " AND S1010FVK.DATT >= " + ls_datbel, ls_proc + "-FVK", ids_preisfvk);
 				
-				ib_fvkforartlistloaded = new PBBoolean( base.True );
+				ib_fvkforartlistloaded = new PBBoolean( true );
 				
 				// Contract prices exist only for the customer profile. Branch profiles skip this
 				// retrieve.
@@ -229,10 +229,10 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
             
 			// The reset-before-retrieve flags are switched off only after the bulk load. of_reset
 			// switches them back on.
-			ids_preisgdp.of_resetbeforeretrieve( new PBBoolean( base.False ) );
-			ids_preisprl.of_resetbeforeretrieve( new PBBoolean( base.False ) );
-			ids_preisfvk.of_resetbeforeretrieve( new PBBoolean( base.False ) );
-			ids_preiskond.of_resetbeforeretrieve( new PBBoolean( base.False ) );
+			ids_preisgdp.of_resetbeforeretrieve( new PBBoolean( false ) );
+			ids_preisprl.of_resetbeforeretrieve( new PBBoolean( false ) );
+			ids_preisfvk.of_resetbeforeretrieve( new PBBoolean( false ) );
+			ids_preiskond.of_resetbeforeretrieve( new PBBoolean( false ) );
 		}
 
 		// The invoicing profile must be set here, before the surcharge retrieves, because each of
@@ -240,7 +240,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 		il_fakturaprofil = of_getfakturaprofil( an_preisini );
 
 		// Marks the profile as computed so later calls can reuse il_fakturaprofil.
-		ib_fakturaprofilcalculated = new PBBoolean( base.True );
+		ib_fakturaprofilcalculated = new PBBoolean( true );
 
 		if ((al_mode == c__mwi_preisf_mode.aufschlag_2 | al_mode == c__mwi_preisf_mode.preis_und_aufschlag_3))
 		{
@@ -259,11 +259,11 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 				of_retrievearray_5_1746598010_345412925( lnv_dssrv, (PBUnboundedLongArray)((PBArray)(al_artikel)).ToUnbounded(typeof(PBLong)), "S6035AGR.ART", "S6035AGR.GRT = " + ((PBString)ll_artgr), ls_proc + "-AGR", ids_agr );
 			}
 
-			ids_aufauart.of_resetbeforeretrieve( new PBBoolean( base.False ) );
-			ids_aufagp.of_resetbeforeretrieve( new PBBoolean( base.False ) );
-			ids_aufkoa.of_resetbeforeretrieve( new PBBoolean( base.False ) );
-			ids_aufbegschl.of_resetbeforeretrieve( new PBBoolean( base.False ) );
-			ids_agr.of_resetbeforeretrieve( new PBBoolean( base.False ) );
+			ids_aufauart.of_resetbeforeretrieve( new PBBoolean( false ) );
+			ids_aufagp.of_resetbeforeretrieve( new PBBoolean( false ) );
+			ids_aufkoa.of_resetbeforeretrieve( new PBBoolean( false ) );
+			ids_aufbegschl.of_resetbeforeretrieve( new PBBoolean( false ) );
+			ids_agr.of_resetbeforeretrieve( new PBBoolean( false ) );
 		}
 
 		// In surcharge-only mode the price block above is skipped. The price list is still needed
@@ -276,10 +276,10 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 			if (!lnv_conversion.of_isempty( ll_artasm ))
 			{
 				ll_artp = of_retrievearray_5_1746598010_345412925( lnv_dssrv, (PBUnboundedLongArray)((PBArray)(al_artikel)).ToUnbounded(typeof(PBLong)), "S9191ASA.ART", "S9191ASA.ASM = " + ((PBString)ll_artasm), ls_proc + "-PRL", ids_preisprl );
-				ib_prlforartlistloaded = new PBBoolean( base.True );
+				ib_prlforartlistloaded = new PBBoolean( true );
 			}
 
-			ids_preisprl.of_resetbeforeretrieve( new PBBoolean( base.False ) );
+			ids_preisprl.of_resetbeforeretrieve( new PBBoolean( false ) );
 		}
 
 		// ART
@@ -364,7 +364,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 
 		PBString ls_proc = "n_mwi_preisfmgr_abgang::of_Getlieferkondition";
 
-		PBLong ll_find, ll_return;
+		PBLong ll_find = PBLong.DefaultValue, ll_return = PBLong.DefaultValue;
 		PBString ls_filter;
 
 		#endregion
@@ -410,7 +410,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 		PBString ls_proc = "n_mwi_preisfmgr_abgang::of_Getwaehrung";
 
 		PBLong ll_find;
-		PBString ls_filter, ls_cur;
+		PBString ls_filter = PBString.DefaultValue, ls_cur = PBString.DefaultValue;
 
 		// Local Objects
 		c__ds_mwi_s6800gsp lds_gsp;

@@ -135,7 +135,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 				PBString[] ls_col = {(PBString)("'") + lds_s1000art.of_getlabel(an_preisini.il_artikel) + (PBString)("'"),(PBString)("'") + an_preisini.is_pzn + (PBString)("'"),(PBString)("'") + ls_pzn + (PBString)("'"),(PBString)("'") + lds_s1200lie.of_getlabel((PBLong)ids_pznabda.GetItemNumber((PBLong)(new PBInt(1)), (PBString)"LIE")) + (PBString)("'")};
 				// This path returns ok but still tells the user that a supplier PZN was used
 				// instead of the article's purchase PZN; the four values fill %1 to %4 in order.
-				of_error((PBString)("Für Artikel %1 konnte keine Bezugs-PZN ermittelt werden.<CR>Es wurde die PZN %2 der Verpackungsform %3, Lieferant %4 ermittelt!"), (PBUnboundedStringArray)new PBBoundedStringArray(new PBArray.ArrayBounds(new int[] {1, 4}, false), ls_col).ToUnbounded(typeof(PBString)));
+				of_error_2_345252223((PBString)("Für Artikel %1 konnte keine Bezugs-PZN ermittelt werden.<CR>Es wurde die PZN %2 der Verpackungsform %3, Lieferant %4 ermittelt!"), (PBUnboundedStringArray)new PBBoundedStringArray(new PBArray.ArrayBounds(new int[] {1, 4}, false), ls_col).ToUnbounded(typeof(PBString)));
 			}
 			else
 			{

@@ -41,7 +41,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 
 		// The hourglass is shown only when not running in buffered mode; the pointer is restored
 		// unconditionally at the end.
-		if (il_buffer == c__n_sys_basemgr.nobuffer_0)
+		if (il_buffer == nobuffer_0)
 		{
 			mwimgr_desktop.of_setpointer(new PBPointerValue(PBPointer.HourGlass));
 		}
@@ -268,7 +268,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 
 		// When prices must always be recalculated and no buffer is in use, the article cache is
 		// dropped so values are reread from the database.
-		if ((il_buffer == c__n_sys_basemgr.nobuffer_0) & ib_parmpreisimmerneuermitteln)
+		if ((il_buffer == nobuffer_0) & ib_parmpreisimmerneuermitteln)
 		{
 			mwistruct_artikel.Reset();
 		}
@@ -341,7 +341,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 
 		ll_return = c__const.ok;
 
-		if ((il_buffer == c__n_sys_basemgr.nobuffer_0) & ib_parmpreisimmerneuermitteln)
+		if ((il_buffer == nobuffer_0) & ib_parmpreisimmerneuermitteln)
 		{
 			mwistruct_artikel.Reset();
 		}
@@ -409,7 +409,7 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 		
 		ll_return = c__const.ok;
 
-		if ((il_buffer == c__n_sys_basemgr.nobuffer_0) & ib_parmpreisimmerneuermitteln)
+		if ((il_buffer == nobuffer_0) & ib_parmpreisimmerneuermitteln)
 		{
 			mwistruct_artikel.Reset();
 		}

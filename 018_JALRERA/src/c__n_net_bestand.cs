@@ -31,10 +31,10 @@ class c__n_net_bestand : c__n_sys
         c__n_mwi_stringsrv srv_string = null;
         c__n_net_xml lnv_xml = null;
 
-        lnv_dddwmgr = (c__n_mwi_dddwmgr)(PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr()));
+        lnv_dddwmgr = (c__n_mwi_dddwmgr)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr()));
         lds_artikel = lnv_dddwmgr.of_gets1000art();
-        srv_conversion = (c__n_mwi_conversionsrv)(PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv()));
-        srv_string = (c__n_mwi_stringsrv)(PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv()));
+        srv_conversion = (c__n_mwi_conversionsrv)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv()));
+        srv_string = (c__n_mwi_stringsrv)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv()));
         // These null values are passed as the warehouse, charge and date arguments so the stock
         // service does not filter on them.
         ldtm_null.SetNull();
@@ -44,7 +44,7 @@ class c__n_net_bestand : c__n_sys
             c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbstartreadtransaction("");
             lb_start = true;
         }
-        lnv_clientmgr = (c__n_mwi_clientmgr)(PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getclientmgr()));
+        lnv_clientmgr = (c__n_mwi_clientmgr)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getclientmgr()));
         ll_mandant = lnv_clientmgr.of_getclientid(as_mandant);
         // An unknown tenant stops processing before any article lookup, but the error XML is still
         // built later.
@@ -57,7 +57,7 @@ class c__n_net_bestand : c__n_sys
         {
             lnv_clientmgr.of_setactiveclient(lnv_clientmgr.of_getclientmatchcode(ll_mandant));
         }
-        lnv_xml = (c__n_net_xml)((PBPowerObject)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_xml")));
+        lnv_xml = (c__n_net_xml)((PBPowerObject)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_xml")));
         if (lb_success)
         {
             ll_artrow = lds_artikel.of_getartikel(al_art, ll_mandant);

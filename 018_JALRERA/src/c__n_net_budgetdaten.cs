@@ -34,10 +34,10 @@ class c__n_net_budgetdaten : c__n_sys
         c__n_net_xml lnv_xml = null;
         c__n_mwc_matchingsrv lnv_matching = null;
 
-        lnv_clientmgr = (c__n_mwi_clientmgr)(PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getclientmgr()));
-        lnv_dddwmgr = (c__n_mwi_dddwmgr)(PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr()));
-        srv_conversion = (c__n_mwi_conversionsrv)(PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv()));
-        srv_string = (c__n_mwi_stringsrv)(PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv()));
+        lnv_clientmgr = (c__n_mwi_clientmgr)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getclientmgr()));
+        lnv_dddwmgr = (c__n_mwi_dddwmgr)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr()));
+        srv_conversion = (c__n_mwi_conversionsrv)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv()));
+        srv_string = (c__n_mwi_stringsrv)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv()));
         lnv_matching = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getmatchingsrv();
         lds_6600afs = lnv_dddwmgr.of_gets6600afs();
         // Opens a read transaction only when none is running, and commits only what it opened
@@ -47,15 +47,15 @@ class c__n_net_budgetdaten : c__n_sys
             c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbstartreadtransaction("Lesen Budgetdaten");
             lb_start = true;
         }
-        lds_kopf = (c__ds_mwi_base)((PBPowerObject)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", "d_mwc_s8700pak", "")));
-        lds_positionen = (c__ds_mwi_base)((PBPowerObject)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", "d_mwc_s8770akb", "")));
+        lds_kopf = (c__ds_mwi_base)((PBPowerObject)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", "d_mwc_s8700pak", "")));
+        lds_positionen = (c__ds_mwi_base)((PBPowerObject)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", "d_mwc_s8770akb", "")));
         lds_kopf.of_retrievewhere("PAKET = " + String(al_paket));
         lds_positionen.of_retrievewhere("PAKET = " + String(al_paket));
         if (lb_start)
         {
             c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbcommit();
         }
-        lnv_xml = (c__n_net_xml)((PBPowerObject)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_xml")));
+        lnv_xml = (c__n_net_xml)((PBPowerObject)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_xml")));
         // A package must have exactly one header row and at least one position row. Zero or
         // duplicate headers, or a header with no positions, count as not found.
         if (lds_kopf.RowCount() != 1 | lds_positionen.RowCount() <= 0)
@@ -155,7 +155,7 @@ class c__n_net_budgetdaten : c__n_sys
             c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbstartreadtransaction("Lesen Paketdaten");
             lb_start = true;
         }
-        lds_kopf = (c__ds_mwi_base)((PBPowerObject)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", "d_mwc_s8700pak", "")));
+        lds_kopf = (c__ds_mwi_base)((PBPowerObject)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", "d_mwc_s8700pak", "")));
         // Restricting to FMTTYP 70 means packages of other types are reported as not found.
         lds_kopf.of_retrievewhere("PAKET = " + String(al_paket) + " AND FMTTYP = 70");
         if (lb_start)

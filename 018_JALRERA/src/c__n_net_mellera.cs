@@ -65,7 +65,7 @@ using Sybase.PowerBuilder;
             // hole Format-ID von diesem Protokoll (@see protokoll.of_getfmtid())
             ll_Fmtid = this.of_getfmtid();
             // erstelle error-Objekt
-            lnv_error = (c__n_net_errorrhenus)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_ErrorMellera"));
+            lnv_error = (c__n_net_errorrhenus)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_errorrhenus"));
             // bestimme Kommunikationspartner fuer die SrvID
             ll_Srvid = this.of_getkommunikationspartner(lnv_error, as_srvid);
             // lösche error-object aus Speicher
@@ -596,7 +596,7 @@ using Sybase.PowerBuilder;
             as_xmlout.AssignFrom((PBArray)la_xmlout);
 
             // erstelle error-Objekt
-            lnv_error = (c__n_net_errorrhenus)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_ErrorMellera"));
+            lnv_error = (c__n_net_errorrhenus)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_errorrhenus"));
             // erstelle Protokoll-Objekt
             lnv_protocol = (c__n_net_protocol)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_Protocol"));
 
@@ -832,7 +832,7 @@ using Sybase.PowerBuilder;
             // Funktion mit Parametern starten
             //*******
             // erstelle Export-Objekt
-            lnv_rhe = (c__n_net_rhenusexport_afs)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraExport_Afs"));
+            lnv_rhe = (c__n_net_rhenusexport_afs)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusexport_Afs"));
 
             // hole Anforderungsstellen
             ll_ret = lnv_rhe.of_export_6_345252223(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin, ref as_xmlout);
@@ -866,7 +866,7 @@ using Sybase.PowerBuilder;
             //*******
 
             // erstelle Export-Objekt
-            lnv_rhe = (c__n_net_rhenusexport_artikel)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraExport_Artikel"));
+            lnv_rhe = (c__n_net_rhenusexport_artikel)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusexport_Artikel"));
 
             // hole Artikel
             ll_ret = lnv_rhe.of_export_6_345252223(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin, ref as_xmlout);
@@ -901,7 +901,7 @@ using Sybase.PowerBuilder;
             // Funktion mit Parametern starten
             //*******
             // erstelle Export-Objekt
-            lnv_rhe = (c__n_net_rhenusexport_bestellung)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraExport_Bestellung"));
+            lnv_rhe = (c__n_net_rhenusexport_bestellung)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusexport_Bestellung"));
 
             // hole Bestellungen
             ll_ret = lnv_rhe.of_export_6_345252223(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin, ref as_xmlout);
@@ -935,7 +935,7 @@ using Sybase.PowerBuilder;
             // Funktion mit Parametern starten
             //*******
             // erstelle Export-Objekt
-            lnv_rhe = (c__n_net_rhenusexport_kommissionierliste)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraExport_Kommissionierliste"));
+            lnv_rhe = (c__n_net_rhenusexport_kommissionierliste)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusexport_Kommissionierliste"));
 
             // hole Kommissionierlisten
             ll_ret = lnv_rhe.of_export_6_345252223(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin, ref as_xmlout);
@@ -969,7 +969,7 @@ using Sybase.PowerBuilder;
             // Funktion mit Parametern starten
             //*******
             // erstelle Export-Objekt
-            lnv_rhe = (c__n_net_rhenusexport_lieferantenretoure)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraExport_LieferantenRetoure"));
+            lnv_rhe = (c__n_net_rhenusexport_lieferantenretoure)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusexport_LieferantenRetoure"));
 
 
             // hole Lieferantenretour
@@ -1008,7 +1008,7 @@ using Sybase.PowerBuilder;
             //********
 
             // erstelle Import-Objekt
-            lnv_rhe = (c__n_net_rhenusimport_acknowledge)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraImport_Acknowledge"));
+            lnv_rhe = (c__n_net_rhenusimport_acknowledge)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusimport_Acknowledge"));
 
             // verarbeite Acknowledge
             ll_ret = lnv_rhe.of_import(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin);
@@ -1043,7 +1043,7 @@ using Sybase.PowerBuilder;
             //********
 
             // erstelle Import-Objekt
-            lnv_rhe = (c__n_net_rhenusimport_inventur)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraImport_Inventur"));
+            lnv_rhe = (c__n_net_rhenusimport_inventur)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusimport_Inventur"));
 
             // verarbeite Inventur
             ll_ret = lnv_rhe.of_import(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin);
@@ -1077,7 +1077,7 @@ using Sybase.PowerBuilder;
             //********
 
             // erstelle Import-Objekt
-            lnv_rhe = (c__n_net_rhenusimport_lieferantenretoure)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraImport_LieferantenRetoure"));
+            lnv_rhe = (c__n_net_rhenusimport_lieferantenretoure)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusimport_LieferantenRetoure"));
 
             // verarbeite Lieferantenretoure
             ll_ret = lnv_rhe.of_import(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin);
@@ -1111,7 +1111,7 @@ using Sybase.PowerBuilder;
             //********
 
             // erstelle Import-Objekt
-            lnv_rhe = (c__n_net_rhenusimport_warenabgang)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraImport_Warenabgang"));
+            lnv_rhe = (c__n_net_rhenusimport_warenabgang)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusimport_Warenabgang"));
 
             // verarbeite Warenabgang
             ll_ret = lnv_rhe.of_import(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin);
@@ -1145,7 +1145,7 @@ using Sybase.PowerBuilder;
             //********
 
             // erstelle Import-Objekt
-            lnv_rhe = (c__n_net_rhenusimport_warenzugang)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraImport_Warenzugang"));
+            lnv_rhe = (c__n_net_rhenusimport_warenzugang)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusimport_Warenzugang"));
 
             // hole WE
             ll_ret = lnv_rhe.of_import(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin);
@@ -1179,7 +1179,7 @@ using Sybase.PowerBuilder;
             //********
 
             // erstelle Import-Objekt
-            lnv_rhe = (c__n_net_rhenusimport_kommissionierliste)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_MelleraImport_Kommissionierliste"));
+            lnv_rhe = (c__n_net_rhenusimport_kommissionierliste)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_net_rhenusimport_Kommissionierliste"));
 
             // verarbeite Kommissionierliste
             ll_ret = lnv_rhe.of_import(an_error, an_protocol, ads_s8040prf, al_rowprf, as_xmlin);

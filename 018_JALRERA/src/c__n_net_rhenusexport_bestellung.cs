@@ -832,7 +832,7 @@ internal partial class @c__n_net_rhenusexport_bestellung : c__n_net_rhenusexport
       //------------------------------------------------------------------------
       @ls_notify = (@c__ds_sys)(PBPowerObject)PBSystemFunctions.PBCheckNull(@c__sqdataserviceamor3.GetCurrentApplication().@gobj.of_create(this, new PBString("ds_sys"), new PBString("d_net_MelleraExport_NotifyArt"), new PBString("")));
 
-      @luo_rhenusexport = (@c__n_net_rhenusexport_artikel)(PBPowerObject)PBSystemFunctions.PBCheckNull(@c__sqdataserviceamor3.GetCurrentApplication().@gobj.of_create(this, new PBString("n_net_MelleraExport_Artikel")));
+      @luo_rhenusexport = (@c__n_net_rhenusexport_artikel)(PBPowerObject)PBSystemFunctions.PBCheckNull(@c__sqdataserviceamor3.GetCurrentApplication().@gobj.of_create(this, new PBString("n_net_rhenusexport_Artikel")));
 
       
       @ll_row = @ads_s1000art.RowCount();

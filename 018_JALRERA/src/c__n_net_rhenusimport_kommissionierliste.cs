@@ -160,13 +160,13 @@ internal partial class c__n_net_rhenusimport_kommissionierliste : c__n_net_rhenu
         c__ds_sys lds__s2700kko;
         c__ds_sys lds__s2800ako;
 
-        lnv_dssrv = (c__n_mwi_dssrv)(c__n_sys_dssrv)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds);
+        lnv_dssrv = (c__n_mwi_dssrv)(c__n_sys_dssrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds);
         ll_Return = c__const.ok;
         ll__row = ads_daten.RowCount();
         if ((bool)(ll__row > 0))
         {
-            lds__s2700kko = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport_s2700kko"), new PBString("")));
-            lds__s2800ako = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport_s2800ako"), new PBString("")));
+            lds__s2700kko = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport_s2700kko"), new PBString("")));
+            lds__s2800ako = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport_s2800ako"), new PBString("")));
             // All "Abg" values of the primary buffer are collected in one array and used as the
             // key list for both retrieves.
             lstr__array.AssignFrom((PBArray)((PBExtObject)((PBExtObject)ads_daten.Object)[new PBString("abg"), PBBoolean.False].Value)[new PBString("primary"), PBBoolean.True]);
@@ -244,11 +244,11 @@ internal partial class c__n_net_rhenusimport_kommissionierliste : c__n_net_rhenu
         c__ds_sys lds__xmle1edl26 = null;
 
         ll_Return = c__const.ok;
-        lds__xmledidc40 = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__EDI_DC40"), new PBString("")));
-        lds__xmle1edl20 = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__E1EDL20"), new PBString("")));
-        lds__xmle1edl21 = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__E1EDL21"), new PBString("")));
-        lds__xmle1edl24 = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__E1EDL24"), new PBString("")));
-        lds__xmle1edl26 = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__E1EDL26"), new PBString("")));
+        lds__xmledidc40 = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__EDI_DC40"), new PBString("")));
+        lds__xmle1edl20 = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__E1EDL20"), new PBString("")));
+        lds__xmle1edl21 = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__E1EDL21"), new PBString("")));
+        lds__xmle1edl24 = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__E1EDL24"), new PBString("")));
+        lds__xmle1edl26 = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_MelleraImport__E1EDL26"), new PBString("")));
         ll_Return = of_parsexml(an_error, lds__xmledidc40, lds__xmle1edl20, lds__xmle1edl21, lds__xmle1edl24, lds__xmle1edl26, as_xml);
         if ((bool)(ll_Return == c__const.ok))
         {
@@ -260,9 +260,9 @@ internal partial class c__n_net_rhenusimport_kommissionierliste : c__n_net_rhenu
         // the parse or check result is returned.
         if ((bool)(ll_Return == c__const.ok & lds__xmle1edl20.RowCount() > 0 & lds__xmle1edl24.RowCount() > 0))
         {
-            lds__s8800pak = (c__ds_mwi_base)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwc_s8800pak"), new PBString("")));
-            lds__s8810kpo = (c__ds_mwi_base)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwc_s8810kpo"), new PBString("")));
-            lds__s8860apo = (c__ds_mwi_base)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwc_s8860apo"), new PBString("")));
+            lds__s8800pak = (c__ds_mwi_base)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwc_s8800pak"), new PBString("")));
+            lds__s8810kpo = (c__ds_mwi_base)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwc_s8810kpo"), new PBString("")));
+            lds__s8860apo = (c__ds_mwi_base)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwc_s8860apo"), new PBString("")));
             // The guid from the first control-record row is passed on to the package headers.
             ll_Return = of_insertdaten(an_error, ads_s8040prf, al_row_s8040prf, lds__s8800pak, lds__s8810kpo, lds__s8860apo, lds__xmle1edl20, lds__xmle1edl21, lds__xmle1edl24, lds__xmle1edl26, lds__xmledidc40.GetItemString(1, "guid"));
             if ((bool)(ll_Return == c__const.ok))
@@ -582,7 +582,7 @@ internal partial class c__n_net_rhenusimport_kommissionierliste : c__n_net_rhenu
         c__n_mwi_dssrv lnv_dssrv = null;
         c__n_mwc_matchingsrv lnv__matchingsrv = null;
 
-        lnv_dssrv = (c__n_mwi_dssrv)(c__n_sys_dssrv)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds);
+        lnv_dssrv = (c__n_mwi_dssrv)(c__n_sys_dssrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds);
         lnv__matchingsrv = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getmatchingsrv();
         lnv__matchingsrv.of_setshowerr(c__n_mwc_basematchingsrv.constshowerr_instance);
         ll_Return = c__const.ok;
@@ -598,8 +598,8 @@ internal partial class c__n_net_rhenusimport_kommissionierliste : c__n_net_rhenu
         ll_rowcount_s31 = ads_xmle1edl24.RowCount() + 1;
         ll_rowcount_s33 = ads_xmle1edl26.RowCount() + 1;
         // DataStore für SO-Prüfung anlegten 
-        lds__s2700kko = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_mellera_check_nachlief"), new PBString("")));
-        lds__s2800ako = (c__ds_sys)PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_mellera_lagfromursprung"), new PBString("")));
+        lds__s2700kko = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_mellera_check_nachlief"), new PBString("")));
+        lds__s2800ako = (c__ds_sys)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_sys", new PBString("d_net_mellera_lagfromursprung"), new PBString("")));
         for (ll_i = 1; (bool)(ll_i <= ll_rowcount); ll_i++)
         {
             // Lieferborschein lesen 

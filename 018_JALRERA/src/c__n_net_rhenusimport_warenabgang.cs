@@ -10,8 +10,6 @@ using System.Runtime.Versioning;
 using System.Security.Permissions;
 #endif
 using System.Windows.Forms;
-using PowerScript = JALRERA.Common.sqDataServiceBRIRIRA.Coder_.PowerScript;
-using JALRERA.Common.sqDataServiceBRIRIRA.Coder_;
 internal class @c__n_net_rhenusimport_warenabgang : @c__n_net_rhenusimport {
 [global::Sybase.PowerBuilder.PBEventAttribute("n_net_rhenusimport_warenabgang")]
  public new virtual @PBInt n_net_rhenusimport_warenabgang() {

@@ -4,7 +4,6 @@ using Sybase.PowerBuilder;
 using System.ComponentModel;
 using System.Windows.Forms;
 #pragma warning disable 109
-using c__sqdataserviceamor3 = nvo_sqdataamor3.c__sqdataserviceamor3;
  [PBGroupAttribute("n_sys_basegeneratedidsrv",PBGroupType.Userobject,"","c:\\valvivex zentenor\\work\\new\\svn\\zentenor 24.0\\service\\sq.bririra\\sq.service.bririra\\sq.service.plugins\\sq.datachannel\\sq.datachannel.addon\\sq.datachannel.bririra.pb\\src\\pbl\\pabwcf_nv.pbl",null,"sqdataserviceamor3")]
   class c__n_sys_basegeneratedidsrv : c__n_sys_basesrv {
 	protected c__ds_sys_base ids_generatedids;

@@ -1,6 +1,5 @@
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.WinWebDataWindowCommon;
-using JALRERA.DataService.Common;
 
 
     [PBGroup(@"n_mwi_adaptormgr",PBGroupType.UserObject,"",@"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\pab_dotnet.pbl",null,@"sqdataserviceamor3")]

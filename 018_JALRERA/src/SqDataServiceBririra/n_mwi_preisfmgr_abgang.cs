@@ -4,9 +4,7 @@ using Sybase.PowerBuilder;
 using System.ComponentModel;
 using System.Xml.Serialization;
 
-namespace SQDataServiceBririra // namespace of pbl 'net_imports'
-{
-    internal partial class n_mwi_preisfmgr_abgang : SQDataServiceBririra.n_sys_basemgr
+    internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
     {
     	#region Methodendeklarationen
     	public virtual PBBoolean of_isaufschlagallowed([PBReadOnly] n_mwi_preisfabgini an_preisini)
@@ -439,4 +437,3 @@ namespace SQDataServiceBririra // namespace of pbl 'net_imports'
     	#endregion
     }
     
-}

@@ -1,8 +1,7 @@
 using Sybase.PowerBuilder;
-using c__sqdataserviceamor3;
 
 
-namespace c__sqdataserviceamor3 {
+namespace sqdataserviceamor3 {
 	[Sybase.PowerBuilder.PBGroupAttribute("n_mwi_sqlsrv", Sybase.PowerBuilder.PBGroupType.UserObject, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\pab_dotnet.pbl", null, "sqdataserviceamor3")]
 	internal partial class c__n_mwi_sqlsrv : c__n_sys_sqlsrv {
 		[Sybase.PowerBuilder.PBEventAttribute("n_mwi_sqlsrv")]

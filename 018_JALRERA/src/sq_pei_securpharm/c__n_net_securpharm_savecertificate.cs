@@ -7,7 +7,7 @@ using sq_pei_securpharm;
 namespace sq_pei_securpharm
 {
 	internal partial class c__n_net_securpharm_savecertificate : 
-		sq_pei_securpharm.c__n_net_securpharm_base
+		c__n_net_securpharm_base
 	{
 
 		#region Constructors
@@ -68,7 +68,7 @@ namespace sq_pei_securpharm
 		/// Argument: an_error, al_srvid, as_xmlin, as_xmlout
 		/// </summary>
 		/// <returns>Function Return Value: Type PBLong</returns>
-		public override Sybase.PowerBuilder.PBLong of_execute ( sq_pei_securpharm.c__n_net_errorsecurpharm an_error, [Sybase.PowerBuilder.PBReadOnly] Sybase.PowerBuilder.PBLong al_srvid, [Sybase.PowerBuilder.PBReadOnly] Sybase.PowerBuilder.PBString as_xmlin, ref Sybase.PowerBuilder.PBString as_xmlout )
+		public override Sybase.PowerBuilder.PBLong of_execute ( c__n_net_errorsecurpharm an_error, [Sybase.PowerBuilder.PBReadOnly] Sybase.PowerBuilder.PBLong al_srvid, [Sybase.PowerBuilder.PBReadOnly] Sybase.PowerBuilder.PBString as_xmlin, ref Sybase.PowerBuilder.PBString as_xmlout )
 		{										
 			Sybase.PowerBuilder.PBLong l_Ret = Sybase.PowerBuilder.PBLong.DefaultValue;
 			c__ds_sys lds_Info;
@@ -130,7 +130,7 @@ namespace sq_pei_securpharm
 		#endregion
 		#region of_parsexml ()
 		
-		public override Sybase.PowerBuilder.PBLong of_parsexml ( sq_pei_securpharm.c__n_net_errorsecurpharm an_error, sq_pei_securpharm.c__ds_sys ads_xml, [Sybase.PowerBuilder.PBReadOnly] Sybase.PowerBuilder.PBString as_xml )
+		public override Sybase.PowerBuilder.PBLong of_parsexml ( c__n_net_errorsecurpharm an_error, c__ds_sys ads_xml, [Sybase.PowerBuilder.PBReadOnly] Sybase.PowerBuilder.PBString as_xml )
 		{
 			Sybase.PowerBuilder.PBLong l_Ret = Sybase.PowerBuilder.PBLong.DefaultValue;
 			Sybase.PowerBuilder.PBLong l_Cnt = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -216,7 +216,7 @@ namespace sq_pei_securpharm
 		#endregion
 		#region of_retrieve ()
 		
-		private Sybase.PowerBuilder.PBLong of_retrieve ( sq_pei_securpharm.c__n_net_errorsecurpharm an_error, sq_pei_securpharm.c__ds_sys ads_xmlrequest, sq_pei_securpharm.c__ds_sys ads_s8040prf )
+		private Sybase.PowerBuilder.PBLong of_retrieve ( c__n_net_errorsecurpharm an_error, c__ds_sys ads_xmlrequest, c__ds_sys ads_s8040prf )
 		{
 			Sybase.PowerBuilder.PBArray la_PrfId = new Sybase.PowerBuilder.PBUnboundedLongArray();
 			Sybase.PowerBuilder.PBLong l_Ret = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -240,7 +240,7 @@ namespace sq_pei_securpharm
 		#endregion
 		#region of_supplyarchiv ()
 		
-		private Sybase.PowerBuilder.PBLong of_supplyarchiv ( sq_pei_securpharm.c__n_net_errorsecurpharm an_error, sq_pei_securpharm.c__ds_sys ads_xmlrequest, sq_pei_securpharm.c__ds_sys ads_s8040prf, sq_pei_securpharm.c__n_mwi_ablagearchiv an_archiv )
+		private Sybase.PowerBuilder.PBLong of_supplyarchiv ( c__n_net_errorsecurpharm an_error, c__ds_sys ads_xmlrequest, c__ds_sys ads_s8040prf, c__n_mwi_ablagearchiv an_archiv )
 		{
 			Sybase.PowerBuilder.PBLong l_Ret = Sybase.PowerBuilder.PBLong.DefaultValue;
 			Sybase.PowerBuilder.PBLong l_Pos = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -304,7 +304,7 @@ namespace sq_pei_securpharm
 		#endregion
 		#region of_save ()
 		
-		private Sybase.PowerBuilder.PBLong of_save ( sq_pei_securpharm.c__n_net_errorsecurpharm an_error, sq_pei_securpharm.c__ds_mwi_base ads_s8040prf, sq_pei_securpharm.c__n_mwi_ablagearchiv an_archiv )
+		private Sybase.PowerBuilder.PBLong of_save ( c__n_net_errorsecurpharm an_error, c__ds_mwi_base ads_s8040prf, c__n_mwi_ablagearchiv an_archiv )
 		{
 			Sybase.PowerBuilder.PBLong l_Ret = Sybase.PowerBuilder.PBLong.DefaultValue;
 			Sybase.PowerBuilder.PBLong l_TaId = Sybase.PowerBuilder.PBLong.DefaultValue;

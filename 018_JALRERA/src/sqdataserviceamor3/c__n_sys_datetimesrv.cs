@@ -3,10 +3,7 @@ using System.Runtime.CompilerServices;
 
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Win;
-using Sybase.PowerBuilder.WinWebDataWindowCommon.PBDataWindow;
 using Sybase.PowerBuilder.WinWebDataWindowCommon;
-using Sybase.PowerBuilder.Win.PBDataWindow;
-using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 
 namespace sqdataserviceamor3
 { 

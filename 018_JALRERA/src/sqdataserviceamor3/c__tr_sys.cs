@@ -12,7 +12,6 @@ using System.ComponentModel;
 
 using System.Windows.Forms;
 
-using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 
 
 

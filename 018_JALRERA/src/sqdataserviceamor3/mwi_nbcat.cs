@@ -4,7 +4,7 @@ namespace sqdataserviceamor3;
 /// The values are const, so they are copied into callers at compile time; changing one requires
 /// rebuilding every user and breaks codes already stored.
 /// </summary>
-public static class mwi_nbcat
+public class mwi_nbcat
 {
     public const long dubu_pfl = 1;
     public const long patzuo_pfl = 2;

@@ -3,7 +3,7 @@ namespace sqdataserviceamor3;
 /// <summary>
 /// Const values get compiled into callers, so renumbering needs rebuilding them.
 /// </summary>
-public static class mwi_newsmsgtype
+public class mwi_newsmsgtype
 {
     //Type 1 ist Genehmigungswflow (Wenn Typ = 2 dann SecurPharm)
     public const long genehmigungswfl_1 = 1;

@@ -1,8 +1,7 @@
-namespace sqdataserviceamor3 {
     using Sybase.PowerBuilder;
     
     
-    internal partial class n_net_ocibestellung : n_sys {
+    internal partial class c__n_net_ocibestellung : c__n_sys {
         
         public virtual PBLong of_fillstructgeneralvalues_1_832189360<T0>(ref T0 astr_gendata) where T0:str_ocidata {
             PBLong li_rc = PBLong.DefaultValue;
@@ -14,14 +13,14 @@ namespace sqdataserviceamor3 {
             li_rc = @const.ok;
             // PBCheckNull is applied to the manager reference, so a missing manager surfaces here
             // rather than at first use below.
-            ln_dddwmgr = ((n_mwi_dddwmgr)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr())));
+            ln_dddwmgr = ((n_mwi_dddwmgr)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr())));
             // Starts each header fill with no follow-up marker, as a plain 0 rather than null.
             astr_gendata.l_nachbearb = new PBInt(0);
             lds_s8040prf = ln_dddwmgr.of_gets8040prf();
             // KDN and CUR are read only for typ_bes, because only that header data set is expected
             // to carry them. For other types l_knd keeps whatever value the caller passed in,
             // which matters for the check below.
-            if ((il_ordertype == typ_bes)) {
+            if ((il_ordertype == typ_bes__1)) {
                 astr_gendata.l_knd = ((PBLong)(ids_s24xxkopf.GetItemNumber(new PBInt(1), "KDN")));
                 astr_gendata.s_cur = ids_s24xxkopf.GetItemString(new PBInt(1), "CUR");
             }
@@ -31,8 +30,8 @@ namespace sqdataserviceamor3 {
             // Lookup runs only when AFS is set and KDN is empty. With both set, or AFS empty, the
             // result is @const.error even though the header HAU above is kept. The single &
             // evaluates both calls; there is no short-circuit.
-            if ((!sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv().of_isempty(astr_gendata.l_afs) & sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv().of_isempty(astr_gendata.l_knd))) {
-                lds_s6602aft = ((ds_mwi_s6602aft)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_s6602aft", new PBString("")))));
+            if ((!c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv().of_isempty(astr_gendata.l_afs) & c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv().of_isempty(astr_gendata.l_knd))) {
+                lds_s6602aft = ((ds_mwi_s6602aft)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_s6602aft", new PBString("")))));
                 // of_getafs returns a row number in lds_s6602aft, validated against the document
                 // date DATBEL. Zero or negative means no valid row.
                 li_hauafs = lds_s6602aft.of_getafs(astr_gendata.l_afs, ids_s24xxkopf.GetItemDateTime(new PBInt(1), "DATBEL"));
@@ -44,7 +43,7 @@ namespace sqdataserviceamor3 {
                 }
                 // Destroyed on both the found and not-found paths, so the temporary data set never
                 // outlives this call.
-                sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_s6602aft);
+                c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_s6602aft);
             }
             else {
                 li_rc = @const.error;
@@ -63,11 +62,11 @@ namespace sqdataserviceamor3 {
         /// </summary>
         public virtual void of_init(PBString as_ociorder) {
             il_ordertype = of_getxmltype(as_ociorder);
-            if ((il_ordertype == typ_bes)) {
-                ids_s24xxkopf = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_oci_s2420bek"), new PBString("")))));
-                ids_s24x5pos = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2425bep"), new PBString("")))));
-                ids_s24xxlag_cha = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2430blc"), new PBString("")))));
-                ids_euro = ((ds_mwi_euro)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_euro", new PBString("")))));
+            if ((il_ordertype == typ_bes__1)) {
+                ids_s24xxkopf = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_oci_s2420bek"), new PBString("")))));
+                ids_s24x5pos = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2425bep"), new PBString("")))));
+                ids_s24xxlag_cha = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2430blc"), new PBString("")))));
+                ids_euro = ((ds_mwi_euro)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_euro", new PBString("")))));
                 // These prefixes switch column names between the two order types; later code that
                 // builds column names depends on them matching the layouts chosen above.
                 is_belegcol = new PBString("bes");
@@ -75,26 +74,26 @@ namespace sqdataserviceamor3 {
                 is_colociprf = new PBString("s1207lrm_ociprf");
             }
             else {
-                ids_s24xxkopf = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2400bvk"), new PBString("")))));
-                ids_s24x5pos = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2405bvp"), new PBString("")))));
-                ids_s24xxlag_cha = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2410bvl"), new PBString("")))));
+                ids_s24xxkopf = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2400bvk"), new PBString("")))));
+                ids_s24x5pos = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2405bvp"), new PBString("")))));
+                ids_s24xxlag_cha = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2410bvl"), new PBString("")))));
                 is_belegcol = new PBString("bev");
                 is_colkopflag = new PBString("lagadr");
                 is_colociprf = new PBString("ociprf");
             }
             // The three mapping data sets share the d_mwi_s8050var layout and differ only in the
             // rows later loaded into them.
-            ids_ocifieldmap_8 = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s8050var"), new PBString("")))));
-            ids_ociliefmap_3 = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s8050var"), new PBString("")))));
-            ids_ocigrpmap_6 = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s8050var"), new PBString("")))));
-            ids_ocivalues = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_net_ocibvvalues_empty"), new PBString("")))));
-            ids_s2022pic = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2022pic"), new PBString("")))));
-            ids_s1020dsa = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s1020dsa"), new PBString("")))));
-            ids_liearthelp = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_net_ocibvHelp"), new PBString("")))));
-            ids_art = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s1000art"), new PBString("")))));
+            ids_ocifieldmap_8 = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s8050var"), new PBString("")))));
+            ids_ociliefmap_3 = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s8050var"), new PBString("")))));
+            ids_ocigrpmap_6 = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s8050var"), new PBString("")))));
+            ids_ocivalues = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_net_ocibvvalues_empty"), new PBString("")))));
+            ids_s2022pic = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s2022pic"), new PBString("")))));
+            ids_s1020dsa = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s1020dsa"), new PBString("")))));
+            ids_liearthelp = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_net_ocibvHelp"), new PBString("")))));
+            ids_art = ((ds_mwi_base)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", new PBString("d_mwi_s1000art"), new PBString("")))));
             // The table id for follow-up processing goes with the item layout created above: 2425
             // for typ_bes, 2405 otherwise.
-            if ((il_ordertype == typ_bes)) {
+            if ((il_ordertype == typ_bes__1)) {
                 il_nbtblid = ((PBLong)(2425));
             }
             else {
@@ -207,7 +206,7 @@ namespace sqdataserviceamor3 {
             astr_posdata.s_description = ls_null;
             // For typ_bes, s_cur holds the header currency set by of_fillstructgeneralvalues and
             // must survive the reset. For other types it is set per item and is cleared here.
-            if ((il_ordertype == typ_bv)) {
+            if ((il_ordertype == typ_bv__2)) {
                 astr_posdata.s_cur = ls_null;
             }
             astr_posdata.l_koc = ll_null;
@@ -218,4 +217,3 @@ namespace sqdataserviceamor3 {
             astr_posdata.s_longtext = ls_null;
         }
     }
-}

@@ -3,8 +3,6 @@ using Sybase.PowerBuilder;
 using System.Windows.Forms;
 
 
-namespace Bririra.net
-{
     using Object = System.Object;
 
 	internal partial class c__n_net_ocibestellung : c__n_sys
@@ -192,4 +190,3 @@ namespace Bririra.net
 		#endregion
 	#endregion
 	}
-}

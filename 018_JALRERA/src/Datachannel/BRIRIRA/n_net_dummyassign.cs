@@ -55,29 +55,29 @@ namespace Datachannel.BRIRIRA {
 		/// Types remain linked only because of these declarations. Removing a field can drop its
 		/// class from the build if nothing else references it.
 		/// </summary>
-		protected Datachannel.BRIRIRA.tr_sys_oracle8 tr_o8;
-		protected Datachannel.BRIRIRA.tr_sys_oracle83 tr_o83;
-		protected Datachannel.BRIRIRA.tr_sys_oracle9 tr_o9;
-		protected Datachannel.BRIRIRA.tr_sys_oracleodbc tr_oodbc;
-		protected Datachannel.BRIRIRA.tr_sys_mssqlserver tr_sql;
-		protected Datachannel.BRIRIRA.tr_sys_mssqlserverodbc tr_sqlodbc;
-		protected Datachannel.BRIRIRA.tr_sys_cacheodbc tr_cache;
-		protected Datachannel.BRIRIRA.tr_sys_ingresodbc tr_ingres;
-		protected Datachannel.BRIRIRA.n_sys_classnameprovider n_syscnp;
-		protected Datachannel.BRIRIRA.n_mwi_classnameprovider n_cnp;
-		protected Datachannel.BRIRIRA.n_mwi_sqlsrv n_sqlsrv;
-		protected Datachannel.BRIRIRA.n_sys_sqlsrv n_syssqlsrv;
-		protected Datachannel.BRIRIRA.ds_mwi_base ds_base;
-		protected Datachannel.BRIRIRA.n_net_auftragsstatus n_netas;
-		protected Datachannel.BRIRIRA.n_mwi_dstimestampadaptor n_dstsadp;
-		protected Datachannel.BRIRIRA.n_sys_platformsrvwin32 n_pfsrv32;
-		protected Datachannel.BRIRIRA.mwi_lagerstatus mwi_lagerstatus;
-		protected Datachannel.BRIRIRA.mwi_kommcheck mwi_kommcheck;
-		protected Datachannel.BRIRIRA.mwc_fmtid mwc_fmtid;
-		protected Datachannel.BRIRIRA.n_mwi_licencemgr n_licencemgr;
-		protected Datachannel.BRIRIRA.n_mwi_applicationmgr n_appmgr;
-		protected Datachannel.BRIRIRA.n_mwi_cryptsrv n_cryptsrv;
-		protected Datachannel.BRIRIRA.n_net_warenabgangslieferscheine n_wals;
+		protected c__tr_sys_oracle8 tr_o8;
+		protected c__tr_sys_oracle83 tr_o83;
+		protected c__tr_sys_oracle9 tr_o9;
+		protected c__tr_sys_oracleodbc tr_oodbc;
+		protected c__tr_sys_mssqlserver tr_sql;
+		protected c__tr_sys_mssqlserverodbc tr_sqlodbc;
+		protected c__tr_sys_cacheodbc tr_cache;
+		protected c__tr_sys_ingresodbc tr_ingres;
+		protected c__n_sys_classnameprovider n_syscnp;
+		protected c__n_mwi_classnameprovider n_cnp;
+		protected c__n_mwi_sqlsrv n_sqlsrv;
+		protected c__n_sys_sqlsrv n_syssqlsrv;
+		protected c__ds_mwi_base ds_base;
+		protected c__n_net_auftragsstatus n_netas;
+		protected c__n_mwi_dstimestampadaptor n_dstsadp;
+		protected c__n_sys_platformsrvwin32 n_pfsrv32;
+		protected c__mwi_lagerstatus mwi_lagerstatus;
+		protected c__mwi_kommcheck mwi_kommcheck;
+		protected c__mwc_fmtid mwc_fmtid;
+		protected c__n_mwi_licencemgr n_licencemgr;
+		protected c__n_mwi_applicationmgr n_appmgr;
+		protected c__n_mwi_cryptsrv n_cryptsrv;
+		protected c__n_net_warenabgangslieferscheine n_wals;
 
 		/// <summary>
 		/// Same conversion rule as the other non-visual objects. An array that fails to load gives

@@ -3,14 +3,13 @@ using System.Data.Odbc;
 using System.Data.SqlClient;
 using Sybase.PowerBuilder;
 using PBSwitchStatement;
-using Group_sqdataserviceamor3.sqdataserviceamor3;
 using Group_mwiwcf_mwi_zentenor24.mwiwcf_nv;
 
 namespace Group_UIwcf_mwi_zentenor24.mwiwcf_nv {
     #region BaseClasses 
 
     [Sybase.PowerBuilder.PBGroup("n_mwi_bestandssrv", Sybase.PowerBuilder.PBGroupType.Class, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\net_imports.pbl", null, "sqdataserviceamor3")]
-    public partial class c__n_mwi_bestandssrv : Group_mwiwcf_mwi_zentenor24.mwiwcf_nv.n_mwi_basebestandssrv {
+    internal partial class c__n_mwi_bestandssrv : c__n_mwi_basebestandssrv {
         /// <summary>
         /// Stock service class. All behaviour comes from n_mwi_basebestandssrv; the events here
         /// only chain to the base.

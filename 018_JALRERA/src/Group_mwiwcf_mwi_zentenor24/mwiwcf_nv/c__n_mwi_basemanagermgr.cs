@@ -4,13 +4,12 @@ using System.Data.SqlClient;
 using Sybase.PowerBuilder;
 using PBSwitchStatement;
 using Group_mwiwcf_mwi_zentenor24.mwiwcf_nv;
-using Group_sqdataserviceamor3.sqdataserviceamor3;
 
 namespace Group_mwiwcf_mwi_zentenor24.mwiwcf_nv {
     #region BaseClasses 
 
     [Sybase.PowerBuilder.PBGroup("n_mwi_basemanagermgr", Sybase.PowerBuilder.PBGroupType.Class, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\mwiwcf_nv.pbl", null, "sqdataserviceamor3")]
-    public partial class c__n_mwi_basemanagermgr : Group_sqdataserviceamor3.sqdataserviceamor3.n_sys_managermgr {
+    internal partial class c__n_mwi_basemanagermgr : c__n_sys_managermgr {
         [Sybase.PowerBuilder.PBEvent("n_mwi_basemanagermgr")]
         public virtual Sybase.PowerBuilder.PBInt n_mwi_basemanagermgr() {
             return (Sybase.PowerBuilder.PBInt) c.ok;

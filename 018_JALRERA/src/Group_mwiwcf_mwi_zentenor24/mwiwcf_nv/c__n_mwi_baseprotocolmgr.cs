@@ -3,7 +3,6 @@ using System.Data.Odbc;
 using System.Data.SqlClient;
 using Sybase.PowerBuilder;
 using PBSwitchStatement;
-using Group_sqdataserviceamor3.sqdataserviceamor3;
 using Group_mwiwcf_mwi_zentenor24.mwiwcf_nv;
 using Group_pabwcf_pab_zentenor24.pabwcf_nv;
 
@@ -11,7 +10,7 @@ namespace Group_mwiwcf_mwi_zentenor24.mwiwcf_nv {
     #region BaseClasses 
 
     [Sybase.PowerBuilder.PBGroup("n_mwi_baseprotocolmgr", Sybase.PowerBuilder.PBGroupType.Class, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\mwiwcf_nv.pbl", null, "sqdataserviceamor3")]
-    public partial class c__n_mwi_baseprotocolmgr : Group_pabwcf_pab_zentenor24.pabwcf_nv.c__n_sys_protocolmgr {
+    internal partial class c__n_mwi_baseprotocolmgr : Group_pabwcf_pab_zentenor24.pabwcf_nv.c__n_sys_protocolmgr {
         [Sybase.PowerBuilder.PBEvent("n_mwi_baseprotocolmgr")]
         public virtual Sybase.PowerBuilder.PBInt n_mwi_baseprotocolmgr() {
             return (Sybase.PowerBuilder.PBInt) c.ok;

@@ -3,14 +3,13 @@ using System.Data.Odbc;
 using System.Data.SqlClient;
 using Sybase.PowerBuilder;
 using PBSwitchStatement;
-using Group_sqdataserviceamor3.sqdataserviceamor3;
 using Group_mwiwcf_mwi_zentenor24.mwiwcf_nv;
 
 namespace Group_mwiwcf_mwi_zentenor24.mwiwcf_nv {
     #region BaseClasses 
 
     [Sybase.PowerBuilder.PBGroup("n_mwi_berechtmgr", Sybase.PowerBuilder.PBGroupType.Class, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\pab_dotnet.pbl", null, "sqdataserviceamor3")]
-    public partial class c__n_mwi_berechtmgr : Group_sqdataserviceamor3.sqdataserviceamor3.n_sys_basemgr {
+    internal partial class c__n_mwi_berechtmgr : c__n_sys_basemgr {
         #region Instance Variables 
 
         /// <summary>

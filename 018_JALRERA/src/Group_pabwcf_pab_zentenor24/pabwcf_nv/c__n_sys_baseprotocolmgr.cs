@@ -3,7 +3,6 @@ using System.Data.Odbc;
 using System.Data.SqlClient;
 using Sybase.PowerBuilder;
 using PBSwitchStatement;
-using Group_sqdataserviceamor3.sqdataserviceamor3;
 using Group_mwiwcf_mwi_zentenor24.mwiwcf_nv;
 using Group_pabwcf_pab_zentenor24.pabwcf_nv;
 
@@ -11,7 +10,7 @@ namespace Group_pabwcf_pab_zentenor24.pabwcf_nv {
     #region BaseClasses 
 
     [Sybase.PowerBuilder.PBGroup("n_sys_baseprotocolmgr", Sybase.PowerBuilder.PBGroupType.Class, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\pabwcf_nv.pbl", null, "sqdataserviceamor3")]
-    public partial class c__n_sys_baseprotocolmgr : Group_sqdataserviceamor3.sqdataserviceamor3.n_sys_basemgr {
+    internal partial class c__n_sys_baseprotocolmgr : c__n_sys_basemgr {
         #region Instance Variables 
 
         /// <summary>
@@ -195,7 +194,7 @@ namespace Group_pabwcf_pab_zentenor24.pabwcf_nv {
         /// Overridable factory for the open-log id list.
         /// </summary>
         public virtual void of_createprotlist() {
-            in_protlist = (Group_sqdataserviceamor3.sqdataserviceamor3.n_sys_container__long) Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(_gobjGetCurrentApp().of_create(this, new PBString("n_sys_Container__Long")));
+            in_protlist = (c__n_sys_container__long) Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(_gobjGetCurrentApp().of_create(this, new PBString("n_sys_Container__Long")));
         }
 
         /// <summary>

@@ -3,14 +3,13 @@ using System.Data.Odbc;
 using System.Data.SqlClient;
 using Sybase.PowerBuilder;
 using PBSwitchStatement;
-using Group_sqdataserviceamor3.sqdataserviceamor3;
 using Group_pabwcf_pab_zentenor24.pabwcf_nv;
 
 namespace Group_pabwcf_pab_zentenor24.pabwcf_nv {
     #region BaseClasses 
 
     [Sybase.PowerBuilder.PBGroup("n_sys_protocolmgr", Sybase.PowerBuilder.PBGroupType.Class, "", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\pab_nv.pbl", null, "sqdataserviceamor3")]
-    public partial class c__n_sys_protocolmgr : Group_pabwcf_pab_zentenor24.pabwcf_nv.c__n_sys_baseprotocolmgr {
+    internal partial class c__n_sys_protocolmgr : Group_pabwcf_pab_zentenor24.pabwcf_nv.c__n_sys_baseprotocolmgr {
         [Sybase.PowerBuilder.PBEvent("n_sys_protocolmgr")]
         public virtual Sybase.PowerBuilder.PBInt n_sys_protocolmgr() {
             return (Sybase.PowerBuilder.PBInt) c.ok;

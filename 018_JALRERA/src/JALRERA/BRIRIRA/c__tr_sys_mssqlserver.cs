@@ -6,8 +6,6 @@ Date: 04/01/2024
 Time: 16:03:19
 */
 
-using JALRERA.Service.Framework;
-using JALRERA.DataChannel.Framework;
 using System;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.DB;

@@ -4,7 +4,7 @@ using System.ComponentModel;
 namespace Sybase.PowerBuilder
 {
     [Sybase.PowerBuilder.PBGroupAttribute("n_net_artikel", Sybase.PowerBuilder.PBGroupType.UserObject, "", "c:\\valvivex zentenor\\work\\new\\svn\\zentenor 24.0\\service\\sq.bririra\\sq.service.bririra\\sq.service.plugins\\sq.datachannel\\sq.datachannel.addon\\sq.datachannel.bririra.pb\\src\\pbl\\sqdataserviceamor3.pbl", null, "sqdataserviceamor3")]
-    internal  class c__n_net_artikel : Sybase.PowerBuilder.c__n_sys
+    internal  class c__n_net_artikel : c__n_sys
     {
         /// <summary>
         /// Reads one dispensing quantity from the article row. The column name is built from both

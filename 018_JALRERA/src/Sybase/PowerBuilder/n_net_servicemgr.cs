@@ -3,7 +3,7 @@ using Sybase.PowerBuilder;
 namespace Sybase.PowerBuilder
 {
 [Sybase.PowerBuilder.PBGroupAttribute("n_net_servicemgr", Sybase.PowerBuilder.PBGroupType.UserObject, "ECONOMICAL TECHNOLOGIES GmbH", @"c:\valvivex zentenor\work\new\svn\zentenor 24.0\service\sq.bririra\sq.service.bririra\sq.service.plugins\sq.datachannel\sq.datachannel.addon\sq.datachannel.bririra.pb\src\pbl\pab_dotnet.pbl",null, "sqdataserviceamor3")]
-	 internal partial class n_net_servicemgr : Sybase.PowerBuilder.n_eco_servicemgr
+	 internal partial class n_net_servicemgr : c__n_eco_servicemgr
 	{
 		#region PowerBuilder definition
 
@@ -115,7 +115,7 @@ namespace Sybase.PowerBuilder
 			return new PBString("n_mwc_matchingsrv");
 		}
 
-		public virtual Sybase.PowerBuilder.n_mwi_bestandssrv of_getbestandssrv()
+		public virtual c__n_mwi_bestandssrv of_getbestandssrv()
 		{
 			PBString __context = new PBString("n_mwi_servicemgr::of_Getbestandssrv");
 			// IsValid is false both for null and for an object that was destroyed, so either case
@@ -126,24 +126,24 @@ namespace Sybase.PowerBuilder
 				// the same instance is returned until IsValid reports it invalid. Its class name
 				// comes from ue_getbestandssrvclass(), so a subclass can override that event to
 				// swap the implementation.
-				in_bestandssrv = (Sybase.PowerBuilder.n_mwi_bestandssrv)PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, ue_getbestandssrvclass()));
+				in_bestandssrv = (c__n_mwi_bestandssrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, ue_getbestandssrvclass()));
 			}
 			return in_bestandssrv;
 		}
 
-		public virtual Sybase.PowerBuilder.n_mwi_generatedidsrv of_getgeneratedidsrv()
+		public virtual c__n_mwi_generatedidsrv of_getgeneratedidsrv()
 		{
 			PBString __context = new PBString("n_mwi_servicemgr::of_Getgeneratedidsrv");
 			if( PBSystemFunctions.IsValid(in_generatedidsrv) == false )
 			{
 				// The ID-generation service is created once and cached. Its class comes from
 				// ue_getgeneratedidsrvclass().
-				in_generatedidsrv = (Sybase.PowerBuilder.n_mwi_generatedidsrv)PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, ue_getgeneratedidsrvclass()));
+				in_generatedidsrv = (c__n_mwi_generatedidsrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, ue_getgeneratedidsrvclass()));
 			}
 			return in_generatedidsrv;
 		}
 
-		public virtual Sybase.PowerBuilder.n_mwi_artikelchecksrv of_getartikelchecksrv()
+		public virtual c__n_mwi_artikelchecksrv of_getartikelchecksrv()
 		{
 			PBString __context = new PBString("n_mwi_servicemgr::of_GetArtikelChecksrv");
 			if( PBSystemFunctions.IsValid(in_artikelchecksrv) == false )
@@ -151,38 +151,38 @@ namespace Sybase.PowerBuilder
 				// Unlike the other getters, this one passes a literal class name and does not call
 				// ue_getartikelchecksrvclass(). Overriding that event therefore does not change
 				// what this getter creates.
-				in_artikelchecksrv = (Sybase.PowerBuilder.n_mwi_artikelchecksrv)PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, new PBString("n_mwi_Artikelchecksrv")));
+				in_artikelchecksrv = (c__n_mwi_artikelchecksrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, new PBString("n_mwi_Artikelchecksrv")));
 			}
 			return in_artikelchecksrv;
 		}
 
-		public virtual Sybase.PowerBuilder.n_mwc_matchingsrv of_getmatchingsrv()
+		public virtual c__n_mwc_matchingsrv of_getmatchingsrv()
 		{
 			PBString __context = new PBString("n_mwi_servicemgr::of_Getmatchingsrv");
 			if( PBSystemFunctions.IsValid(in_matchingsrv) == false )
 			{
 				// The matching service is created once and cached. Its class comes from
 				// ue_getmatchingsrvclass(), which names an n_mwc class.
-				in_matchingsrv = (Sybase.PowerBuilder.n_mwc_matchingsrv)PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, ue_getmatchingsrvclass()));
+				in_matchingsrv = (c__n_mwc_matchingsrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, ue_getmatchingsrvclass()));
 			}
 			return in_matchingsrv;
 		}
 
-		public virtual Sybase.PowerBuilder.n_mwi_dwsrv of_getdwsrv()
+		public virtual c__n_mwi_dwsrv of_getdwsrv()
 		{
 			// Nothing is created or cached here, so every call returns null.
-			Sybase.PowerBuilder.n_mwi_dwsrv local_n_mwi_dwsrv = null;
+			c__n_mwi_dwsrv local_n_mwi_dwsrv = null;
 			return local_n_mwi_dwsrv;
 		}
 
-		public virtual Sybase.PowerBuilder.n_mwi_textsrv of_gettextsrv()
+		public virtual c__n_mwi_textsrv of_gettextsrv()
 		{
 			PBString __context = new PBString("n_mwi_servicemgr::of_Gettextsrv");
 			if( PBSystemFunctions.IsValid(in_textsrv) == false )
 			{
 				// The text service is created once and cached. Its class comes from
 				// ue_gettextsrvclass().
-				in_textsrv = (Sybase.PowerBuilder.n_mwi_textsrv)PBSystemFunctions.PBCheckNull(sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, ue_gettextsrvclass()));
+				in_textsrv = (c__n_mwi_textsrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, ue_gettextsrvclass()));
 			}
 			return in_textsrv;
 		}
@@ -215,12 +215,12 @@ namespace Sybase.PowerBuilder
 			// Each cached service is released here, and in_mwi_datetimesrv is released too even
 			// though no getter in this class fills it. Nulls are passed through as-is, because a
 			// service that was never requested is still null from the constructor.
-			sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_bestandssrv);
-			sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_generatedidsrv);
-			sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_mwi_datetimesrv);
-			sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_artikelchecksrv);
-			sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_matchingsrv);
-			sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_textsrv);
+			c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_bestandssrv);
+			c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_generatedidsrv);
+			c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_mwi_datetimesrv);
+			c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_artikelchecksrv);
+			c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_matchingsrv);
+			c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(in_textsrv);
 			// The own services are released before base.destructor() runs, so the base cleanup
 			// comes last.
 			base.destructor();
@@ -280,12 +280,12 @@ namespace Sybase.PowerBuilder
 
 		#endregion
 
-		protected Sybase.PowerBuilder.n_mwi_bestandssrv in_bestandssrv;
-		protected Sybase.PowerBuilder.n_mwi_textsrv in_textsrv;
-		protected Sybase.PowerBuilder.n_mwi_generatedidsrv in_generatedidsrv;
-		protected Sybase.PowerBuilder.n_mwi_datetimesrv in_mwi_datetimesrv;
-		protected Sybase.PowerBuilder.n_mwi_artikelchecksrv in_artikelchecksrv;
-		protected Sybase.PowerBuilder.n_mwc_matchingsrv in_matchingsrv;
+		protected c__n_mwi_bestandssrv in_bestandssrv;
+		protected c__n_mwi_textsrv in_textsrv;
+		protected c__n_mwi_generatedidsrv in_generatedidsrv;
+		protected c__n_mwi_datetimesrv in_mwi_datetimesrv;
+		protected c__n_mwi_artikelchecksrv in_artikelchecksrv;
+		protected c__n_mwc_matchingsrv in_matchingsrv;
 
 		public n_net_servicemgr() : base()
 		{

@@ -3,18 +3,10 @@
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Win;
 using Sybase.PowerBuilder.Win.WinWeb;
-using MITARO.SQ.core.core;
-using MITARO.SQ.Core.Core;
-using MITARO.SQ.Core.Algorithm;
-using MITARO.SQ.DataChannel.Export;
-using MITARO.SQ.Messaging.Export;
-using MITARO.SQ.Messaging.Msg;
-using MITARO.SQ.Storage.Export;
-using CMALib.CS.Code;
 using DataServiceZentenor.CS.Code;
 namespace DataServiceZentenor.CS.Code {
     [PBGroup("n_mwi_securitymgr", PBGroupType.N_NVO, "", "c:\\valvivex zentenor\\work\\new\\svn\\zentenor 24.0\\service\\sq.bririra\\sq.service.bririra\\sq.service.plugins\\sq.datachannel\\sq.datachannel.addon\\sq.datachannel.bririra.pb\\src\\pbl\\bririra_dummy.pbl", null, "sqdataserviceamor3")]
-    internal class n_mwi_securitymgr : n_sys_securitymgr {
+    internal class c__n_mwi_securitymgr : c__n_sys_securitymgr {
         [PBEvent("create")]
         public override void create() {
             base.create();
@@ -23,7 +15,7 @@ namespace DataServiceZentenor.CS.Code {
         public override void destroy() {
             base.destroy();
         }
-        public n_mwi_securitymgr() {
+        public c__n_mwi_securitymgr() {
             this._init();
         }
         /// <summary>
@@ -31,10 +23,10 @@ namespace DataServiceZentenor.CS.Code {
         /// it cannot be filled; any other value is cast directly and throws if it is a different
         /// type.
         /// </summary>
-        public static explicit operator n_mwi_securitymgr(PBAny v) {
+        public static explicit operator c__n_mwi_securitymgr(PBAny v) {
             if ((v.Value is PBUnboundedAnyArray)) {
                 PBUnboundedAnyArray pbuaa = ((PBUnboundedAnyArray)(v.Value));
-                n_mwi_securitymgr n_mwi_sm = new n_mwi_securitymgr();
+                c__n_mwi_securitymgr n_mwi_sm = new c__n_mwi_securitymgr();
                 if ((n_mwi_sm.FromUnboundedAnyArray(pbuaa) > 0)) {
                     return n_mwi_sm;
                 }
@@ -43,7 +35,7 @@ namespace DataServiceZentenor.CS.Code {
                 }
             }
             else {
-                return ((n_mwi_securitymgr)(v.Value));
+                return ((c__n_mwi_securitymgr)(v.Value));
             }
         }
     }

@@ -4,17 +4,10 @@ using System;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Win;
 using Sybase.PowerBuilder.Win.WinWeb;
-using MITARO.SQ.core.core;
-using MITARO.SQ.Core.Core;
-using MITARO.SQ.DataChannel.Export;
-using MITARO.SQ.Messaging.Export;
-using MITARO.SQ.Messaging.Msg;
-using MITARO.SQ.Storage.Export;
-using MITARO.SQ.Transformation.XDoc;
 using DataServiceZentenor.CS.Code;
 namespace DataServiceZentenor.CS.Code {
     [PBGroup("n_sys_basesqlsrv", PBGroupType.N_NVO, "", "c:\\valvivex zentenor\\work\\new\\svn\\zentenor 24.0\\service\\sq.bririra\\sq.service.bririra\\sq.service.plugins\\sq.datachannel\\sq.datachannel.addon\\sq.datachannel.bririra.pb\\src\\pbl\\pabwcf_nv.pbl", null, "sqdataserviceamor3")]
-    internal class n_sys_basesqlsrv : n_cst_sql {
+    internal class c__n_sys_basesqlsrv : n_cst_sql {
         [PBEvent("n_sys_basesqlsrv")]
         public virtual PBInt n_sys_basesqlsrv() {
             return c.ok;
@@ -70,17 +63,17 @@ namespace DataServiceZentenor.CS.Code {
         public override void destroy() {
             base.destroy();
         }
-        public n_sys_basesqlsrv() {
+        public c__n_sys_basesqlsrv() {
             this._init();
         }
         /// <summary>
         /// Same conversion rule as the other managers: rebuild from an unbounded any-array or
         /// return null, otherwise cast directly.
         /// </summary>
-        public static explicit operator n_sys_basesqlsrv(PBAny v) {
+        public static explicit operator c__n_sys_basesqlsrv(PBAny v) {
             if ((v.Value is PBUnboundedAnyArray)) {
                 PBUnboundedAnyArray pbuaa = ((PBUnboundedAnyArray)(v.Value));
-                n_sys_basesqlsrv n_sys_sql = new n_sys_basesqlsrv();
+                c__n_sys_basesqlsrv n_sys_sql = new c__n_sys_basesqlsrv();
                 if ((n_sys_sql.FromUnboundedAnyArray(pbuaa) > 0)) {
                     return n_sys_sql;
                 }
@@ -89,7 +82,7 @@ namespace DataServiceZentenor.CS.Code {
                 }
             }
             else {
-                return ((n_sys_basesqlsrv)(v.Value));
+                return ((c__n_sys_basesqlsrv)(v.Value));
             }
         }
     }

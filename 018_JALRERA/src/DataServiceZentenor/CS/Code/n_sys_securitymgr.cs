@@ -4,17 +4,10 @@ using System;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Win;
 using Sybase.PowerBuilder.Win.WinWeb;
-using MITARO.SQ.core.core;
-using MITARO.SQ.Core.Core;
-using MITARO.SQ.DataChannel.Export;
-using MITARO.SQ.Messaging.Export;
-using MITARO.SQ.Messaging.Msg;
-using MITARO.SQ.Storage.Export;
-using MITARO.SQ.Transformation.XDoc;
 using DataServiceZentenor.CS.Code;
 namespace DataServiceZentenor.CS.Code {
     [PBGroup("n_sys_securitymgr", PBGroupType.N_NVO, "", "c:\\valvivex zentenor\\work\\new\\svn\\zentenor 24.0\\service\\sq.bririra\\sq.service.bririra\\sq.service.plugins\\sq.datachannel\\sq.datachannel.addon\\sq.datachannel.bririra.pb\\src\\pbl\\pab_zdms.pbl", null, "sqdataserviceamor3")]
-    internal class n_sys_securitymgr : n_sys_dummymgr {
+    internal class c__n_sys_securitymgr : n_sys_dummymgr {
         protected PBString is_user;
         protected PBString is_admingroup;
         [PBEvent("n_sys_securitymgr")]
@@ -25,7 +18,7 @@ namespace DataServiceZentenor.CS.Code {
         public virtual PBString ue_getreportenp(PBLong al_repid) {
             // Example: application code "lab" and report 42 give "LABR000042"; the number is
             // zero-padded to six digits by the "000000" format.
-            return PBSystemFunctions.Upper(sqdataserviceamor3.GetCurrentApplication().gmgr.of_getappmgr().ue_getapplicationcode()) + new PBString("R") + PBSystemFunctions.String((PBAny)al_repid, new PBString("000000"));
+            return PBSystemFunctions.Upper(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getappmgr().ue_getapplicationcode()) + new PBString("R") + PBSystemFunctions.String((PBAny)al_repid, new PBString("000000"));
         }
         [PBEvent("ue_reportssecured")]
         public virtual PBBoolean ue_reportssecured() {
@@ -136,7 +129,7 @@ namespace DataServiceZentenor.CS.Code {
         public override void destroy() {
             base.destroy();
         }
-        public n_sys_securitymgr() {
+        public c__n_sys_securitymgr() {
             this.is_user = PBString.DefaultValue;
             this.is_admingroup = PBString.DefaultValue;
             this._init();
@@ -145,10 +138,10 @@ namespace DataServiceZentenor.CS.Code {
         /// An unbounded any-array is rebuilt into a fresh instance, and null comes back if that
         /// fails; any other value is cast directly and throws if it is not this type.
         /// </summary>
-        public static explicit operator n_sys_securitymgr(PBAny v) {
+        public static explicit operator c__n_sys_securitymgr(PBAny v) {
             if ((v.Value is PBUnboundedAnyArray)) {
                 PBUnboundedAnyArray pbuaa = ((PBUnboundedAnyArray)(v.Value));
-                n_sys_securitymgr n_ssm = new n_sys_securitymgr();
+                c__n_sys_securitymgr n_ssm = new c__n_sys_securitymgr();
                 if ((n_ssm.FromUnboundedAnyArray(pbuaa) > 0)) {
                     return n_ssm;
                 }
@@ -157,7 +150,7 @@ namespace DataServiceZentenor.CS.Code {
                 }
             }
             else {
-                return ((n_sys_securitymgr)(v.Value));
+                return ((c__n_sys_securitymgr)(v.Value));
             }
         }
     }

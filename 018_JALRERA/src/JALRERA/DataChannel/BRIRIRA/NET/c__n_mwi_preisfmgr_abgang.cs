@@ -3,8 +3,6 @@ using JALRERA.DataChannel.BRIRIRA.NET;
 using Sybase.PowerBuilder;
 
 
-namespace JALRERA.DataChannel.BRIRIRA.NET
-{
     /// <summary>
     ///  
     /// PowerBuilder-Name: n_mwi_preisfmgr_abgang
@@ -551,4 +549,3 @@ namespace JALRERA.DataChannel.BRIRIRA.NET
         } //of_isaufschlagallowed_prl
 
     } //c__n_mwi_preisfmgr_abgang
-} //SQ.DataChannel.BRIRIRA.NET

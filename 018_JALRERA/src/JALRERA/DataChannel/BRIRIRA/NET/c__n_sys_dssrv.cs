@@ -2,7 +2,6 @@ using System;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.WinWebDataWindowCommon;
 
-namespace JALRERA.DataChannel.BRIRIRA.NET {
     internal partial class c__n_sys_dssrv : c__n_sys_basedssrv {
         /// <summary>
         /// Turns a value into a SQL literal for the store's transaction. A null value gives an
@@ -321,4 +320,3 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
             return ll_return;
         }
     }
-}

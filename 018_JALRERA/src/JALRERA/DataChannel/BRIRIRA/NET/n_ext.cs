@@ -26,13 +26,13 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 			c__sqdataserviceamor3.InitAssembly();
 			// The last argument is true only when the runtime type is exactly n_ext, so a subclass
 			// constructor that creates its own object is marked apart from this base one.
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_ext), (this.GetType().Name == "n_ext"));
+			this.__nvo__ = (c__n_ext)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_ext), (this.GetType().Name == "n_ext"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
 		/// <summary>
 		/// Wraps an existing object without creating one; no InitAssembly is done here.
 		/// </summary>
-		internal n_ext(JALRERA.DataChannel.BRIRIRA.NET.c__n_ext nvo) {
+		internal n_ext(c__n_ext nvo) {
 			this.__nvo__ = nvo;
 		}
 	}

@@ -6,17 +6,17 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_mwi_adaptormgr() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_adaptormgr)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_adaptormgr), (this.GetType().Name == "n_mwi_adaptormgr"));
+			this.__nvo__ = (c__n_mwi_adaptormgr)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_mwi_adaptormgr), (this.GetType().Name == "n_mwi_adaptormgr"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_mwi_adaptormgr(JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_adaptormgr nvo) {
+		internal n_mwi_adaptormgr(c__n_mwi_adaptormgr nvo) {
 			this.__nvo__ = nvo;
 		}
 		/// <summary>
 		/// A shared object must be a c__n_mwi_adaptormgr for the inherited manager calls to work.
 		/// </summary>
 		public n_mwi_adaptormgr(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 	}
 }

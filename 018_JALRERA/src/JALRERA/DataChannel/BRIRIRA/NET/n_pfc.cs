@@ -7,17 +7,17 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public pfc_n_cst_sql() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__pfc_n_cst_sql)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__pfc_n_cst_sql), (this.GetType().Name == "pfc_n_cst_sql"));
+			this.__nvo__ = (c__pfc_n_cst_sql)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__pfc_n_cst_sql), (this.GetType().Name == "pfc_n_cst_sql"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal pfc_n_cst_sql(JALRERA.DataChannel.BRIRIRA.NET.c__pfc_n_cst_sql nvo) {
+		internal pfc_n_cst_sql(c__pfc_n_cst_sql nvo) {
 			this.__nvo__ = nvo;
 		}
 		/// <summary>
 		/// No type check beyond c__n_ext is made, and the SQL methods cast later.
 		/// </summary>
 		public pfc_n_cst_sql(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 	}
 
@@ -28,14 +28,14 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_cst_sql() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_cst_sql)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_cst_sql), (this.GetType().Name == "n_cst_sql"));
+			this.__nvo__ = (c__n_cst_sql)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_cst_sql), (this.GetType().Name == "n_cst_sql"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_cst_sql(JALRERA.DataChannel.BRIRIRA.NET.c__n_cst_sql nvo) {
+		internal n_cst_sql(c__n_cst_sql nvo) {
 			this.__nvo__ = nvo;
 		}
 		public n_cst_sql(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 	}
 
@@ -46,14 +46,14 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_sys_basesqlsrv() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basesqlsrv)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basesqlsrv), (this.GetType().Name == "n_sys_basesqlsrv"));
+			this.__nvo__ = (c__n_sys_basesqlsrv)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_sys_basesqlsrv), (this.GetType().Name == "n_sys_basesqlsrv"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_sys_basesqlsrv(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basesqlsrv nvo) {
+		internal n_sys_basesqlsrv(c__n_sys_basesqlsrv nvo) {
 			this.__nvo__ = nvo;
 		}
 		public n_sys_basesqlsrv(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 	}
 
@@ -65,14 +65,14 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_sys_sqlsrv() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_sqlsrv)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_sqlsrv), (this.GetType().Name == "n_sys_sqlsrv"));
+			this.__nvo__ = (c__n_sys_sqlsrv)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_sys_sqlsrv), (this.GetType().Name == "n_sys_sqlsrv"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_sys_sqlsrv(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_sqlsrv nvo) {
+		internal n_sys_sqlsrv(c__n_sys_sqlsrv nvo) {
 			this.__nvo__ = nvo;
 		}
 		public n_sys_sqlsrv(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 	}
 
@@ -84,14 +84,14 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_mwi_sqlsrv() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_sqlsrv)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_sqlsrv), (this.GetType().Name == "n_mwi_sqlsrv"));
+			this.__nvo__ = (c__n_mwi_sqlsrv)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_mwi_sqlsrv), (this.GetType().Name == "n_mwi_sqlsrv"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_mwi_sqlsrv(JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_sqlsrv nvo) {
+		internal n_mwi_sqlsrv(c__n_mwi_sqlsrv nvo) {
 			this.__nvo__ = nvo;
 		}
 		public n_mwi_sqlsrv(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 		/// <summary>
 		/// Builds an IN clause from the values; al_columntype tells the add-on how to format them.
@@ -104,7 +104,7 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 			// Copies the .NET elements into the unbounded 4GL any-array.
 			if (aa_any != null) c__aa_any1.AssignTranspose(aa_any, false);
 			Sybase.PowerBuilder.PBLong c__al_columntype2 = new Sybase.PowerBuilder.PBLong(al_columntype);
-			toret = (string)((JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_sqlsrv)this.__nvo__).of_getinclauseforarray_2_1875022546(c__aa_any1, c__al_columntype2);
+			toret = (string)((c__n_mwi_sqlsrv)this.__nvo__).of_getinclauseforarray_2_1875022546(c__aa_any1, c__al_columntype2);
 			c__sqdataserviceamor3.RestoreOldSession();
 			return toret;
 		}
@@ -117,7 +117,7 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 			Sybase.PowerBuilder.PBString c__as_table1 = new Sybase.PowerBuilder.PBString(as_table);
 			// The explicit cast converts the .NET string into a 4GL string for the by-ref call.
 			Sybase.PowerBuilder.PBString c__as_error2 = (Sybase.PowerBuilder.PBString)as_error;
-			toret = (string)((JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_sqlsrv)this.__nvo__).of_getalltablecolums(c__as_table1, ref c__as_error2);
+			toret = (string)((c__n_mwi_sqlsrv)this.__nvo__).of_getalltablecolums(c__as_table1, ref c__as_error2);
 			// Copied back before the session is restored, so the caller sees the add-on's error
 			// text.
 			as_error = (string)c__as_error2;
@@ -134,7 +134,7 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 			if (aa_array != null) c__aa_array1.AssignTranspose(aa_array, false);
 			Sybase.PowerBuilder.PBString c__as_colname2 = new Sybase.PowerBuilder.PBString(as_colname);
 			Sybase.PowerBuilder.PBLong c__al_coltype3 = new Sybase.PowerBuilder.PBLong(al_coltype);
-			toret = (string)((JALRERA.DataChannel.BRIRIRA.NET.c__n_mwi_sqlsrv)this.__nvo__).of_getwhereclauseforarray_3_1875022546(c__aa_array1, c__as_colname2, c__al_coltype3);
+			toret = (string)((c__n_mwi_sqlsrv)this.__nvo__).of_getwhereclauseforarray_3_1875022546(c__aa_array1, c__as_colname2, c__al_coltype3);
 			c__sqdataserviceamor3.RestoreOldSession();
 			return toret;
 		}

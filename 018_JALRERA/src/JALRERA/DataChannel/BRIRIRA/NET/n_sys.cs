@@ -7,10 +7,10 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_sys() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_sys)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys), (this.GetType().Name == "n_sys"));
+			this.__nvo__ = (c__n_sys)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_sys), (this.GetType().Name == "n_sys"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_sys(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys nvo) {
+		internal n_sys(c__n_sys nvo) {
 			this.__nvo__ = nvo;
 		}
 		/// <summary>
@@ -18,7 +18,7 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// it.
 		/// </summary>
 		public n_sys(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 	}
 }

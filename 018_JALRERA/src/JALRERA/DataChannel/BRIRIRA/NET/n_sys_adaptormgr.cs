@@ -6,17 +6,17 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_sys_adaptormgr() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_adaptormgr)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_adaptormgr), (this.GetType().Name == "n_sys_adaptormgr"));
+			this.__nvo__ = (c__n_sys_adaptormgr)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_sys_adaptormgr), (this.GetType().Name == "n_sys_adaptormgr"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_sys_adaptormgr(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_adaptormgr nvo) {
+		internal n_sys_adaptormgr(c__n_sys_adaptormgr nvo) {
 			this.__nvo__ = nvo;
 		}
 		/// <summary>
 		/// The shared object must really be an adaptor manager, or later calls fail at their cast.
 		/// </summary>
 		public n_sys_adaptormgr(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 	}
 }

@@ -6,14 +6,14 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_sys_basemgr() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basemgr)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basemgr), (this.GetType().Name == "n_sys_basemgr"));
+			this.__nvo__ = (c__n_sys_basemgr)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_sys_basemgr), (this.GetType().Name == "n_sys_basemgr"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_sys_basemgr(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basemgr nvo) {
+		internal n_sys_basemgr(c__n_sys_basemgr nvo) {
 			this.__nvo__ = nvo;
 		}
 		public n_sys_basemgr(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 		/// <summary>
 		/// Every call switches to the object's session and back, so the add-on code runs in its own
@@ -21,7 +21,7 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public virtual void of_initmgr() {
 			c__sqdataserviceamor3.InitSession(((Sybase.PowerBuilder.PBPowerObject)this.__nvo__).Session);
-			((JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basemgr)this.__nvo__).of_initmgr();
+			((c__n_sys_basemgr)this.__nvo__).of_initmgr();
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
 		/// <summary>
@@ -31,7 +31,7 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		public virtual bool of_isdummy() {
 			c__sqdataserviceamor3.InitSession(((Sybase.PowerBuilder.PBPowerObject)this.__nvo__).Session);
 			// The add-on result is converted to a .NET bool before the session is restored.
-			bool toret = (bool)((JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basemgr)this.__nvo__).of_isdummy();
+			bool toret = (bool)((c__n_sys_basemgr)this.__nvo__).of_isdummy();
 			c__sqdataserviceamor3.RestoreOldSession();
 			return toret;
 		}

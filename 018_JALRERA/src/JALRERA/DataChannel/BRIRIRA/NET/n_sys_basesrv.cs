@@ -7,10 +7,10 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// </summary>
 		public n_sys_basesrv() {
 			c__sqdataserviceamor3.InitAssembly();
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basesrv)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basesrv), (this.GetType().Name == "n_sys_basesrv"));
+			this.__nvo__ = (c__n_sys_basesrv)((Sybase.PowerBuilder.PBSessionBase)Sybase.PowerBuilder.Win.PBSession.CurrentSession).CreateInstance(typeof(c__n_sys_basesrv), (this.GetType().Name == "n_sys_basesrv"));
 			c__sqdataserviceamor3.RestoreOldSession();
 		}
-		internal n_sys_basesrv(JALRERA.DataChannel.BRIRIRA.NET.c__n_sys_basesrv nvo) {
+		internal n_sys_basesrv(c__n_sys_basesrv nvo) {
 			this.__nvo__ = nvo;
 		}
 		/// <summary>
@@ -18,7 +18,7 @@ namespace JALRERA.DataChannel.BRIRIRA.NET {
 		/// wrapper destroys it for both.
 		/// </summary>
 		public n_sys_basesrv(System.MarshalByRefObject nvo) {
-			this.__nvo__ = (JALRERA.DataChannel.BRIRIRA.NET.c__n_ext)nvo;
+			this.__nvo__ = (c__n_ext)nvo;
 		}
 	}
 }

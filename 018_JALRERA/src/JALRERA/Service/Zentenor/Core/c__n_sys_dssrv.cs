@@ -1,7 +1,5 @@
 using System;
 
-namespace JALRERA.Service.Zentenor.Core
-{
     internal partial class c__n_sys_dssrv : c__n_sys_basedssrv
     {
         /// <summary>
@@ -497,4 +495,3 @@ namespace JALRERA.Service.Zentenor.Core
                     return new Sybase.PowerBuilder.PBBoolean(false);
         }
     }
-}

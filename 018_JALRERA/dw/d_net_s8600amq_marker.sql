@@ -1,0 +1,2 @@
+-- The rows of the message queue already handed out (kept in memory only).
+-- columns: amq long, prio long

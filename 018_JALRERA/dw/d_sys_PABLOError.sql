@@ -1,0 +1,4 @@
+-- External message catalog of the error service (c__err_sys / c__err_net.of_registermessagesource):
+-- of_findmessage looks a message up by id and returns its text. The catalog rows of the DataWindow
+-- object are not in the repository, so the store holds none and a message id is shown as it is.
+-- columns: id char(40), text char(1000)
