@@ -559,7 +559,7 @@ namespace Sybase.PowerBuilder
     /// <summary>What the system functions ask of an object: whether it is still alive, and its PowerBuilder class name.</summary>
     internal static class PBObjectState
     {
-        internal static bool IsAlive(PBPowerObject o) { return o != null; }
+        internal static bool IsAlive(PBPowerObject o) { return o != null && !o.IsDestroyed; }
         internal static string ClassName(object o)
         {
             var n = o.GetType().Name;

@@ -1,0 +1,76 @@
+using System;
+using System.Data.Odbc;
+using JALRERA.DataChannel.BRIRIRA.NET;
+using Xunit;
+
+namespace JALRERA018.Tests
+{
+    /// <summary>
+    /// The data service as 004 drives it: the application object comes up with n_net_sqdataserviceamor3, of_init
+    /// connects its transaction to PostgreSQL through ODBC (the DSN that .ci/run creates) and loads the clients and
+    /// the installation row, and the message queue n_net_amq reads a queued message and saves its new status.
+    /// </summary>
+    public class ServiceDataTests
+    {
+        private static readonly string ConnectString =
+            "DSN=" + (Environment.GetEnvironmentVariable("JALRERA018_DSN") ?? "JALRERA018") + ";UID=jalrera;PWD=jalrera";
+
+        private static void Execute(OdbcConnection connection, string sql)
+        {
+            using (OdbcCommand command = new OdbcCommand(sql, connection)) command.ExecuteNonQuery();
+        }
+
+        /// <summary>The tables of this job, with one client, the installation of version A3 24.0 and one queued message.</summary>
+        private static void PrepareDatabase()
+        {
+            using (OdbcConnection connection = new OdbcConnection(ConnectString))
+            {
+                connection.Open();
+                Execute(connection, "DROP TABLE IF EXISTS s6700mze, s6800gsp, s8600amq");
+                Execute(connection, "CREATE TABLE s6700mze (mze integer PRIMARY KEY, mat varchar(20), bez varchar(40))");
+                Execute(connection, "CREATE TABLE s6800gsp (gsp integer PRIMARY KEY, versakt varchar(20), iv varchar(20), kunde varchar(40))");
+                Execute(connection, "CREATE TABLE s8600amq (amq integer PRIMARY KEY, part integer, prio integer, msg varchar(4000), typ varchar(20), "
+                                    + "crd timestamp, cruser varchar(20), chd timestamp, chuser varchar(20), status integer, statusdesc varchar(255), "
+                                    + "processingstart timestamp, processingcount integer)");
+                Execute(connection, "INSERT INTO s6700mze VALUES (1, 'HAUS1', 'Klinikum')");
+                Execute(connection, "INSERT INTO s6800gsp VALUES (0, 'A3 24.0.7', 'IV1', 'Kunde 1')");
+                Execute(connection, "INSERT INTO s8600amq (amq, prio, msg, typ, crd, cruser, status, processingcount) "
+                                    + "VALUES (41, 1, '<Message>Bestellung</Message>', 'ORDER', now(), 'test', 0, 0)");
+            }
+        }
+
+        [Fact]
+        public void ServiceComesUpAndTheMessageQueueReadsAndSavesAMessage()
+        {
+            PrepareDatabase();
+            using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
+            {
+                service.of_setdbtransfer("ODBC");
+                service.of_setdbparm("ConnectString='" + ConnectString + "'");
+                Assert.Equal(1, service.of_init());
+                Assert.Equal(1, service.of_getclientid("HAUS1"));
+
+                n_net_amq queue = new n_net_amq();
+                Assert.Equal(1, queue.of_load());
+                int id = 0;
+                string message = null;
+                Assert.True(queue.of_getamqrow(ref id, ref message));
+                Assert.Equal(41, id);
+                Assert.Equal("<Message>Bestellung</Message>", message);
+                Assert.True(queue.of_updatemqstatus(41, 2, "verarbeitet"));
+            }
+
+            using (OdbcConnection connection = new OdbcConnection(ConnectString))
+            using (OdbcCommand command = new OdbcCommand("SELECT status, statusdesc FROM s8600amq WHERE amq = 41", connection))
+            {
+                connection.Open();
+                using (OdbcDataReader reader = command.ExecuteReader())
+                {
+                    Assert.True(reader.Read());
+                    Assert.Equal(2, Convert.ToInt32(reader.GetValue(0)));
+                    Assert.Equal("verarbeitet", reader.GetString(1));
+                }
+            }
+        }
+    }
+}
