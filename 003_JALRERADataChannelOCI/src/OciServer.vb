@@ -222,7 +222,7 @@ Public Class OciServer
                 If bShowAnswer Then
                     ' The page is rendered before forwarding. The browser's answer does not depend
                     ' on whether the order server accepted the request.
-                    response = Nustache.Core.Render.FileToString(sFile, mp)
+                    response = New Stubble.Core.Builders.StubbleBuilder().Build().Render(File.ReadAllText(sFile), mp)
                 End If
 
                 Dim sResponse As String = ""
@@ -276,7 +276,7 @@ Public Class OciServer
                 srResponse = sr.ReadToEnd
                 sr.Close()
             End Using
-            bytes = System.Text.Encoding.UTF8.GetBytes(srResponse)
+            response = srResponse
 
 
         Catch ex As Exception

@@ -564,7 +564,7 @@ Public Class Host
         Return r
     End Function
 
-    Public Function CheckUser(ByVal xmldoc As System.Xml.XmlDocument, ByRef partner As CommunicationDataItem) As Boolean
+    Public Function CheckUser(ByVal xmldoc As System.Xml.XmlDocument, ByRef partner As CommunicationDataItem) As Boolean Implements ISqDataChannelHost.CheckUser
         Dim ret As Boolean = False
         Dim nslist As New System.Xml.XmlNamespaceManager(xmldoc.NameTable)
         nslist.AddNamespace("x", "http://www.vendor.example")
@@ -647,7 +647,7 @@ Public Class Host
         ' WebService partner; MQThreadNeeded stays False otherwise.
         For Each part As CommunicationDataItem In m_Partners
             Select Case part.type
-                Case CommunicationDataType.Outgoing, CommunicationDataType.IncommingOutgoing, CommunicationDataType.WebService
+                Case Is <> CommunicationDataType.Unknown
                     m_messageQueueThread = New System.Threading.Thread(AddressOf MessageQueueThread)
                     m_messageQueueThread.Name = Me.Name & "MessageQueue"
                     m_messageQueueThread.Start()
