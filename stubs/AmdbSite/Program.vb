@@ -23,7 +23,7 @@ Module Program
             n += 1
             m_calls(key) = n
         End SyncLock
-        Dim r As New HttpsResponse
+        Dim r As New HttpsResponse With {.ContentType = "text/html; charset=utf-8"}
         If req.Method = "GET" AndAlso (req.Path = "/" OrElse req.Path = "/index.html") Then
             r.Headers("Cache-Control") = "max-age=300"
             r.Body = String.Format("<html><body><h1>Arzneimitteldatenbank</h1><p>Aufruf {0}</p><a href=""/zeit"">Zeit</a></body></html>", n)

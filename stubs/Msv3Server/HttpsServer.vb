@@ -1,5 +1,6 @@
 ' Stand-in part: a minimal HTTPS server (TcpListener + SslStream) for the local stand-ins of the
-' wholesalers' web services (stubs/Msv3Server, stubs/SolraroServer). It reads one HTTP/1.1 request
+' wholesalers' web services (stubs/Msv3Server, stubs/SolraroServer), the single-sign-on service
+' (stubs/SsoServer) and the drug database site (stubs/AmdbSite). It reads one HTTP/1.1 request
 ' per connection, checks HTTP Basic login where asked, and hands method, path and body to a handler.
 Imports System.Net
 Imports System.Net.Security
@@ -26,11 +27,11 @@ End Class
 
 Public Class HttpsServer
     Private ReadOnly m_listener As TcpListener
-    Private ReadOnly m_cert As X509Certificate2
+    Public ReadOnly Certificate As X509Certificate2
     Private ReadOnly m_handler As Func(Of HttpsRequest, HttpsResponse)
 
     Public Sub New(port As Integer, pfxFile As String, pfxPassword As String, handler As Func(Of HttpsRequest, HttpsResponse))
-        m_cert = New X509Certificate2(pfxFile, pfxPassword)
+        Certificate = New X509Certificate2(pfxFile, pfxPassword)
         m_listener = New TcpListener(IPAddress.Loopback, port)
         m_handler = handler
     End Sub
@@ -47,7 +48,7 @@ Public Class HttpsServer
         Try
             Using client
                 Using ssl As New SslStream(client.GetStream(), False)
-                    ssl.AuthenticateAsServer(m_cert, False, System.Security.Authentication.SslProtocols.Tls12, False)
+                    ssl.AuthenticateAsServer(Certificate, False, System.Security.Authentication.SslProtocols.Tls12, False)
                     Dim req = ReadRequest(ssl)
                     If req Is Nothing Then Return
                     Dim resp As HttpsResponse

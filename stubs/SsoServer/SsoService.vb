@@ -19,7 +19,7 @@ Public Class SsoService
 
     Public Function Handle(req As HttpsRequest) As HttpsResponse
         If req.Method <> "POST" Then
-            Return New HttpsResponse With {.Body = "<html><body>SingleSignOnService (stand-in)</body></html>"}
+            Return New HttpsResponse With {.ContentType = "text/html; charset=utf-8", .Body = "<html><body>SingleSignOnService (stand-in)</body></html>"}
         End If
         Dim op = XDocument.Parse(req.Body).Root.Element(Soap + "Body").Elements().First()
         If op.Name.LocalName <> "GetApplicationUrl" Then
