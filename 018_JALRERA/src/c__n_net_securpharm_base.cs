@@ -109,8 +109,8 @@ internal class c__n_net_securpharm_base : c__n_sys
 	}
 
 	/// <summary>
-	/// The Return block: Status 1 (ok) or -1 (error), then one Message element per error held in
-	/// an_error.
+	/// The Return block: Status "true" (ok) or "false" (error), as SecurPharmDB reads it, then one
+	/// Message element per error held in an_error.
 	/// </summary>
 	public virtual void of_exportxml_return(c__n_net_xmlwrite an_xmlwrite, c__n_net_errorsecurpharm an_error, PBBoolean ab_ok)
 	{
@@ -118,7 +118,7 @@ internal class c__n_net_securpharm_base : c__n_sys
 		PBLong ll_i = PBLong.DefaultValue;
 
 		an_xmlwrite.of_writestartelement(c__mwi_securpharmxml.node__return);
-		an_xmlwrite.of_writeelementlong(c__mwi_securpharmxml.element__status, (bool)ab_ok ? c__const.ok : c__const.error);
+		an_xmlwrite.of_writeelementstring(c__mwi_securpharmxml.element__status, new PBString((bool)ab_ok ? "true" : "false"));
 		if (PBSystemFunctions.IsValid(an_error))
 		{
 			ll_count = an_error.of_getcount();
