@@ -16,6 +16,9 @@ if [ "$(id -u)" = "0" ]; then
   cp "$dir/localhost.crt" /usr/local/share/ca-certificates/jalrera-stubs-localhost.crt
   update-ca-certificates >/dev/null 2>&1 || true
   cert-sync --quiet /etc/ssl/certs/ca-certificates.crt >/dev/null 2>&1 || cert-sync /etc/ssl/certs/ca-certificates.crt >/dev/null
+  # A second pass: removing an older certificate of the same subject also drops the new one from
+  # Mono's hashed store in the first pass.
+  cert-sync --quiet /etc/ssl/certs/ca-certificates.crt >/dev/null 2>&1 || true
 else
   cert-sync --user "$dir/localhost.crt"
 fi
