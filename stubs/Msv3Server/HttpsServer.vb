@@ -1,7 +1,8 @@
 ' Stand-in part: a minimal HTTPS server (TcpListener + SslStream) for the local stand-ins of the
 ' wholesalers' web services (stubs/Msv3Server, stubs/SolraroServer), the single-sign-on service
-' (stubs/SsoServer) and the drug database site (stubs/AmdbSite). It reads one HTTP/1.1 request
-' per connection, checks HTTP Basic login where asked, and hands method, path and body to a handler.
+' (stubs/SsoServer), the drug database site (stubs/AmdbSite) and the SecurPharm servers
+' (stubs/SecurPharmServer, which asks for client certificates). It reads one HTTP/1.1 request per
+' connection, checks HTTP Basic login where asked, and hands method, path, query and body to a handler.
 Imports System.Net
 Imports System.Net.Security
 Imports System.Net.Sockets
@@ -12,16 +13,20 @@ Imports System.Threading
 Public Class HttpsRequest
     Public Method As String
     Public Path As String
+    Public Query As New Dictionary(Of String, String)
     Public Headers As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Public Body As String = ""
     Public User As String
     Public Password As String
+    Public ClientCertificate As X509Certificate2
 End Class
 
 Public Class HttpsResponse
     Public Status As Integer = 200
     Public ContentType As String = "text/xml; charset=utf-8"
     Public Body As String = ""
+    ''' <summary>A binary body; when set, it is sent instead of Body.</summary>
+    Public Data As Byte()
     Public Headers As New Dictionary(Of String, String)
 End Class
 
@@ -29,11 +34,15 @@ Public Class HttpsServer
     Private ReadOnly m_listener As TcpListener
     Public ReadOnly Certificate As X509Certificate2
     Private ReadOnly m_handler As Func(Of HttpsRequest, HttpsResponse)
+    Private ReadOnly m_askClientCertificate As Boolean
 
-    Public Sub New(port As Integer, pfxFile As String, pfxPassword As String, handler As Func(Of HttpsRequest, HttpsResponse))
+    ''' <param name="askClientCertificate">Asks every client for a certificate (optional in the
+    ''' handshake); any certificate is let through, and the handler decides what it accepts.</param>
+    Public Sub New(port As Integer, pfxFile As String, pfxPassword As String, handler As Func(Of HttpsRequest, HttpsResponse), Optional askClientCertificate As Boolean = False)
         Certificate = New X509Certificate2(pfxFile, pfxPassword)
         m_listener = New TcpListener(IPAddress.Loopback, port)
         m_handler = handler
+        m_askClientCertificate = askClientCertificate
     End Sub
 
     Public Sub Run()
@@ -47,10 +56,11 @@ Public Class HttpsServer
     Private Sub Serve(client As TcpClient)
         Try
             Using client
-                Using ssl As New SslStream(client.GetStream(), False)
-                    ssl.AuthenticateAsServer(Certificate, False, System.Security.Authentication.SslProtocols.Tls12, False)
+                Using ssl As New SslStream(client.GetStream(), False, Function(s, c, ch, e) True)
+                    ssl.AuthenticateAsServer(Certificate, m_askClientCertificate, System.Security.Authentication.SslProtocols.Tls12, False)
                     Dim req = ReadRequest(ssl)
                     If req Is Nothing Then Return
+                    If ssl.RemoteCertificate IsNot Nothing Then req.ClientCertificate = New X509Certificate2(ssl.RemoteCertificate)
                     Dim resp As HttpsResponse
                     Try
                         resp = m_handler(req)
@@ -83,7 +93,15 @@ Public Class HttpsServer
         Dim first = ReadLine(s)
         If String.IsNullOrEmpty(first) Then Return Nothing
         Dim parts = first.Split(" "c)
-        Dim req As New HttpsRequest With {.Method = parts(0), .Path = Uri.UnescapeDataString(parts(1))}
+        Dim target = parts(1)
+        Dim q = target.IndexOf("?"c)
+        Dim req As New HttpsRequest With {.Method = parts(0), .Path = Uri.UnescapeDataString(If(q < 0, target, target.Substring(0, q)))}
+        If q >= 0 Then
+            For Each pair In target.Substring(q + 1).Split("&"c)
+                Dim eq = pair.IndexOf("="c)
+                If eq > 0 Then req.Query(Uri.UnescapeDataString(pair.Substring(0, eq))) = Uri.UnescapeDataString(pair.Substring(eq + 1))
+            Next
+        End If
         Do
             Dim line = ReadLine(s)
             If String.IsNullOrEmpty(line) Then Exit Do
@@ -118,9 +136,9 @@ Public Class HttpsServer
     End Function
 
     Private Shared Sub WriteResponse(s As SslStream, resp As HttpsResponse)
-        Dim body = Encoding.UTF8.GetBytes(resp.Body)
+        Dim body = If(resp.Data, Encoding.UTF8.GetBytes(resp.Body))
         Dim sb As New StringBuilder()
-        sb.Append("HTTP/1.1 " & resp.Status & " " & If(resp.Status = 200, "OK", If(resp.Status = 401, "Unauthorized", If(resp.Status = 404, "Not Found", "Error"))) & vbCrLf)
+        sb.Append("HTTP/1.1 " & resp.Status & " " & CType(resp.Status, HttpStatusCode).ToString() & vbCrLf)
         sb.Append("Content-Type: " & resp.ContentType & vbCrLf)
         sb.Append("Content-Length: " & body.Length & vbCrLf)
         For Each h In resp.Headers

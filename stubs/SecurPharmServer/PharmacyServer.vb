@@ -52,7 +52,7 @@ Public Class PharmacyServer
         Next
     End Sub
 
-    Public Function Handle(req As TlsRequest) As TlsResponse
+    Public Function Handle(req As HttpsRequest) As HttpsResponse
         Dim p = req.Path.TrimEnd("/"c).Split("/"c)
         If req.Method = "POST" AndAlso req.Path.EndsWith("/protocol/openid-connect/token") Then
             If p.Length = 7 AndAlso p(1) = "auth" AndAlso p(2) = "realms" AndAlso (p(3) = "entity" OrElse p(3) = "testentity") Then Return Token(req)
@@ -62,9 +62,9 @@ Public Class PharmacyServer
             Dim user = BearerUser(req)
             If user Is Nothing Then Return Result(401, "SP-801", "Unberechtigter Zugriff: kein gültiges Token")
             If req.Method = "GET" AndAlso req.Path = "/api/handlings/actualdate" Then
-                Return TlsResponse.Json(200, New JObject(New JProperty("dat", m_handlingDate.ToString("yyyy-MM-dd"))).ToString())
+                Return Json(200, New JObject(New JProperty("dat", m_handlingDate.ToString("yyyy-MM-dd"))).ToString())
             ElseIf req.Method = "GET" AndAlso req.Path = "/api/handlings" Then
-                Return TlsResponse.Json(200, m_handlings.ToString())
+                Return Json(200, m_handlings.ToString())
             ElseIf p.Length = 6 AndAlso p(2) = "products" AndAlso p(4) = "packs" Then
                 SyncLock m_packs
                     Return PackCall(req, p(3), p(5), user)
@@ -74,18 +74,18 @@ Public Class PharmacyServer
         Return Result(404, "SP-100", "Unbekannter Aufruf " & req.Method & " " & req.Path)
     End Function
 
-    Private Function Token(req As TlsRequest) As TlsResponse
+    Private Function Token(req As HttpsRequest) As HttpsResponse
         Dim form = req.Body.Split("&"c).Select(Function(x) x.Split("="c)).Where(Function(x) x.Length = 2).ToDictionary(Function(x) Uri.UnescapeDataString(x(0)), Function(x) Uri.UnescapeDataString(x(1)))
         If Not form.ContainsKey("grant_type") OrElse form("grant_type") <> "password" OrElse Not form.ContainsKey("client_id") OrElse form("client_id") <> "securPharm" Then
-            Return TlsResponse.Json(400, "{""error"":""invalid_request""}")
+            Return Json(400, "{""error"":""invalid_request""}")
         End If
         Dim user = KnownUser(req.ClientCertificate)
-        If user Is Nothing Then Return TlsResponse.Json(401, "{""error"":""invalid_client"",""error_description"":""client certificate missing or unknown""}")
+        If user Is Nothing Then Return Json(401, "{""error"":""invalid_client"",""error_description"":""client certificate missing or unknown""}")
         Dim access = Guid.NewGuid().ToString("N")
         SyncLock m_sessions
             m_sessions(access) = New Session With {.User = user, .ValidUntil = Date.Now.AddSeconds(TokenLifetime)}
         End SyncLock
-        Return TlsResponse.Json(200, New JObject(
+        Return Json(200, New JObject(
             New JProperty("access_token", access),
             New JProperty("expires_in", TokenLifetime),
             New JProperty("refresh_expires_in", 1800),
@@ -104,7 +104,7 @@ Public Class PharmacyServer
         Return Nothing
     End Function
 
-    Private Function BearerUser(req As TlsRequest) As String
+    Private Function BearerUser(req As HttpsRequest) As String
         Dim auth As String = Nothing
         If Not req.Headers.TryGetValue("Authorization", auth) OrElse Not auth.StartsWith("Bearer ") Then Return Nothing
         Dim s As Session = Nothing
@@ -114,7 +114,7 @@ Public Class PharmacyServer
         Return Nothing
     End Function
 
-    Private Function Certificate(id As String, file As String, req As TlsRequest) As TlsResponse
+    Private Function Certificate(id As String, file As String, req As HttpsRequest) As HttpsResponse
         Dim p12 = Path.Combine(m_usersFolder, id & ".p12")
         If file <> id & ".p12" OrElse Not IO.File.Exists(p12) Then Return Result(404, "SP-100", "Zertifikat unbekannt")
         Dim otp As String = ""
@@ -126,10 +126,10 @@ Public Class PharmacyServer
         Catch ex As Exception
             Return Result(403, "SP-803", "Einmalpasswort falsch")
         End Try
-        Return New TlsResponse With {.ContentType = "application/octet-stream", .Body = bytes}
+        Return New HttpsResponse With {.ContentType = "application/octet-stream", .Data = bytes}
     End Function
 
-    Private Function PackCall(req As TlsRequest, productCode As String, serialB64 As String, user As String) As TlsResponse
+    Private Function PackCall(req As HttpsRequest, productCode As String, serialB64 As String, user As String) As HttpsResponse
         Dim q = req.Query
         Dim ctx = Value(q, "ctx"), lot = Base64UrlDecode(Value(q, "lot")), exp = Value(q, "exp"), pcs = Value(q, "pcs")
         Dim serial = Base64UrlDecode(serialB64)
@@ -186,13 +186,17 @@ Public Class PharmacyServer
         End Try
     End Function
 
-    Private Shared Function Result(status As Integer, code As String, message As String, Optional tx As JObject = Nothing, Optional pack As Pack = Nothing) As TlsResponse
+    Private Shared Function Result(status As Integer, code As String, message As String, Optional tx As JObject = Nothing, Optional pack As Pack = Nothing) As HttpsResponse
         Dim o As New JObject(New JProperty("res", New JObject(New JProperty("cod", code), New JProperty("mes", message))))
         If tx IsNot Nothing Then o.Add("tx", tx)
         If pack IsNot Nothing Then
             o.Add("prod", New JObject(New JProperty("pc", pack.ProductCode), New JProperty("lot", pack.Lot), New JProperty("exp", pack.Expiry), New JProperty("nhrn", pack.Pzn)))
             o.Add("pack", New JObject(New JProperty("sn", pack.Serial), New JProperty("state", pack.State), New JProperty("reasons", New JArray(pack.Reasons))))
         End If
-        Return TlsResponse.Json(status, o.ToString())
+        Return Json(status, o.ToString())
+    End Function
+
+    Private Shared Function Json(status As Integer, body As String) As HttpsResponse
+        Return New HttpsResponse With {.Status = status, .ContentType = "application/json", .Body = body}
     End Function
 End Class
