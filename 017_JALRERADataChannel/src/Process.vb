@@ -71,7 +71,7 @@ Public Class Process
             Try
                 Select Case _host.Type
                     Case CommunicationDataType.BRIRIRA
-                        _host.WSHost = New ZENTENOR3WebServiceHost(GetType(WebServiceBRIRIRA), New Uri(sAddress))
+                        _host.WSHost = New MuseWebServiceHost(GetType(WebServiceBRIRIRA), New Uri(sAddress))
                     Case CommunicationDataType.MUSE
                         _host.WSHost = New MuseWebServiceHost(GetType(WebServiceMUSE), New Uri(sAddress))
                     Case Else
