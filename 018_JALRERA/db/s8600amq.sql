@@ -1,0 +1,1 @@
+CREATE TABLE s8600amq (amq integer PRIMARY KEY, part integer, prio integer, msg text, typ varchar(40), crd timestamp, cruser varchar(20), chd timestamp, chuser varchar(20), status integer, statusdesc varchar(255), processingstart timestamp, processingcount integer);
