@@ -1,6 +1,6 @@
 // Stand-in for the PowerBuilder .NET runtime (Sybase.PowerBuilder), which can't be had: the DataWindow
 // expressions as 018 writes them for Find, SetFilter, SetSort and computed columns (column names or #n,
-// literals, = <> != < > <= >=, AND OR NOT, + - * /, IN (...), LIKE, and the common functions).
+// literals, = <> != < > <= >=, AND OR NOT, + - * /, IN (...), LIKE, the common functions, sum(x for group n)).
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -153,6 +153,19 @@ namespace Sybase.PowerBuilder
                     case "match": return s(0) == null || s(1) == null ? null : (object)Regex.IsMatch(s(0), s(1));
                 }
                 throw new FormatException("Unknown function " + Name);
+            }
+        }
+
+        /// <summary>sum(x for group n): the rows of row's group come from column("for group n").</summary>
+        private sealed class Aggregate : Node
+        {
+            public Node Arg; public int Level;
+            public override object Eval(Func<string, object> column, int row)
+            {
+                decimal sum = 0;
+                foreach (KeyValuePair<Func<string, object>, int> r in (IEnumerable<KeyValuePair<Func<string, object>, int>>)column("for group " + Level))
+                    sum += ToNumber(Arg.Eval(r.Key, r.Value)) ?? 0;
+                return sum;
             }
         }
 
@@ -388,6 +401,12 @@ namespace Sybase.PowerBuilder
                         if (!Sym(")"))
                         {
                             do args.Add(ParseOr()); while (Sym(","));
+                            if (args.Count == 1 && name.ToLowerInvariant() == "sum" && Word("for") && Word("group"))
+                            {
+                                Node level = ParsePrimary();
+                                if (!Sym(")") || !(level is Literal)) throw new FormatException("sum(x for group n) expected");
+                                return new Aggregate { Arg = args[0], Level = (int)(ToNumber(((Literal)level).Value) ?? 0) };
+                            }
                             if (!Sym(")")) throw new FormatException(") expected");
                         }
                         return new Call { Name = name.ToLowerInvariant(), Args = args };

@@ -10,6 +10,10 @@
 //     -- table: s1000art                    (the update table; none: the DataStore does not update)
 //     -- key: art, mze                      (key columns, by DataStore column name)
 //     -- columns: art long, bez char(40)    (names and types, for use before the first Retrieve)
+//     -- sort: mze A, art D                 (sort criteria: Sort() and every Retrieve sort by them)
+//     -- group: mze; art, lag               (group expressions, levels 1, 2... separated by ";")
+//     -- compute: cf_x = if(a > 0, a, 0)    (a computed column, one a line; "cf_x char(10) = ..." gives its type)
+// Retrieve with one array where several arguments are declared spreads it over them; with one, it is an IN list.
 // Column names are the result columns in lower case (PowerBuilder's default table_column where the SELECT
 // aliases them so); the database column of an update is the name without a leading "<table>_".
 using System;
@@ -142,6 +146,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
         private bool columnsKnown;
         private string filter = "";
         private string sort = "";
+        private List<DWExpression[]> groups = new List<DWExpression[]>();
         private PBTransaction transaction;
         private int currentRow;
 
@@ -170,6 +175,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
                 updateTable = "";
                 columnsKnown = false;
                 filter = sort = "";
+                groups = new List<DWExpression[]>();
                 if (dataObject.Length > 0) LoadDefinition(dataObject);
             }
         }
@@ -234,9 +240,16 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
                             {
                                 string[] parts = c.Trim().Split(new[] { ' ' }, 2, StringSplitOptions.RemoveEmptyEntries);
                                 if (parts.Length == 0) continue;
-                                data.Columns.Add(new Column { Name = parts[0].ToLowerInvariant(), Type = parts.Length > 1 ? parts[1].Trim().ToLowerInvariant() : "char(255)" });
+                                data.Columns.Insert(data.Columns.Count(x => x.Compute == null), new Column { Name = parts[0].ToLowerInvariant(), Type = parts.Length > 1 ? parts[1].Trim().ToLowerInvariant() : "char(255)" });
                             }
-                            columnsKnown = data.Columns.Count > 0;
+                            columnsKnown = data.Columns.Count(c => c.Compute == null) > 0;
+                            break;
+                        case "sort": sort = value; break;
+                        case "group": groups = value.Split(';').Select(g => SplitTopLevel(g).Select(x => DWExpression.Parse(x)).ToArray()).ToList(); break;
+                        case "compute":
+                            Match cm = Regex.Match(value, @"^(\w+)\s*([^=]*?)\s*=\s*(.*)$");
+                            if (!cm.Success) break;
+                            data.Columns.Add(new Column { Name = cm.Groups[1].Value.ToLowerInvariant(), DbName = cm.Groups[1].Value.ToLowerInvariant(), Type = cm.Groups[2].Value.Length > 0 ? cm.Groups[2].Value.ToLowerInvariant() : "number", Update = false, Compute = DWExpression.Parse(cm.Groups[3].Value) });
                             break;
                     }
                     continue;
@@ -460,6 +473,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
 
         private object ColumnValue(Row row, string name, int rowNumber)
         {
+            if (name.StartsWith("for group ")) return GroupRows(row, rowNumber, int.Parse(name.Substring(10), CultureInfo.InvariantCulture));
             int col = ColumnIndex(name);
             if (col < 0) throw new FormatException("Unknown column " + name);
             return ValueOf(row, col, false, rowNumber);
@@ -605,8 +619,46 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
         public virtual PBLong ModifiedCount() { return new PBLong(data.Primary.Concat(data.Filtered).Count(r => r.IsModified)); }
         public virtual PBString GetText() { return new PBString(""); }
         public virtual PBString GetColumnName() { return new PBString(""); }
-        /// <summary>No groups in these DataStores: no group change after row.</summary>
-        public virtual PBLong FindGroupChange(PBLong row, PBInt level) { return new PBLong(0); }
+        /// <summary>The first row from row on that starts a group at level (row 1 always does); 0 for none, -1 on error.</summary>
+        public virtual PBLong FindGroupChange(PBLong row, PBInt level)
+        {
+            if (row.Value < 1 || level.Value < 1 || level.Value > groups.Count) return new PBLong(-1);
+            try
+            {
+                for (long i = row.Value; i <= data.Primary.Count; i++)
+                    if (GroupStarts((int)i - 1, level.Value)) return new PBLong(i);
+            }
+            catch (FormatException)
+            {
+                return new PBLong(-1);
+            }
+            return new PBLong(0);
+        }
+
+        /// <summary>Whether the primary row at index starts a group at level: a group value of levels 1..level differs from the row before.</summary>
+        private bool GroupStarts(int index, int level)
+        {
+            if (index == 0) return true;
+            foreach (DWExpression e in groups.Take(level).SelectMany(g => g))
+            {
+                object a = e.Evaluate(Columns(data.Primary[index - 1], index), index), b = e.Evaluate(Columns(data.Primary[index], index + 1), index + 1);
+                if (a == null ? b != null : b == null || DWExpression.Compare(a, b) != 0) return true;
+            }
+            return false;
+        }
+
+        /// <summary>The rows (with their numbers) of the group at level that holds the primary row rowNumber.</summary>
+        private List<KeyValuePair<Func<string, object>, int>> GroupRows(Row row, int rowNumber, int level)
+        {
+            if (level < 1 || level > groups.Count) throw new FormatException("No group " + level);
+            if (rowNumber < 1 || rowNumber > data.Primary.Count || data.Primary[rowNumber - 1] != row)
+                return new List<KeyValuePair<Func<string, object>, int>> { new KeyValuePair<Func<string, object>, int>(Columns(row, rowNumber), rowNumber) };
+            int first = rowNumber - 1, end = rowNumber;
+            while (!GroupStarts(first, level)) first--;
+            while (end < data.Primary.Count && !GroupStarts(end, level)) end++;
+            return Enumerable.Range(first, end - first).Select(i => new KeyValuePair<Func<string, object>, int>(Columns(data.Primary[i], i + 1), i + 1)).ToList();
+        }
+
         public virtual PBLong GetRow() { return new PBLong(data.Primary.Count == 0 ? 0 : Math.Max(1, Math.Min(currentRow, data.Primary.Count))); }
         public virtual PBInt SetRow(PBLong row) { if (RowAt(data.Primary, row.Value) == null) return new PBInt(-1); currentRow = row.Value; return new PBInt(1); }
 
@@ -916,7 +968,12 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             return SortRows();
         }
 
-        public virtual PBInt GroupCalc() { return new PBInt(1); }
+        /// <summary>Groups are read from the rows in their present order, so a GroupCalc after Sort only checks them.</summary>
+        public virtual PBInt GroupCalc()
+        {
+            try { for (int i = 0; i < data.Primary.Count; i++) GroupStarts(i, groups.Count); } catch (FormatException) { return new PBInt(-1); }
+            return new PBInt(1);
+        }
 
         // ---- SQL: retrieve and update -------------------------------------------------------------------------
 
@@ -1014,6 +1071,8 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
         private PBLong RetrieveRows(object[] args)
         {
             args = args ?? new object[0];
+            PBArray spread = args.Length == 1 && arguments.Count > 1 ? (args[0] is PBAny ? ((PBAny)args[0]).Value : args[0]) as PBArray : null;
+            if (spread != null) args = spread.Cast<object>().ToArray();
             if (string.IsNullOrEmpty(select))
             {
                 // A DataWindow without a SELECT (external data) has nothing to retrieve.
@@ -1252,7 +1311,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             {
                 case "name": return c2.Name;
                 case "dbname": return string.IsNullOrEmpty(updateTable) ? c2.Name : updateTable.ToLowerInvariant() + "." + c2.DbName;
-                case "coltype": return c2.Compute != null ? "number" : c2.Type;
+                case "coltype": return c2.Type;
                 case "type": return c2.Compute != null ? "compute" : "column";
                 case "id": return (col + 1).ToString(CultureInfo.InvariantCulture);
                 case "key": return c2.Key ? "yes" : "no";
@@ -1356,6 +1415,10 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
                 case "key": column.Key = yes; return "";
                 case "update": column.Update = yes; return "";
                 case "tag": column.Tag = value; return "";
+                case "expression":
+                    if (column.Compute == null) return "";
+                    try { column.Compute = DWExpression.Parse(value); } catch (FormatException e) { return e.Message; }
+                    return "";
                 case "dbname":
                     int d = value.LastIndexOf('.');
                     column.DbName = d >= 0 ? value.Substring(d + 1) : value;
@@ -1375,6 +1438,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             updateTable = "";
             columnsKnown = false;
             filter = sort = "";
+            groups = new List<DWExpression[]>();
             pendingKeys = new List<string>();
             select = sql;
             arguments = ArgumentNames(sql);
