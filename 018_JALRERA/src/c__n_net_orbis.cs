@@ -17,6 +17,16 @@ internal class c__n_net_orbis : c__n_net_stammdaten_base
 		return c__mwc_fmtid.orbis_16;
 	}
 
+	public override PBString of_getlicencename()
+	{
+		return new PBString("ORBIS");
+	}
+
+	public override PBString of_getsspdataobject()
+	{
+		return new PBString("d_net_orbis_ssp");
+	}
+
 	/// <summary>Answers one request; each service overrides it.</summary>
 	public virtual PBString of_execute(PBString as_request, PBString as_login, PBString as_pwd)
 	{
