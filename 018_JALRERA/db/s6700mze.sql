@@ -1,1 +1,1 @@
-CREATE TABLE s6700mze (mze integer PRIMARY KEY, mat varchar(20), bez varchar(40), musekey varchar(40), museakt integer, musesrvid integer, musepreis integer, musewgrt integer, museigrt integer, lag integer);
+CREATE TABLE s6700mze (mze integer PRIMARY KEY, mat varchar(20), bez varchar(40), musekey varchar(40), museakt integer, musesrvid integer, musepreis integer, musewgrt integer, museigrt integer, lag integer, chaverw integer, dubestand integer);

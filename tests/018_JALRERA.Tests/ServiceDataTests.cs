@@ -20,20 +20,15 @@ namespace JALRERA018.Tests
             using (OdbcCommand command = new OdbcCommand(sql, connection)) command.ExecuteNonQuery();
         }
 
-        /// <summary>The tables of this job, with one client, the installation of version A3 24.0 and one queued message.</summary>
+        /// <summary>One client and one queued message in the schema of 018_JALRERA/db (with its installation row).</summary>
         private static void PrepareDatabase()
         {
             using (OdbcConnection connection = new OdbcConnection(ConnectString))
             {
                 connection.Open();
-                Execute(connection, "DROP TABLE IF EXISTS s6700mze, s6800gsp, s8600amq");
-                Execute(connection, "CREATE TABLE s6700mze (mze integer PRIMARY KEY, mat varchar(20), bez varchar(40))");
-                Execute(connection, "CREATE TABLE s6800gsp (gsp integer PRIMARY KEY, versakt varchar(20), iv varchar(20), kunde varchar(40))");
-                Execute(connection, "CREATE TABLE s8600amq (amq integer PRIMARY KEY, part integer, prio integer, msg varchar(4000), typ varchar(20), "
-                                    + "crd timestamp, cruser varchar(20), chd timestamp, chuser varchar(20), status integer, statusdesc varchar(255), "
-                                    + "processingstart timestamp, processingcount integer)");
-                Execute(connection, "INSERT INTO s6700mze VALUES (1, 'HAUS1', 'Klinikum')");
-                Execute(connection, "INSERT INTO s6800gsp VALUES (0, 'A3 24.0.7', 'IV1', 'Kunde 1')");
+                Execute(connection, "DELETE FROM s6700mze WHERE mze = 1");
+                Execute(connection, "DELETE FROM s8600amq WHERE amq = 41");
+                Execute(connection, "INSERT INTO s6700mze (mze, mat, bez) VALUES (1, 'HAUS1', 'Klinikum')");
                 Execute(connection, "INSERT INTO s8600amq (amq, prio, msg, typ, crd, cruser, status, processingcount) "
                                     + "VALUES (41, 1, '<Message>Bestellung</Message>', 'ORDER', now(), 'test', 0, 0)");
             }

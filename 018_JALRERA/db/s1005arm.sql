@@ -1,0 +1,1 @@
+CREATE TABLE s1005arm (art integer, mze integer, lie integer, sta integer, cav integer, chaaus integer, diczuo integer, drgzuo integer, extkom integer, impart integer, komaut integer, lagfakabg numeric(12,4), mediart integer, medietikett integer, patzuo integer, sernrpfl integer, tfgdoku integer, uniabg integer, unitdoseart integer, vdatzuo integer, PRIMARY KEY (art, mze));

@@ -1,0 +1,1 @@
+CREATE TABLE s1200lie (lie integer PRIMARY KEY, lienr varchar(20), mat varchar(20), des varchar(40), desxl varchar(255), ausl integer, cur varchar(3), str1 varchar(40), str2 varchar(40), plz1 varchar(10), plz2 varchar(10), ort1 varchar(40), ort2 varchar(40), nat1 varchar(3), tel2 varchar(40), fax2 varchar(40), lieferantenlsnummer varchar(40));

@@ -1,0 +1,1 @@
+CREATE TABLE s6600afs (afs integer PRIMARY KEY, mze integer, hau integer, des varchar(40), desxl varchar(255), anfmaw integer, loe integer, sperre integer, name varchar(40), name2 varchar(40), str varchar(40), plz varchar(10), ort varchar(40), tel varchar(40), fax varchar(40), chd timestamp);

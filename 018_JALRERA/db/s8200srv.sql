@@ -1,0 +1,1 @@
+CREATE TABLE s8200srv (srvid integer PRIMARY KEY, des varchar(40), url1 varchar(255), url2 varchar(255), url3 varchar(255), url4 varchar(255), url5 varchar(255), url6 varchar(255), portnr integer, logid varchar(40), logpass varchar(255), sapuser varchar(40), sappwd varchar(255), usrmuse varchar(40), pwdmuse varchar(255));

@@ -1,0 +1,1 @@
+CREATE TABLE s9920par (paket varchar(40), sect varchar(80), parm varchar(80), valid_app varchar(40), mand varchar(40), guw varchar(40), lfd integer, val varchar(255), PRIMARY KEY (paket, sect, parm, valid_app, mand, guw, lfd));

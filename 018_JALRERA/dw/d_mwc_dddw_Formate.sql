@@ -1,0 +1,2 @@
+-- Labels of the format ids / format types (drop-down data; no rows).
+-- columns: datavalue long, displayvalue char(80)
