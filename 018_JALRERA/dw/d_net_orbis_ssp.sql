@@ -1,0 +1,2 @@
+-- The interface profiles of a format with the login of their communication partner (s8200srv).
+SELECT s8040prf.prf, s8040prf.mze, s8040prf.srvid, s8040prf.fmtid, s8040prf.sta, s8040prf.lag, s8040prf.lie, s8040prf.musepreis, s8040prf.musewgrt, s8040prf.museigrt, s8040prf.museigrt2, s8040prf.museliefm, s8040prf.artnumpre, s8040prf.pznprio, s8040prf.eanprio, s8040prf.lieartnumprio, s8040prf.dtint11 FROM s8040prf, s8200srv WHERE s8200srv.srvid = s8040prf.srvid
