@@ -19,11 +19,24 @@ Public Class PartnerArticleTests
                 For Each statement As String In {"DELETE FROM s6700mze WHERE mze = 1801", "DELETE FROM s8200srv WHERE srvid = 1801",
                                  "DELETE FROM s8040prf WHERE mze = 1801", "DELETE FROM s1000art WHERE art IN (1801, 1802)",
                                  "DELETE FROM s1005arm WHERE mze = 1801", "DELETE FROM s1200lie WHERE lie = 1801",
-                                 "DELETE FROM s1207lrm WHERE lie = 1801",
+                                 "DELETE FROM s1207lrm WHERE lie = 1801", "DELETE FROM s8205kfz WHERE srvid = 1801",
+                                 "DELETE FROM s6140sta WHERE sta = 1801", "DELETE FROM s8041uni WHERE prf = 1801",
+                                 "DELETE FROM x8028tad WHERE tax = '1801'", "DELETE FROM s2007abw WHERE mze = 1801",
+                                 "DELETE FROM s6025aun WHERE art = 1801", "DELETE FROM s6026alu WHERE art = 1801",
+                                 "DELETE FROM s6027bar WHERE art = 1801",
                                  "INSERT INTO s6700mze (mze, mat, bez) VALUES (1801, 'P18', 'Partnerhaus')",
                                  "INSERT INTO s8200srv (srvid, des, logid, logpass) VALUES (1801, 'ORBIS', 'orbis18', 'geheim18')",
                                  "INSERT INTO s1000art (art, artnum, artbez, crd) VALUES (1801, 'A-1801', 'Kanuele', now()), (1802, 'A-1802', 'Spritze', now())",
-                                 "INSERT INTO s1005arm (art, mze) VALUES (1801, 1801), (1802, 1801)",
+                                 "UPDATE s1000art SET artcod = 'KAN', uni = 1801, tax = 1801, loe = 0, btm = 1 WHERE art = 1801",
+                                 "INSERT INTO s1005arm (art, mze, lie, sta, uniabg, lagfakabg) VALUES (1801, 1801, 1801, 1801, 1801, 1), (1802, 1801, NULL, NULL, NULL, NULL)",
+                                 "INSERT INTO s6140sta (sta, lagstat) VALUES (1801, 10)",
+                                 "INSERT INTO s8205kfz (srvid, fmttyp, fmtid) VALUES (1801, 15, 16)",
+                                 "INSERT INTO s8041uni (prf, uni, uniext) VALUES (1801, '1801', 'ST')",
+                                 "INSERT INTO x8028tad (tax, datf, datt, taxset) VALUES ('1801', '2000-01-01', '2100-01-01', 19)",
+                                 "INSERT INTO s2007abw (art, mze, gdp) VALUES (1801, 1801, 10)",
+                                 "INSERT INTO s6025aun (art, sno, uni, lagfak, beweg) VALUES (1801, 1, '1801', 1, 3)",
+                                 "INSERT INTO s6026alu (art, lie, sno, uni, lagfak, lieartnum, hst) VALUES (1801, 1801, 1, '1801', 1, 'LA-1', 1)",
+                                 "INSERT INTO s6027bar (art, lie, typ, barcode, uni, lagfak) VALUES (1801, 1801, 1, '01234567', '1801', 1)",
                                  "INSERT INTO s1200lie (lie, lienr, des, desxl, str1, plz1, ort1, cur, loe) VALUES (1801, 'L1801', 'Medbedarf', 'Medbedarf GmbH', 'Weg 1', '12345', 'Stadt', 'EUR', 0)",
                                  "INSERT INTO s1207lrm (lie, mze) VALUES (1801, 1801)"}
                     Using command As New OdbcCommand(statement, connection)
@@ -32,7 +45,7 @@ Public Class PartnerArticleTests
                 Next
                 Dim prf = 1801
                 For Each fmtid In {16, 148, 146, 153, 154}
-                    Using command As New OdbcCommand("INSERT INTO s8040prf (prf, mze, srvid, fmtid, lieartnumprio) VALUES (?, 1801, 1801, ?, 0)", connection)
+                    Using command As New OdbcCommand("INSERT INTO s8040prf (prf, mze, srvid, fmtid, lieartnumprio, eanprio, museliefm, sta) VALUES (?, 1801, 1801, ?, 0, 1, 1, 1)", connection)
                         command.Parameters.AddWithValue("prf", prf)
                         command.Parameters.AddWithValue("fmtid", fmtid)
                         command.ExecuteNonQuery()
@@ -88,6 +101,27 @@ Public Class PartnerArticleTests
         Assert.Equal("Medbedarf", answer.Descendants("Kurzbezeichnung").Single().Value)
         Assert.Equal("Stadt", answer.Descendants("Ort").Single().Value)
         Assert.Contains("(LIENR:L9999) hat keine Zuordnung", lieferant.of_responselieferant("L9999"))
+    End Sub
+
+    <Fact>
+    Public Sub OrbisArticleAnswersTheLicenceRefusalAndBehindItTheArticleWithPriceAndSupplier()
+        Dim anfrage = Request("Artikel_ORBIS", "Lieferstelle", "P18", "externe_Artikelnummer", "A-1801")
+        Assert.Contains("Lizenz 'ORBIS'", data.of_orbisartikel(anfrage, "orbis18", "geheim18"))
+
+        Dim artikel As New c__n_net_orbis_artikel()
+        Dim mze As PBLong = 0, art As PBLong = 0
+        artikel.of_parseartikel(anfrage, mze, art)
+        artikel.of_readschnittstellenprofil(mze, "orbis18", "geheim18")
+        Dim answer = XElement.Parse(artikel.of_responseartikel(mze, art))
+        Assert.Equal("KAN", answer.Descendants("Bezeichnung").Single().Value)
+        Assert.Equal(11.9, Double.Parse(answer.Descendants("Preis_Grundeinheit_inkl").Single().Value, Globalization.CultureInfo.InvariantCulture), 6)
+        Assert.Equal("true", answer.Descendants("Durchlaufartikel").Single().Value)
+        Assert.Equal("true", answer.Descendants("Betaeubungsmittel").Single().Value)
+        Assert.Equal({"L1801", "L1801"}, answer.Descendants("Schluessel_Lieferant").Select(Function(e) e.Value).ToArray())
+        Assert.Equal("01234567", answer.Descendants("PZN").Single().Value)
+
+        artikel.of_parseartikel(Request("Artikel_ORBIS", "Lieferstelle", "P18", "externe_Artikelnummer", "A-9999"), mze, art)
+        Assert.Contains("Kein gültiger Artikel!", artikel.of_responseartikel(mze, art))
     End Sub
 
     <Fact>

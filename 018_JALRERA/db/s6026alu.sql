@@ -1,0 +1,1 @@
+CREATE TABLE s6026alu (art integer, lie integer, sno integer, uni varchar(10), lagfak numeric(12,4), lieartnum varchar(20), lieartbez varchar(80), txt varchar(255), hst integer, PRIMARY KEY (art, lie, sno));

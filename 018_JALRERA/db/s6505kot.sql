@@ -1,0 +1,1 @@
+CREATE TABLE s6505kot (art integer, datf timestamp, datt timestamp, koc integer, PRIMARY KEY (art, datf));
