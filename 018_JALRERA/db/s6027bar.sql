@@ -1,1 +1,1 @@
-CREATE TABLE s6027bar (art integer, lie integer, typ integer, barcode varchar(60), uni varchar(10), lagfak numeric(12,4), PRIMARY KEY (art, typ, barcode));
+CREATE TABLE s6027bar (art integer, lie integer, sno integer, typ integer, barcode varchar(60), uni varchar(10), lagfak numeric(12,4), PRIMARY KEY (art, typ, barcode));

@@ -23,20 +23,22 @@ Public Class PartnerArticleTests
                                  "DELETE FROM s6140sta WHERE sta = 1801", "DELETE FROM s8041uni WHERE prf = 1801",
                                  "DELETE FROM x8028tad WHERE tax = '1801'", "DELETE FROM s2007abw WHERE mze = 1801",
                                  "DELETE FROM s6025aun WHERE art = 1801", "DELETE FROM s6026alu WHERE art = 1801",
-                                 "DELETE FROM s6027bar WHERE art = 1801",
+                                 "DELETE FROM s6027bar WHERE art = 1801", "DELETE FROM s6110her WHERE her = 1801",
+                                 "DELETE FROM s6115ahr WHERE art = 1801",
                                  "INSERT INTO s6700mze (mze, mat, bez) VALUES (1801, 'P18', 'Partnerhaus')",
                                  "INSERT INTO s8200srv (srvid, des, logid, logpass) VALUES (1801, 'ORBIS', 'orbis18', 'geheim18')",
                                  "INSERT INTO s1000art (art, artnum, artbez, crd) VALUES (1801, 'A-1801', 'Kanuele', now()), (1802, 'A-1802', 'Spritze', now())",
                                  "UPDATE s1000art SET artcod = 'KAN', uni = 1801, tax = 1801, loe = 0, btm = 1 WHERE art = 1801",
                                  "INSERT INTO s1005arm (art, mze, lie, sta, uniabg, lagfakabg) VALUES (1801, 1801, 1801, 1801, 1801, 1), (1802, 1801, NULL, NULL, NULL, NULL)",
                                  "INSERT INTO s6140sta (sta, lagstat) VALUES (1801, 10)",
-                                 "INSERT INTO s8205kfz (srvid, fmttyp, fmtid) VALUES (1801, 15, 16)",
+                                 "INSERT INTO s8205kfz (srvid, fmttyp, fmtid) VALUES (1801, 15, 16), (1801, 15, 148), (1801, 15, 146), (1801, 15, 153), (1801, 15, 154)",
                                  "INSERT INTO s8041uni (prf, uni, uniext) VALUES (1801, '1801', 'ST')",
                                  "INSERT INTO x8028tad (tax, datf, datt, taxset) VALUES ('1801', '2000-01-01', '2100-01-01', 19)",
                                  "INSERT INTO s2007abw (art, mze, gdp) VALUES (1801, 1801, 10)",
                                  "INSERT INTO s6025aun (art, sno, uni, lagfak, beweg) VALUES (1801, 1, '1801', 1, 3)",
                                  "INSERT INTO s6026alu (art, lie, sno, uni, lagfak, lieartnum, hst) VALUES (1801, 1801, 1, '1801', 1, 'LA-1', 1)",
-                                 "INSERT INTO s6027bar (art, lie, typ, barcode, uni, lagfak) VALUES (1801, 1801, 1, '01234567', '1801', 1)",
+                                 "INSERT INTO s6027bar (art, lie, sno, typ, barcode, uni, lagfak) VALUES (1801, 1801, 1, 1, '01234567', '1801', 1)",
+                                 "INSERT INTO s6110her (her, hidesxl) VALUES (1801, 'Hersteller AG')", "INSERT INTO s6115ahr (art, her) VALUES (1801, 1801)",
                                  "INSERT INTO s1200lie (lie, lienr, des, desxl, str1, plz1, ort1, cur, loe) VALUES (1801, 'L1801', 'Medbedarf', 'Medbedarf GmbH', 'Weg 1', '12345', 'Stadt', 'EUR', 0)",
                                  "INSERT INTO s1207lrm (lie, mze) VALUES (1801, 1801)"}
                     Using command As New OdbcCommand(statement, connection)
@@ -122,6 +124,26 @@ Public Class PartnerArticleTests
 
         artikel.of_parseartikel(Request("Artikel_ORBIS", "Lieferstelle", "P18", "externe_Artikelnummer", "A-9999"), mze, art)
         Assert.Contains("Kein gültiger Artikel!", artikel.of_responseartikel(mze, art))
+    End Sub
+
+    <Fact>
+    Public Sub ExternalArticlesAnswerTheLicenceRefusalAndBehindItTheArticleWithSupplier()
+        Dim anfrage = Request("Artikel_external", "Lieferstelle", "P18", "externe_Artikelnummer", "A-1801")
+        Assert.Contains("Lizenz 'ASANUSART'", data.of_asanusartikel(anfrage))
+        Assert.Contains("Lizenz 'EUNDLART'", data.of_eundlartikel(anfrage))
+        Assert.Contains("Lizenz 'MEDICONNECT'", data.of_mediconnectartikel(anfrage))
+
+        For Each handler As c__n_net_stammdaten_artikel In {New c__n_net_torvorix_artikel(), New c__n_net_ixlano_artikel(), New c__n_net_mediconnect_artikel()}
+            Dim lieferstelle As PBString = "", artnum As PBString = ""
+            handler.of_parseartikel(anfrage, lieferstelle, artnum)
+            Dim mze = handler.of_getmandant(lieferstelle)
+            handler.of_readschnittstellenprofil(mze)
+            Dim answer = XElement.Parse(handler.of_responseartikel(mze, artnum))
+            Assert.Equal("1801", answer.Descendants("interne_Artikelnummer").Single().Value)
+            Assert.Equal("L1801", answer.Descendants("Schluessel_Lieferant").Single().Value)
+            Assert.Equal("01234567", answer.Descendants("PZN").Single().Value)
+            Assert.Contains("Kein gültiger Artikel!", handler.of_responseartikel(mze, "A-9999"))
+        Next
     End Sub
 
     <Fact>

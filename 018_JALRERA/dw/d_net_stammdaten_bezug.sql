@@ -1,0 +1,3 @@
+-- The sources of supply of an article (s6026alu) with the supplier number and the supplier's PZN, GTIN and HIBC
+-- barcodes of the article (s6027bar typ 1, 2, 3).
+SELECT s6026alu.art, s6026alu.lie, s1200lie.lienr, s1200lie.des AS s1200lie_des, s6026alu.uni, s6026alu.lagfak, s6026alu.lieartnum, s6026alu.lieartbez, s6026alu.txt, pzn.barcode AS pzn, ean.barcode AS ean, hibc.barcode AS hibc FROM s6026alu JOIN s1200lie ON s1200lie.lie = s6026alu.lie LEFT JOIN s6027bar pzn ON pzn.art = s6026alu.art AND pzn.lie = s6026alu.lie AND pzn.typ = 1 LEFT JOIN s6027bar ean ON ean.art = s6026alu.art AND ean.lie = s6026alu.lie AND ean.typ = 2 LEFT JOIN s6027bar hibc ON hibc.art = s6026alu.art AND hibc.lie = s6026alu.lie AND hibc.typ = 3

@@ -1,0 +1,2 @@
+-- The sources of supply of an article whose supplier is its manufacturer (hst = 1), for the master data services.
+SELECT s6026alu.art, s6026alu.lie FROM s6026alu WHERE s6026alu.hst = 1
