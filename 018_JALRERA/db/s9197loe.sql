@@ -1,1 +1,1 @@
-CREATE TABLE s9197loe (art integer, mze integer, chd timestamp, PRIMARY KEY (art, mze));
+CREATE TABLE s9197loe (art integer, mze integer, asm integer, chd timestamp);

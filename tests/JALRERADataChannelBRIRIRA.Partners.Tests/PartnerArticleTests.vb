@@ -28,7 +28,7 @@ Public Class PartnerArticleTests
                                  "INSERT INTO s6700mze (mze, mat, bez) VALUES (1801, 'P18', 'Partnerhaus')",
                                  "INSERT INTO s8200srv (srvid, des, logid, logpass) VALUES (1801, 'ORBIS', 'orbis18', 'geheim18')",
                                  "INSERT INTO s1000art (art, artnum, artbez, crd) VALUES (1801, 'A-1801', 'Kanuele', now()), (1802, 'A-1802', 'Spritze', now())",
-                                 "UPDATE s1000art SET artcod = 'KAN', uni = 1801, tax = 1801, loe = 0, btm = 1 WHERE art = 1801",
+                                 "UPDATE s1000art SET artcod = 'KAN', uni = 1801, tax = 1801, loe = 0, btm = 1, typunimed = 1 WHERE art = 1801",
                                  "INSERT INTO s1005arm (art, mze, lie, sta, uniabg, lagfakabg) VALUES (1801, 1801, 1801, 1801, 1801, 1), (1802, 1801, NULL, NULL, NULL, NULL)",
                                  "INSERT INTO s6140sta (sta, lagstat) VALUES (1801, 10)",
                                  "INSERT INTO s8205kfz (srvid, fmttyp, fmtid) VALUES (1801, 15, 16), (1801, 15, 148), (1801, 15, 146), (1801, 15, 153), (1801, 15, 154)",
@@ -131,9 +131,11 @@ Public Class PartnerArticleTests
         Dim anfrage = Request("Artikel_external", "Lieferstelle", "P18", "externe_Artikelnummer", "A-1801")
         Assert.Contains("Lizenz 'ASANUSART'", data.of_asanusartikel(anfrage))
         Assert.Contains("Lizenz 'EUNDLART'", data.of_eundlartikel(anfrage))
+        Assert.Contains("Lizenz 'GALDENO'", data.of_idartikel(anfrage))
         Assert.Contains("Lizenz 'MEDICONNECT'", data.of_mediconnectartikel(anfrage))
 
-        For Each handler As c__n_net_stammdaten_artikel In {New c__n_net_torvorix_artikel(), New c__n_net_ixlano_artikel(), New c__n_net_mediconnect_artikel()}
+        For Each handler As c__n_net_stammdaten_artikel In {New c__n_net_torvorix_artikel(), New c__n_net_ixlano_artikel(),
+                                                            New c__n_net_galdeno_artikel(), New c__n_net_mediconnect_artikel()}
             Dim lieferstelle As PBString = "", artnum As PBString = ""
             handler.of_parseartikel(anfrage, lieferstelle, artnum)
             Dim mze = handler.of_getmandant(lieferstelle)

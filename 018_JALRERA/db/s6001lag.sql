@@ -1,0 +1,1 @@
+CREATE TABLE s6001lag (lag integer PRIMARY KEY, mat varchar(20), des varchar(40));

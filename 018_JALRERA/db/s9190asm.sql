@@ -1,0 +1,1 @@
+CREATE TABLE s9190asm (asm integer PRIMARY KEY, asmdes varchar(60), mze integer);
