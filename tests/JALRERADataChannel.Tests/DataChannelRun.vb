@@ -2,8 +2,8 @@ Imports System.Net
 Imports System.Net.Sockets
 
 ''' <summary>
-''' Runs out/sqServiceTest.exe from a temp copy of the data channel's files, with the data channel
-''' plugin in settings.xml, the given sqDataChannel config file and the API on a free port.
+''' Runs out/sqServiceTest.exe from a temp copy of out/, with the data channel plugin in settings.xml
+''' (and the given further categories), the given sqDataChannel config file and the API on a free port.
 ''' </summary>
 Public Class DataChannelRun
     Implements IDisposable
@@ -11,11 +11,6 @@ Public Class DataChannelRun
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "sqdc-" & Guid.NewGuid().ToString("N"))
     Public ReadOnly ApiPort As Integer = FreePort()
     Private m_process As Process
-
-    Private Shared ReadOnly Files As String() = {"JALRERA.Common.dll", "SQ.Service.Core.dll", "sqServiceTest.exe", "sqServiceTest.exe.config",
-        "JALRERA.DataChannel.dll", "JALRERA.DataChannel.Common.dll", "JALRERA.DataChannel.OCI.dll", "oci_ok.html", "Stubble.Core.dll",
-        "System.Buffers.dll", "System.Collections.Immutable.dll", "System.Memory.dll", "System.Numerics.Vectors.dll",
-        "System.Runtime.CompilerServices.Unsafe.dll", "System.Threading.Tasks.Extensions.dll"}
 
     Public Shared ReadOnly Property OutFolder As String
         Get
@@ -36,13 +31,16 @@ Public Class DataChannelRun
     End Function
 
     ''' <summary>
-    ''' Copies the files, the tests' add-on DLL, the config file and settings.xml, then starts the
+    ''' Copies out/, the tests' add-on DLL, the config file and settings.xml, then starts the
     ''' console service.
     ''' </summary>
-    Public Sub New(dataChannelConfig As XElement)
+    Public Sub New(dataChannelConfig As XElement, ParamArray categories As XElement())
         Directory.CreateDirectory(Folder)
-        For Each f In Files
-            File.Copy(Path.Combine(OutFolder, f), Path.Combine(Folder, f))
+        For Each d In Directory.GetDirectories(OutFolder, "*", SearchOption.AllDirectories)
+            Directory.CreateDirectory(d.Replace(OutFolder, Folder))
+        Next
+        For Each f In Directory.GetFiles(OutFolder, "*", SearchOption.AllDirectories)
+            File.Copy(f, f.Replace(OutFolder, Folder))
         Next
         Dim addOnDll = New Uri(GetType(EchoAddOn).Assembly.CodeBase).LocalPath
         File.Copy(addOnDll, Path.Combine(Folder, Path.GetFileName(addOnDll)))
@@ -66,6 +64,7 @@ Public Class DataChannelRun
                             <Entry Name="ConfigFile"><Value>dc-test.config</Value></Entry>
                         </Entries>
                     </Category>
+                    <%= categories %>
                 </Categories>
             </SqSettings>.ToString())
         Dim psi As New ProcessStartInfo("mono", "sqServiceTest.exe") With {.WorkingDirectory = Folder, .UseShellExecute = False,

@@ -1,0 +1,78 @@
+Imports System.Data.Odbc
+
+''' <summary>
+''' The BRIRIRA add-on as the data channel starts it: InitDB on the shipped ZENTENOR\zentenor.ini against the
+''' ZENTENOR database (018_JALRERA/db/setup.sh, DSN ZENTENOR), and the message queue s8600amq.
+''' </summary>
+Public Class ZentenorAddOnTests
+
+    Private Shared Function Config(hostPort As Integer) As XElement
+        Return <Configuration>
+                   <MessageQueueIntervall>5</MessageQueueIntervall>
+                   <Hosts>
+                       <Host Name="ZENTENOR3Service">
+                           <Type>BRIRIRA</Type>
+                           <AddOn>JALRERA.DataChannel.BRIRIRA.dll</AddOn>
+                           <Port><%= hostPort %></Port>
+                           <IniFile>ZENTENOR\zentenor.ini</IniFile>
+                           <IniSection>Database</IniSection>
+                           <Partners>
+                               <Partner Name="MUSE">
+                                   <Type>MUSE</Type>
+                                   <Adress>localhost</Adress>
+                                   <Port><%= DataChannelRun.FreePort() %></Port>
+                                   <User>
+                                       <LoginName>muse</LoginName>
+                                       <CryptedPassWord>muse</CryptedPassWord>
+                                   </User>
+                                   <PartnerID>MUSE</PartnerID>
+                               </Partner>
+                           </Partners>
+                       </Host>
+                   </Hosts>
+               </Configuration>
+    End Function
+
+    Private Shared Function Post(url As String, password As String, type As String, Optional rest As XElement = Nothing) As XElement
+        Return XElement.Parse(DataChannelRun.Request("POST", url,
+            <Request><User><login>muse</login><password><%= password %></password></User><Type><%= type %></Type><%= rest %></Request>.ToString()))
+    End Function
+
+    Private Shared Function Count(sql As String) As Integer
+        Using connection As New OdbcConnection("DSN=ZENTENOR;UID=jalrera;PWD=jalrera"), command As New OdbcCommand(sql, connection)
+            connection.Open()
+            Return CInt(command.ExecuteScalar())
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub TheAddOnStartsOnTheShippedIniAndAnswersFromTheDatabase()
+        Dim port = DataChannelRun.FreePort()
+        Using run As New DataChannelRun(Config(port))
+            Dim url = String.Format("http://localhost:{0}/ZENTENOR3Service/Message", port)
+            Assert.StartsWith("A3 24.0", Post(url, "muse", "Version")...<Version>.Value)
+            Assert.Equal("1", Post(url, "muse", "GibtEsNicht").<Return>.Value)
+            Assert.Equal("-3", Post(url, "falsch", "Version").<Return>.Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ANotifyMessageIsQueuedHandledAndArchived()
+        Dim port = DataChannelRun.FreePort()
+        Dim mark = Guid.NewGuid().ToString("N")
+        Dim keep = <Category Name="BRIRIRA-Service"><Entries><Entry Name="Zentenor3MessageArchive-KeepDayCount"><Value>1</Value></Entry></Entries></Category>
+        Using run As New DataChannelRun(Config(port), keep)
+            Dim url = String.Format("http://localhost:{0}/ZENTENOR3Service/Message", port)
+            Dim answer = Post(url, "muse", "Umbuchung", <ID><Key>Umbuchung</Key><Value><%= mark %></Value></ID>)
+            Assert.Equal("1", answer.<Return>.Value)
+            Dim archived = 0
+            For i = 1 To 60
+                archived = Count("SELECT count(*) FROM s8600arc WHERE typ = 'Umbuchung' AND msg LIKE '%" & mark & "%'")
+                If archived > 0 Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Assert.Equal(1, archived)
+            Assert.Equal(0, Count("SELECT count(*) FROM s8600amq WHERE msg LIKE '%" & mark & "%'"))
+        End Using
+    End Sub
+End Class
