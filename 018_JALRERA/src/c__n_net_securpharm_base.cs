@@ -43,9 +43,9 @@ internal class c__n_net_securpharm_base : c__n_sys
 	}
 
 	/// <summary>
-	/// Copies the request into one new row of ads_xml: every column whose dbName is "XML_&lt;path&gt;"
-	/// gets the text of the element &lt;path&gt; below the root element. A missing or empty element
-	/// leaves the column unset.
+	/// Copies the request into one new row of ads_xml: every column gets the text of the element
+	/// below the root element whose name is the column's name in any case (column Ppn, element PPN).
+	/// A missing or empty element leaves the column unset.
 	/// </summary>
 	public virtual PBLong of_parsexml(c__n_net_errorsecurpharm an_error, c__ds_sys ads_xml, [PBReadOnly] PBString as_xml)
 	{
@@ -53,9 +53,7 @@ internal class c__n_net_securpharm_base : c__n_sys
 		PBLong ll_row = PBLong.DefaultValue;
 		PBLong ll_col = PBLong.DefaultValue;
 		PBString ls_name = PBString.DefaultValue;
-		PBString ls_dbname = PBString.DefaultValue;
 		XmlDocument lxml_doc = new XmlDocument();
-		XmlNode lxml_node = null;
 
 		lxml_doc.XmlResolver = null;
 		lxml_doc.LoadXml((string)as_xml);
@@ -63,11 +61,9 @@ internal class c__n_net_securpharm_base : c__n_sys
 		for (ll_col = 1; ll_col <= ll_colcnt; ll_col++)
 		{
 			ls_name = ads_xml.Describe("#" + PBSystemFunctions.String(ll_col) + ".Name");
-			ls_dbname = ads_xml.Describe("#" + PBSystemFunctions.String(ll_col) + ".dbName");
-			if (PBSystemFunctions.Left(ls_dbname, 4) == "XML_")
+			foreach (XmlNode lxml_node in lxml_doc.DocumentElement.ChildNodes)
 			{
-				lxml_node = lxml_doc.DocumentElement.SelectSingleNode((string)PBSystemFunctions.Mid(ls_dbname, 5));
-				if (lxml_node != null && lxml_node.FirstChild != null)
+				if (lxml_node is XmlElement && string.Equals(lxml_node.Name, (string)ls_name, System.StringComparison.OrdinalIgnoreCase) && lxml_node.FirstChild != null)
 				{
 					this.of_setitem(ads_xml, ll_row, ls_name, (PBString)lxml_node.FirstChild.Value);
 				}
@@ -110,7 +106,7 @@ internal class c__n_net_securpharm_base : c__n_sys
 
 	/// <summary>
 	/// The Return block: Status "true" (ok) or "false" (error), as SecurPharmDB reads it, then one
-	/// Message element per error held in an_error.
+	/// Msg element per error held in an_error.
 	/// </summary>
 	public virtual void of_exportxml_return(c__n_net_xmlwrite an_xmlwrite, c__n_net_errorsecurpharm an_error, PBBoolean ab_ok)
 	{
@@ -124,7 +120,7 @@ internal class c__n_net_securpharm_base : c__n_sys
 			ll_count = an_error.of_getcount();
 			for (ll_i = 1; ll_i <= ll_count; ll_i++)
 			{
-				an_xmlwrite.of_writeelementstring(c__mwi_securpharmxml.element__message, an_error.of_geterrormsg(ll_i));
+				an_xmlwrite.of_writeelementstring(c__mwi_securpharmxml.element__msg, an_error.of_geterrormsg(ll_i));
 			}
 		}
 		an_xmlwrite.of_writeendelement();

@@ -1,0 +1,2 @@
+-- The errors an n_net_Error collects (external: no SELECT).
+-- columns: errorid long, errormsg char(4000)

@@ -1,0 +1,1 @@
+-- columns: user char(40), password char(40), partner char(40)
