@@ -10,6 +10,7 @@
 //     -- table: s1000art                    (the update table; none: the DataStore does not update)
 //     -- key: art, mze                      (key columns, by DataStore column name)
 //     -- columns: art long, bez char(40)    (names and types, for use before the first Retrieve)
+//     -- initial: allowed = 1               (initial values of columns in a new row)
 //     -- sort: mze A, art D                 (sort criteria: Sort() and every Retrieve sort by them)
 //     -- group: mze; art, lag               (group expressions, levels 1, 2... separated by ";")
 //     -- compute: cf_x = if(a > 0, a, 0)    (a computed column, one a line; "cf_x char(10) = ..." gives its type)
@@ -114,6 +115,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             public bool Key;
             public bool Update = true;
             public string Tag = "";
+            public string Initial;
             public DWExpression Compute;
             public Type Clr { get { return ClrType(Type); } }
         }
@@ -243,6 +245,14 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
                                 data.Columns.Insert(data.Columns.Count(x => x.Compute == null), new Column { Name = parts[0].ToLowerInvariant(), Type = parts.Length > 1 ? parts[1].Trim().ToLowerInvariant() : "char(255)" });
                             }
                             columnsKnown = data.Columns.Count(c => c.Compute == null) > 0;
+                            break;
+                        case "initial":
+                            foreach (string c in SplitList(value))
+                            {
+                                string[] parts = c.Split('=');
+                                Column ic = data.Columns.FirstOrDefault(x => x.Name == parts[0].Trim().ToLowerInvariant());
+                                if (ic != null) ic.Initial = parts[1].Trim();
+                            }
                             break;
                         case "sort": sort = value; break;
                         case "group": groups = value.Split(';').Select(g => SplitTopLevel(g).Select(x => DWExpression.Parse(x)).ToArray()).ToList(); break;
@@ -436,7 +446,10 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
         private Row NewRow()
         {
             int n = data.Columns.Count;
-            return new Row { Values = new object[n], Original = new object[n], Modified = new bool[n], IsNew = true };
+            Row r = new Row { Values = new object[n], Original = new object[n], Modified = new bool[n], IsNew = true };
+            for (int i = 0; i < n; i++)
+                if (data.Columns[i].Initial != null) r.Values[i] = Convert.ChangeType(data.Columns[i].Initial, data.Columns[i].Clr, CultureInfo.InvariantCulture);
+            return r;
         }
 
         private static void Widen(Row row, int count)
@@ -1088,6 +1101,9 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             string sql = BindArguments(select, args, out values);
             if (Preview(PBSQLPreviewFunction.PreviewFunctionRetrieve, PBSQLPreviewType.PreviewSelect, ref sql, PBDWBuffer.Primary, 0) == 1)
                 return new PBLong(-1);
+            // SELECT TOP n (the code's SQL Server form, e.g. from a load-top adaptor) as PostgreSQL's LIMIT n
+            Match top = Regex.Match(sql, @"^(\s*SELECT\s+(?:DISTINCT\s+)?)TOP\s+(\d+)\s+", RegexOptions.IgnoreCase);
+            if (top.Success) sql = top.Groups[1].Value + sql.Substring(top.Length) + " LIMIT " + top.Groups[2].Value;
             try
             {
                 using (OdbcCommand cmd = transaction.NewCommand(sql, values))

@@ -1,0 +1,1 @@
+CREATE TABLE s6027bar (art integer, barcode varchar(80), typ integer);

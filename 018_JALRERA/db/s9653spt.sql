@@ -1,0 +1,1 @@
+CREATE TABLE s9653spt (sppid integer, sno integer, status integer, processingstart timestamp, httpstatus integer, responsetime integer, transserver varchar(40), code varchar(40), state varchar(40), reason varchar(255), hid varchar(40), errtxt varchar(4000), crd timestamp DEFAULT now(), PRIMARY KEY (sppid, sno));

@@ -1,0 +1,2 @@
+-- columns: action long, pzn char(20), ppn char(20), lotnumber char(40), serialnumber char(40), clientid long, allowed long, code char(40), reason char(255)
+-- initial: allowed = 1

@@ -1,0 +1,1 @@
+-- columns: id long

@@ -1,0 +1,1 @@
+-- columns: action long, ppn char(20), lotnumber char(40), serialnumber char(40)

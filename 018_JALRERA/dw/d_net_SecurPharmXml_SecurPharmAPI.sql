@@ -1,0 +1,1 @@
+-- columns: id long, sno long, status long, pzn char(20), ppn char(20), lotnumber char(40), serialnumber char(40), clientid long, transclient char(40), transserver char(40), httpstatus long, code char(40), state char(40), reason char(255), handlingmessageid char(40), msg char(4000), time long, allowed long, processingcount long

@@ -1,0 +1,1 @@
+SELECT sppid, actioncode, mze, code, crd FROM s9650spp

@@ -1,0 +1,1 @@
+SELECT sppid, actioncode, transserver, crd FROM s9650spp

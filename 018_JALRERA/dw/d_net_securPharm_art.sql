@@ -1,0 +1,1 @@
+SELECT s1000art.art AS s1000art_art, s1000art.verifikation AS s1000art_verifikation, s1000art.veribeginn AS s1000art_veribeginn, s1005arm.securpharmchk AS s1005arm_securpharmchk FROM s1000art, s1005arm WHERE s1005arm.art = s1000art.art
