@@ -25,6 +25,11 @@ Public Class PluginHost
     Private ReadOnly m_service As Process
 
     Public Sub New()
+        Me.New(Nothing)
+    End Sub
+
+    ''' <summary>With an ODBC data source: the copy also gets mwi.ini on it, out/'s folders (dw, ...) and the certificate file.</summary>
+    Protected Sub New(dsn As String)
         If Environment.GetEnvironmentVariable("MONO_IOMAP") Is Nothing AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
             Throw New InvalidOperationException("Run the tests with MONO_IOMAP=all set.")
         End If
@@ -39,6 +44,15 @@ Public Class PluginHost
         For Each f In Directory.GetFiles(outDir, "*.dll").Concat({Path.Combine(outDir, "sqServiceTest.exe")})
             File.Copy(f, Path.Combine(m_folder, Path.GetFileName(f)))
         Next
+        If dsn IsNot Nothing Then
+            For Each f In Directory.GetFiles(outDir, "*", SearchOption.AllDirectories).Where(Function(x) Path.GetDirectoryName(x) <> outDir)
+                Directory.CreateDirectory(Path.GetDirectoryName(m_folder & f.Substring(outDir.Length)))
+                File.Copy(f, m_folder & f.Substring(outDir.Length))
+            Next
+            File.WriteAllText(Path.Combine(m_folder, "mwi.ini"), Text.RegularExpressions.Regex.Replace(File.ReadAllText(Path.Combine(outDir, "mwi.ini")), "DSN=[^;]*", "DSN=" & dsn))
+            Directory.CreateDirectory(Path.Combine(m_folder, "Certificate"))
+            File.Copy(Path.Combine(CertFolder, "users", CertificateId & ".p12"), Path.Combine(m_folder, "Certificate", CertificateId & ".p12"), True)
+        End If
         File.WriteAllText(Path.Combine(m_folder, "sqServiceTest.exe.config"),
                           Text.RegularExpressions.Regex.Replace(File.ReadAllText(Path.Combine(outDir, "sqServiceTest.exe.config")), "localhost:\d+/", "localhost:" & ApiPort & "/"))
         File.WriteAllText(Path.Combine(m_folder, "settings.xml"),
@@ -58,6 +72,7 @@ Public Class PluginHost
                             <Entry Name="Port"><Value><%= PluginPort %></Value></Entry>
                             <Entry Name="UrlAuthentication"><Value><%= ServerUrl %></Value></Entry>
                             <Entry Name="UrlPharmacy"><Value><%= ServerUrl %></Value></Entry>
+                            <%= If(dsn Is Nothing, Nothing, {<Entry Name="Kommunikationspartner"><Value>SecurPharm</Value></Entry>, <Entry Name="NotificationWaitingTime"><Value>2</Value></Entry>}) %>
                         </Entries>
                     </Category>
                 </Categories>
