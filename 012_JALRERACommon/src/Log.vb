@@ -13,6 +13,7 @@ Public Class Log
    Public Shared SecPharmLogDebug As Boolean
 
    Private Shared m_distinctWarningsMap As New Dictionary(Of String, Boolean)()
+   Private Shared m_appLog As New Global.Microsoft.VisualBasic.Logging.Log()
 
    ''' <summary>
    ''' Only the exact lower-case app setting "true" turns SQL logging on; this overwrites the
@@ -470,7 +471,7 @@ Public Class Log
 	Protected Shared Sub WriteEntry(text As String, ctx1 As String, ctx2 As String, tet As TraceEventType)
 		Dim s As String = FormatEntry(text, ctx1, ctx2)
 		If tet = TraceEventType.Critical OrElse tet = TraceEventType.[Error] Then
-			My.Application.Log.WriteEntry(s, tet)
+			m_appLog.WriteEntry(s, tet)
 		End If
 
 		FileLogging.Write(tet, s)

@@ -115,6 +115,36 @@ Public Class ServiceTests
     End Sub
 
     <Fact>
+    Public Sub ErrorEntriesOfEveryThreadLandInTheDailyLog()
+        FileLogging.Init("errors", True)
+        Dim id = Guid.NewGuid().ToString()
+        Log.Error("test thread " & id)
+        Dim t As New Threading.Thread(Sub() Log.Error("other thread " & id))
+        t.Start()
+        t.Join()
+        Dim folder = Path.GetDirectoryName(New Microsoft.VisualBasic.Logging.FileLogTraceListener("probe").FullLogFileName)
+        Dim text = ""
+        For Each f In Directory.GetFiles(folder, "*-" & Now.ToString("yyyy-MM-dd") & ".log")
+            Using reader As New StreamReader(New FileStream(f, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+                text &= reader.ReadToEnd()
+            End Using
+        Next
+        Assert.Contains("test thread " & id, text)
+        Assert.Contains("other thread " & id, text)
+    End Sub
+
+    <Fact>
+    Public Sub IniWriteChangesTheOneKeyAndKeepsEveryOtherLine()
+        Dim file = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "w.ini")
+        IO.File.WriteAllText(file, "; note" & vbCrLf & "[Header]" & vbCrLf & "SystemID=1" & vbCrLf & "; x" & vbCrLf & "[B]" & vbCrLf & "K=v" & vbCrLf, New Text.UTF8Encoding(False))
+        Dim ini As New IniFile(file)
+        ini.WriteString("header", "SystemID", "2")
+        ini.WriteString("B", "New", "n")
+        Assert.Equal("; note" & vbCrLf & "[Header]" & vbCrLf & "SystemID=2" & vbCrLf & "; x" & vbCrLf & "[B]" & vbCrLf & "K=v" & vbCrLf & "New=n" & vbCrLf, Text.Encoding.ASCII.GetString(IO.File.ReadAllBytes(file)))
+        Assert.Equal("2", New IniFile(file).GetString("Header", "SystemID", ""))
+    End Sub
+
+    <Fact>
     Public Sub SettingsGiveDefaultsForMissingOrUnreadableValues()
         WriteSettings(Cat("A", "Number", "x12", "Flag", "1", "Text", "t"))
         Settings.ReadFromFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "settings.xml"))
