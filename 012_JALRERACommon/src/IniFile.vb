@@ -39,7 +39,7 @@ Public Class IniFile
     End Function
 
     ''' <summary>
-    ''' Sets the key and writes the whole file at once (as the Windows profile API does).
+    ''' Sets the key and writes the whole file at once (as the Windows profile API does), other lines unchanged.
     ''' </summary>
     Public Sub WriteString(section As String, key As String, value As String)
         Dim entries As Dictionary(Of String, String) = Nothing
@@ -48,13 +48,29 @@ Public Class IniFile
             m_sections(section) = entries
         End If
         entries(key) = value
-        Dim sb As New Text.StringBuilder()
-        For Each s In m_sections
-            sb.AppendLine("[" & s.Key & "]")
-            For Each e In s.Value
-                sb.AppendLine(e.Key & "=" & e.Value)
-            Next
+        Dim content = IO.File.ReadAllText(m_fileName, Text.Encoding.Default)
+        Dim nl = If(content.Contains(vbCrLf), vbCrLf, vbLf)
+        Dim lines = content.Split({nl}, StringSplitOptions.None).ToList()
+        Dim inSection = False, at = -1, found = -1
+        For i = 0 To lines.Count - 1
+            Dim line = lines(i).Trim()
+            If line.StartsWith("[") AndAlso line.EndsWith("]") Then
+                If inSection Then Exit For
+                inSection = String.Equals(line.Substring(1, line.Length - 2).Trim(), section, StringComparison.OrdinalIgnoreCase)
+                If inSection Then at = i + 1
+            ElseIf inSection AndAlso line.Contains("=") AndAlso Not line.StartsWith(";") Then
+                at = i + 1
+                If String.Equals(line.Substring(0, line.IndexOf("="c)).Trim(), key, StringComparison.OrdinalIgnoreCase) Then found = i : Exit For
+            End If
         Next
-        IO.File.WriteAllText(m_fileName, sb.ToString(), Text.Encoding.Default)
+        If found >= 0 Then
+            lines(found) = key & "=" & value
+        ElseIf at >= 0 Then
+            lines.Insert(at, key & "=" & value)
+        Else
+            If lines.Last() = "" Then lines.RemoveAt(lines.Count - 1)
+            lines.AddRange({"[" & section & "]", key & "=" & value, ""})
+        End If
+        IO.File.WriteAllBytes(m_fileName, Text.Encoding.Default.GetBytes(String.Join(nl, lines)))
     End Sub
 End Class
