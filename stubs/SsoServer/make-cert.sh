@@ -14,4 +14,4 @@ if [ ! -f "$dir/sso-localhost.pfx" ]; then
     -inkey "$tmp/key.pem" -in "$tmp/cert.pem" -out "$dir/sso-localhost.pfx"
   rm -rf "$tmp"
 fi
-openssl pkcs12 -in "$dir/sso-localhost.pfx" -passin pass:localhost -nokeys 2>/dev/null | openssl x509 -noout -fingerprint -sha1
+openssl pkcs12 -in "$dir/sso-localhost.pfx" -passin pass:localhost -nokeys 2>/dev/null | openssl x509 -noout -fingerprint -sha1 | sed "s/.*=//; s/://g"
