@@ -36,8 +36,9 @@ Public Class PluginHost
         m_server = Run("mono", String.Format("SecurPharmServer.exe {0} SecurPharmServer/server.pfx localhost SecurPharmServer/users SecurPharmServer/packs.txt", ServerPort), outDir)
 
         Directory.CreateDirectory(m_folder)
-        For Each f In Directory.GetFiles(outDir, "*.dll").Concat({Path.Combine(outDir, "sqServiceTest.exe")})
-            File.Copy(f, Path.Combine(m_folder, Path.GetFileName(f)))
+        Directory.CreateDirectory(Path.Combine(m_folder, "ZENTENOR"))
+        For Each f In Directory.GetFiles(outDir, "*.dll").Concat(Directory.GetFiles(Path.Combine(outDir, "ZENTENOR"), "*.dll")).Concat({Path.Combine(outDir, "sqServiceTest.exe")})
+            File.Copy(f, Path.Combine(m_folder, f.Substring(outDir.Length + 1)))
         Next
         File.WriteAllText(Path.Combine(m_folder, "sqServiceTest.exe.config"),
                           Text.RegularExpressions.Regex.Replace(File.ReadAllText(Path.Combine(outDir, "sqServiceTest.exe.config")), "localhost:\d+/", "localhost:" & ApiPort & "/"))
