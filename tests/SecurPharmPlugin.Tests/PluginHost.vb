@@ -41,8 +41,9 @@ Public Class PluginHost
         m_server = Run("mono", String.Format("SecurPharmServer.exe {0} SecurPharmServer/server.pfx localhost SecurPharmServer/users SecurPharmServer/packs.txt", ServerPort), outDir)
 
         Directory.CreateDirectory(m_folder)
-        For Each f In Directory.GetFiles(outDir, "*.dll").Concat({Path.Combine(outDir, "sqServiceTest.exe")})
-            File.Copy(f, Path.Combine(m_folder, Path.GetFileName(f)))
+        Directory.CreateDirectory(Path.Combine(m_folder, "ZENTENOR"))
+        For Each f In Directory.GetFiles(outDir, "*.dll").Concat(Directory.GetFiles(Path.Combine(outDir, "ZENTENOR"), "*.dll")).Concat({Path.Combine(outDir, "sqServiceTest.exe")})
+            File.Copy(f, Path.Combine(m_folder, f.Substring(outDir.Length + 1)))
         Next
         If dsn IsNot Nothing Then
             For Each f In Directory.GetFiles(outDir, "*", SearchOption.AllDirectories).Where(Function(x) Path.GetDirectoryName(x) <> outDir)
