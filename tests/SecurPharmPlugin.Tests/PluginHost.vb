@@ -48,7 +48,7 @@ Public Class PluginHost
         If dsn IsNot Nothing Then
             For Each f In Directory.GetFiles(outDir, "*", SearchOption.AllDirectories).Where(Function(x) Path.GetDirectoryName(x) <> outDir)
                 Directory.CreateDirectory(Path.GetDirectoryName(m_folder & f.Substring(outDir.Length)))
-                File.Copy(f, m_folder & f.Substring(outDir.Length))
+                File.Copy(f, m_folder & f.Substring(outDir.Length), True)
             Next
             File.WriteAllText(Path.Combine(m_folder, "mwi.ini"), Text.RegularExpressions.Regex.Replace(File.ReadAllText(Path.Combine(outDir, "mwi.ini")), "DSN=[^;]*", "DSN=" & dsn))
             Directory.CreateDirectory(Path.Combine(m_folder, "Certificate"))
