@@ -37,6 +37,7 @@ Public Class RowaPlugin
     Public Overrides Sub [Stop]()
         Log.Info("Stopping RowaPlugin...")
         If m_rp IsNot Nothing Then m_rp.Dispose()
+        m_rp = Nothing
         MyBase.Stop()
     End Sub
 

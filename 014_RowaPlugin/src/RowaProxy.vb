@@ -570,7 +570,7 @@ Public Class RowaProxy
     End Function
 
     Private Function GetZENTENORServiceURL() As String
-        Return "http://localhost:" & (New SqDataChannelConfig).GetHostPorts("ZENTENOR3Service").FirstOrDefault() & "/ZENTENOR3Service/message"
+        Return "http://localhost:" & (New SqDataChannelConfig).GetHostPorts("ZENTENOR3Service").FirstOrDefault() & "/ZENTENOR3Service/Message"
     End Function
 
     Private Function MaskPassword(ByVal text As String) As String
@@ -596,6 +596,7 @@ Public Class RowaProxy
 
     Friend Sub Dispose()
         m_rss.Dispose()
+        If m_Server IsNot Nothing Then m_Server.Close()
 
         m_rowaFileThreadRunning = False
     End Sub

@@ -18,7 +18,7 @@ Public Class RowaHost
     Public ReadOnly Zentenor As ZentenorListener
 
     Private ReadOnly m_dir As String
-    Private ReadOnly m_pm As PluginManager
+    Friend ReadOnly m_pm As PluginManager
 
     Public Sub New()
         ' The plugin writes its buffer files as PATHBUFFER & "\" & name.
@@ -76,7 +76,10 @@ Public Class RowaHost
         m_pm.Run()
         WaitForPort(PluginPort)
         WaitForPort(RobotPort)
+        FillStock()
+    End Sub
 
+    Public Sub FillStock()
         ' The robot's stock: S-1 x2, S-2 x1 (stock info), O-1 x3, O-2 x1 (output).
         For Each pack In {"S-1;B1;2027-01-31;", "S-1;B2;2027-03-31;", "S-2;B1;2027-02-28;", "O-1;B1;2027-01-31;", "O-1;B1;2027-02-28;", "O-1;B2;2027-03-31;", "O-2;B1;2027-01-31;"}
             If Not PutPack(pack).StartsWith("STORED") Then Throw New InvalidOperationException("robot did not store " & pack)
@@ -91,7 +94,7 @@ Public Class RowaHost
         Return port
     End Function
 
-    Private Shared Sub WaitForPort(port As Integer)
+    Public Shared Sub WaitForPort(port As Integer)
         For i = 1 To 100
             Try
                 Using c As New TcpClient("127.0.0.1", port)

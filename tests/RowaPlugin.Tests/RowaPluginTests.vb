@@ -136,6 +136,17 @@ Public Class RowaPluginTests
     End Function
 
     <Fact>
+    Public Sub StopClosesThePorts_StartOpensThemAgain()
+        m_host.m_pm.Stop()
+        Assert.Throws(Of Net.Sockets.SocketException)(Sub() Call New Net.Sockets.TcpClient("127.0.0.1", m_host.PluginPort).Close())
+        m_host.m_pm.Run()
+        RowaHost.WaitForPort(m_host.PluginPort)
+        RowaHost.WaitForPort(m_host.RobotPort)
+        m_host.FillStock()
+        Assert.Equal("Ready", m_host.Send(<Request><Type>RowaState</Type></Request>).<State>.Value)
+    End Sub
+
+    <Fact>
     Public Sub InvalidXml_IsAnsweredWithError()
         Using wc As New Net.WebClient()
             Dim answer = XElement.Parse(wc.UploadString("http://127.0.0.1:" & m_host.PluginPort & "/", "no xml"))

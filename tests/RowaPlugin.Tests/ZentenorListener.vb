@@ -1,4 +1,5 @@
 ' Test helper: the ZENTENOR service's message URL as the Rowa plugin posts to it, on a local port.
+' Like the data channel, it serves only /ZENTENOR3Service/Message (case-sensitive, else 404).
 ' It keeps what it is sent and answers from it: a RowaInputRequest is allowed with the scan code as
 ' article id, anything else is taken with Status 1, unless a test sets Answer. Down closes the
 ' port (nothing listening), Up opens it again.
@@ -45,6 +46,11 @@ Public Class ZentenorListener
         Try
             While True
                 Dim ctx = listener.GetContext()
+                If ctx.Request.Url.AbsolutePath <> "/ZENTENOR3Service/Message" Then
+                    ctx.Response.StatusCode = 404
+                    ctx.Response.Close()
+                    Continue While
+                End If
                 Dim body As XElement
                 Using r As New StreamReader(ctx.Request.InputStream)
                     body = XElement.Parse(r.ReadToEnd())
