@@ -1,3 +1,4 @@
+using System.Xml;
 using Sybase.PowerBuilder;
 
 /// <summary>
@@ -80,6 +81,40 @@ internal class c__n_net_rowa_base : c__n_sys
 			la_replace[la_replace.Extend(2)] = ln_dddw.of_gets8205kfz().of_getlabel_format(c__mwc_fmtid.rowa_wwks2__152);
 			an_error.of_adderrmsg_2_345252223(c__n_net_error.consterror_prfnotfound, la_replace);
 			return c__const.error;
+		}
+		return c__const.ok;
+	}
+
+	/// <summary>
+	/// One row of ads_xmlpack per Pack element of the message: each column whose dbName is "XML_" and
+	/// a path takes the text of that path below the Pack (as n_net_Rowa_Kommissionierung reads it).
+	/// </summary>
+	public virtual PBLong of_parsexml(c__ds_sys ads_xmlpack, [PBReadOnly] PBString as_xml)
+	{
+		PBLong ll_row = PBLong.DefaultValue;
+		PBLong ll_j = PBLong.DefaultValue;
+		PBLong ll_count = PBSystemFunctions.Long(ads_xmlpack.Describe("DataWindow.Column.Count"));
+		PBString ls_dbname = PBString.DefaultValue;
+		XmlDocument lxml_doc = new XmlDocument();
+		XmlNode lxml_node = null;
+
+		lxml_doc.XmlResolver = null;
+		lxml_doc.LoadXml(as_xml);
+		foreach (XmlNode lxml_pack in lxml_doc.DocumentElement.SelectNodes(c__mwi_rowaxml.node__pack))
+		{
+			ll_row = ads_xmlpack.InsertRow(0);
+			for (ll_j = 1; ll_j <= ll_count; ll_j++)
+			{
+				ls_dbname = ads_xmlpack.Describe("#" + PBSystemFunctions.String(ll_j) + ".dbName");
+				if (PBSystemFunctions.Left(ls_dbname, 4) == "XML_")
+				{
+					lxml_node = lxml_pack.SelectSingleNode(PBSystemFunctions.Mid(ls_dbname, 5));
+					if (lxml_node != null && lxml_node.FirstChild != null)
+					{
+						of_setitem(ads_xmlpack, ll_row, ads_xmlpack.Describe("#" + PBSystemFunctions.String(ll_j) + ".Name"), lxml_node.FirstChild.Value);
+					}
+				}
+			}
 		}
 		return c__const.ok;
 	}

@@ -106,8 +106,8 @@ namespace Sybase.PowerBuilder
         private dynamic Read(object v) { return v != null && (_elementType == typeof(PBString) || typeof(PBStructure).IsAssignableFrom(_elementType)) ? v : new PBAny(v); }
         public dynamic this[int index] { get { return Read(GetAt(Offset(index))); } set { SetAt(Offset(index), (object)value); } }
         public dynamic this[PBLong index] { get { return this[index.Value]; } set { this[index.Value] = (object)value; } }
-        /// <summary>Index with a flag (set by the generated wrappers); the flag changes nothing here.</summary>
-        public dynamic this[int index, bool flag] { get { return this[index]; } set { this[index] = (object)value; } }
+        /// <summary>Index with a flag (set by the generated wrappers for an element passed by reference): an unbounded array grows to it.</summary>
+        public dynamic this[int index, bool flag] { get { if (flag && _bounds == null) while (_items.Count < index) _items.Add(NewElement()); return this[index]; } set { this[index] = (object)value; } }
         public dynamic this[PBLong index, bool flag] { get { return this[index.Value]; } set { this[index.Value] = (object)value; } }
         public dynamic this[int i1, int i2] { get { return new PBAny(GetAt(Offset(new[] { i1, i2 }))); } set { SetAt(Offset(new[] { i1, i2 }), (object)value); } }
         public dynamic this[int i1, int i2, int i3] { get { return new PBAny(GetAt(Offset(new[] { i1, i2, i3 }))); } set { SetAt(Offset(new[] { i1, i2, i3 }), (object)value); } }

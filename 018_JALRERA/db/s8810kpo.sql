@@ -1,0 +1,1 @@
+CREATE TABLE s8810kpo (paket integer, pos integer, abg varchar(24), status integer, artid varchar(50), art integer, container varchar(12), chades varchar(30), gmengege numeric(12,4), mze integer, hau integer, kdn integer, afs integer, psr varchar(20), PRIMARY KEY (paket, pos));

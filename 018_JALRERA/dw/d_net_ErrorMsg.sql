@@ -1,0 +1,2 @@
+-- The errors collected by n_net_Error (and its descendants) for the answer.
+-- columns: errorid long, errormsg char(1000)

@@ -1,0 +1,2 @@
+-- The packs of a RowaInputRequest / RowaInputFinished (XML_<element> below Pack), with the answer's values.
+-- columns: scancode char(100) XML_Scancode, articleid char(50) XML_ArticleId, batchnumber char(30) XML_BatchNumber, expirydate char(30) XML_ExpiryDate, serialnumber char(20) XML_SerialNumber, art long, handling char(30), handlingmsg char(255), articlename char(80), dosageform char(20), lagfak char(20), uni char(20)

@@ -1,0 +1,2 @@
+-- The head of a RowaOutputRequestMessage (XML_<element> below Request).
+-- columns: id long, belegnummer char(24) XML_OrderNumber, outputprocessstate char(20) XML_OutputProcessState

@@ -1,0 +1,6 @@
+-- The dispensed packs of a RowaOutputRequestMessage (XML_<element> below Pack), grouped by box and article, then batch.
+-- columns: id long, belegnummer char(24), articleid char(50) XML_ArticleId, batchnumber char(30) XML_BatchNumber, expirydate char(30) XML_ExpiryDate, serialnumber char(20) XML_SerialNumber, scancode char(100) XML_Scancode, boxnumber char(12) XML_BoxNumber, art long
+-- sort: boxnumber A, articleid A, batchnumber A
+-- group: boxnumber, articleid; batchnumber
+-- compute: cf_summenge = sum(1 for group 1)
+-- compute: cf_summengecha = sum(1 for group 2)
