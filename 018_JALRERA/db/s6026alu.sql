@@ -1,1 +1,1 @@
-CREATE TABLE s6026alu (art integer, lie integer, pzn varchar(20), ean varchar(20), hibc varchar(40), lieartnum varchar(40));
+CREATE TABLE s6026alu (art integer, lie integer, pzn varchar(20), ean varchar(20), hibc varchar(40), lieartnum varchar(40), uni varchar(20), lagfak numeric(12,4));

@@ -1,5 +1,5 @@
+<Collection("Service")>
 Public Class RowaHandlerTests
-    Implements IClassFixture(Of ServiceFixture)
 
     Private ReadOnly f As ServiceFixture
 

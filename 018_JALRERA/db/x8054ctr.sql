@@ -1,0 +1,1 @@
+CREATE TABLE x8054ctr (ctr integer PRIMARY KEY, desxl varchar(255));

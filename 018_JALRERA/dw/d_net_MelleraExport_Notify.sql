@@ -1,0 +1,2 @@
+-- The ID entries (Key with its attribute, Value) of a message to MELLERA.
+-- columns: key char(60), keyattributename char(60), keyattributevalue char(60), value char(255)

@@ -1,0 +1,2 @@
+-- The articles to send to MELLERA, New = 1 for a new one.
+-- columns: art long, new long

@@ -1,0 +1,2 @@
+-- The order's supplier.
+SELECT lie, lienr, mat, des FROM s1200lie

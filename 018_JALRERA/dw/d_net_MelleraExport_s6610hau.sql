@@ -1,0 +1,2 @@
+-- The unit's house.
+SELECT hau, desxl, str, plz, ort FROM s6610hau
