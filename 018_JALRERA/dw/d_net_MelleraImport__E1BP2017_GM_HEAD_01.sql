@@ -1,0 +1,2 @@
+-- The head of a goods movement (MBGMCR01) from MELLERA.
+-- columns: doc_date date DOC_DATE, pstng_date date PSTNG_DATE, header_txt char(40) HEADER_TXT

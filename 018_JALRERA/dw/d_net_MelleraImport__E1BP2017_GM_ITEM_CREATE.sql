@@ -1,0 +1,2 @@
+-- The items of a goods movement (MBGMCR01) from MELLERA.
+-- columns: material char(18) MATERIAL, move_type char(3) MOVE_TYPE, move_reas char(4) MOVE_REAS, entry_qnt char(20) ENTRY_QNT, entry_uom_iso char(3) ENTRY_UOM_ISO

@@ -1,0 +1,2 @@
+-- The control record of an IDoc from MELLERA (columns' db names: the elements below EDI_DC40).
+-- columns: guid char(40) DOCNUM, direct char(2) DIRECT, idoctyp char(30) IDOCTYP, mestyp char(30) MESTYP, sndprn char(20) SNDPRN, rcvprn char(20) RCVPRN
