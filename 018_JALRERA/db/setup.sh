@@ -2,7 +2,8 @@
 # Sets up the ZENTENOR database (run as root; .ci/run runs it): starts the cluster of Debian's postgresql package,
 # creates the user "jalrera" and the database $JALRERA_DB (default jalrera), the ODBC data source $JALRERA_DSN
 # (default ZENTENOR; psqlODBC's "PostgreSQL Unicode" driver) in /etc/odbc.ini, loads every table file <table>.sql
-# of this folder whose table is not there yet, and adds the installation row of s6800gsp to a new database.
+# of this folder whose table is not there yet (and the columns a file has added to a table that is there), and adds
+# the installation row of s6800gsp to a new database.
 set -euo pipefail
 db=${JALRERA_DB:-jalrera}
 dsn=${JALRERA_DSN:-ZENTENOR}
@@ -26,10 +27,16 @@ Username=jalrera
 Password=jalrera
 INI
 fi
-export PGPASSWORD=jalrera
+export PGPASSWORD=jalrera PGOPTIONS='-c client_min_messages=warning'
 q() { psql -h 127.0.0.1 -p "$port" -U jalrera -d "$db" -v ON_ERROR_STOP=1 -qtA "$@"; }
+q -c "DROP SCHEMA IF EXISTS probe CASCADE; CREATE SCHEMA probe"
 for f in "$dir"/*.sql; do
   t=$(basename "$f" .sql)
-  [ -n "$(q -c "SELECT 1 FROM pg_tables WHERE schemaname = 'public' AND tablename = '$t'")" ] || q -f "$f"
+  if [ -z "$(q -c "SELECT 1 FROM pg_tables WHERE schemaname = 'public' AND tablename = '$t'")" ]; then q -f "$f"; continue; fi
+  # a table that is there gets the columns its file has since added
+  q -c "SET search_path = probe; $(cat "$f")"
+  q -c "SELECT format('ALTER TABLE public.%I ADD COLUMN %I %s;', '$t', a.attname, format_type(a.atttypid, a.atttypmod)) FROM pg_attribute a
+        WHERE a.attrelid = 'probe.$t'::regclass AND a.attnum > 0 AND NOT EXISTS (SELECT 1 FROM pg_attribute b WHERE b.attrelid = 'public.$t'::regclass AND b.attname = a.attname)" | q
 done
+q -c "DROP SCHEMA probe CASCADE"
 [ -n "$(q -c "SELECT 1 FROM s6800gsp")" ] || q -c "INSERT INTO s6800gsp (gsp, versakt, cur) VALUES (0, 'A3 24.0.0', 'EUR')"

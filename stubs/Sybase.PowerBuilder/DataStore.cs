@@ -1311,7 +1311,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             switch (p.Substring(dot + 1))
             {
                 case "name": return c2.Name;
-                case "dbname": return string.IsNullOrEmpty(updateTable) ? c2.DbName : updateTable.ToLowerInvariant() + "." + c2.DbName;
+                case "dbname": return string.IsNullOrEmpty(updateTable) ? c2.DbName ?? c2.Name : updateTable.ToLowerInvariant() + "." + c2.DbName;
                 case "coltype": return c2.Type;
                 case "type": return c2.Compute != null ? "compute" : "column";
                 case "id": return (col + 1).ToString(CultureInfo.InvariantCulture);
