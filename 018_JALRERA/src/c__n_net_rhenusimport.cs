@@ -111,7 +111,7 @@ internal class c__n_net_rhenusimport : c__n_sys
 
 	/// <summary>
 	/// Adds the S8800PAK package row of an import with a new package id in al_paket; the text (cut
-	/// to 50 characters) names the document.
+	/// to 50 characters) names the document, the guid is the IDoc's (its EDI_DC40 row).
 	/// </summary>
 	public virtual PBLong of_insert_s8800pak(c__n_net_errorrhenus an_error, c__ds_sys ads_s8040prf, [PBReadOnly] PBLong al_row_s8040prf, c__ds_sys ads_s8800pak, [PBReadOnly] PBLong al_fmttyp, [PBReadOnly] PBString as_txt, ref PBLong al_paket, [PBReadOnly] PBString as_guid)
 	{
@@ -133,6 +133,7 @@ internal class c__n_net_rhenusimport : c__n_sys
 		ads_s8800pak.SetItem(ll_row, "DatEmpf", PBSystemFunctions.DateTime(PBSystemFunctions.Today(), PBSystemFunctions.Now()));
 		ads_s8800pak.SetItem(ll_row, "UsrEmpf", c__net_constant.user);
 		ads_s8800pak.SetItem(ll_row, "Txt", PBSystemFunctions.Trim(PBSystemFunctions.Left(as_txt, 50)));
+		ads_s8800pak.SetItem(ll_row, "Guid", as_guid);
 		return c__const.ok;
 	}
 

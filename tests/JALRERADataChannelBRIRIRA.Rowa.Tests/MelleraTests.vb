@@ -55,6 +55,6 @@ Public Class MelleraTests
                             Dim m As String = Nothing : err.of_exportxml(m) : Assert.True(False, m)
                         End If
                     End Sub)
-        Assert.Equal("19001 92 3.0000 1 2026-12-14 00:00:00 60", ServiceFixture.Scalar("SELECT a.art || ' ' || a.afs || ' ' || a.menge || ' ' || a.uni || ' ' || a.datbel || ' ' || p.fmttyp FROM s8860apo a JOIN s8800pak p ON p.paket = a.paket WHERE a.abg = 'RHENUS'"))
+        Assert.Equal("19001 92 3.0000 1 2026-12-14 00:00:00 60 19000001", ServiceFixture.Scalar("SELECT a.art || ' ' || a.afs || ' ' || a.menge || ' ' || a.uni || ' ' || a.datbel || ' ' || p.fmttyp || ' ' || p.guid FROM s8860apo a JOIN s8800pak p ON p.paket = a.paket WHERE a.abg = 'RHENUS'"))
     End Sub
 End Class
