@@ -1,1 +1,1 @@
-CREATE TABLE s6027bar (art integer, lie integer, barcode varchar(60), typ integer);
+CREATE TABLE s6027bar (art integer, lie integer, barcode varchar(80), typ integer);

@@ -1,2 +1,2 @@
--- The errors collected by n_net_Error (and its descendants) for the answer.
--- columns: errorid long, errormsg char(1000)
+-- The errors an n_net_Error collects (external: no SELECT).
+-- columns: errorid long, errormsg char(4000)
