@@ -503,7 +503,7 @@ Public Class PluginManager
                                 ' A Nothing plugin or a proxy whose domain is gone throws here,
                                 ' and that also counts as crashed. A failed reload therefore gets
                                 ' retried on every tick.
-                                If rsp.Plugin.State = ServiceState.Crashed Then
+                                If rsp.Plugin.State = ServiceState.Crashed OrElse rsp.Plugin.State = ServiceState.Restart_requested Then
                                     Log.Info("Restarting crashed plugins...")
                                     bRestart = True
                                 End If

@@ -41,9 +41,10 @@ Public Class DataChannelPlugin
                 Return
             End If
             p.InitLoggingDetails()
-            p.StartService()
+            Dim bStarted As Boolean = p.StartService()
             p.StartExtenstions()
-            m_state = ServiceState.Running
+            ' A restart that a host requested during the start (no add-on) stays requested.
+            If m_state = ServiceState.Starting Then m_state = If(bStarted, ServiceState.Running, ServiceState.Stopped)
         Catch ex As Exception
             Log.Error(ex, LogHelpers.CurrentMethodInfo(1), "")
             m_state = ServiceState.Stopped

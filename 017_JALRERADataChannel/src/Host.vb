@@ -410,11 +410,11 @@ Public Class Host
 
     ''' <summary>
     ''' Only marks the add-on free; it stays in the pool and the reference is left unchanged.
-    ''' Nothing throws.
+    ''' Nothing (no add-on could be created) is passed over.
     ''' </summary>
     Public Function ReleaseAddon(ByRef a As ISQDataChannelAddOn) As Boolean Implements ISqDataChannelHost.ReleaseAddon
         SyncLock (GetType(Host))
-            a.IsFree = True
+            If a IsNot Nothing Then a.IsFree = True
 
             Return True
         End SyncLock

@@ -89,7 +89,7 @@ Public Class Process
                 Log.InfoFormat("  " & _host.Name & " " & TM.Text("${WS.Started}", Nothing) & ". ({0})", sAddress)
             Catch ex As Exception
                 Log.InfoFormat(TM.Text("${WS.ErrorStart}", Nothing) & _host.Name & "! ({0})", ex.Message)
-                _host.WSHost = Nothing
+                StopWebService(_host)
                 bRet = False
             End Try
         Next
@@ -396,7 +396,7 @@ Public Class Process
                             Case "MUSEG3" : dataType = CommunicationDataType.MUSEG3
                             Case "TORVORIX" : dataType = CommunicationDataType.TORVORIX
                             Case "EUL" : dataType = CommunicationDataType.EUL
-                            Case "ID" : dataType = CommunicationDataType.Idpharma
+                            Case "ID" : dataType = CommunicationDataType.ID
                             Case "MEDICONNECT" : dataType = CommunicationDataType.MEDICONNECT
                             Case "BARCODE" : dataType = CommunicationDataType.BARCODE
                             Case Else
