@@ -12,6 +12,23 @@ Public Class MelleraTests
                                "DELETE FROM s1207lrm WHERE lie = 1901", "INSERT INTO s1207lrm VALUES (1901, 19, 'Weg 1', '12345', 'Stadt', '0123', '0124')")
     End Sub
 
+    ''' <summary>Runs the export (xml a Request) or import (an IDoc) handler on profile 1902; returns the error text (Nothing on success) and the output and protocol.</summary>
+    Private Function Run(handler As String, xml As XElement, Optional ByRef out As PBArray = Nothing, Optional ByRef prot As String = Nothing) As String
+        Dim msg As String = Nothing, o As PBArray = New PBUnboundedStringArray(), p As String = Nothing
+        f.InSession(Sub(app)
+                        Dim prf = CType(CType(app.gmgr.dddw, c__n_mwi_dddwmgr).of_gets8040prf(), c__ds_mwi_s8040prf)
+                        Dim h = app.gobj.of_create(Nothing, New PBString(handler))
+                        Dim err = CType(app.gobj.of_create(Nothing, New PBString("n_net_errorrhenus")), c__n_net_errorrhenus)
+                        Dim pr = CType(app.gobj.of_create(Nothing, New PBString("n_net_Protocol")), c__n_net_protocol)
+                        Dim row = prf.of_getprf(New PBLong(1902), New PBLong(105), New PBLong(-1)), rc As Integer
+                        If xml.Name = "Request" Then rc = CType(h, c__n_net_rhenusexport).of_export_6_345252223(err, pr, prf, row, New PBString(xml.ToString()), o) Else rc = CType(h, c__n_net_rhenusimport).of_import(err, pr, prf, row, New PBString(xml.ToString()))
+                        If rc <> 1 Then err.of_exportxml(msg)
+                        pr.of_exportxml(p)
+                    End Sub)
+        out = o : prot = p
+        Return msg
+    End Function
+
     ''' <summary>Export: a created order goes out as its articles' material IDoc and the ORDERS05 IDoc of its positions.</summary>
     <Fact>
     Public Sub CreatedOrderIsExportedWithItsArticles()
@@ -56,5 +73,24 @@ Public Class MelleraTests
                         End If
                     End Sub)
         Assert.Equal("19001 92 3.0000 1 2026-12-14 00:00:00 60 19000001", ServiceFixture.Scalar("SELECT a.art || ' ' || a.afs || ' ' || a.menge || ' ' || a.uni || ' ' || a.datbel || ' ' || p.fmttyp || ' ' || p.guid FROM s8860apo a JOIN s8800pak p ON p.paket = a.paket WHERE a.abg = 'RHENUS'"))
+    End Sub
+
+    ''' <summary>Article export: a changed article goes out as its MATMAS03 IDoc with change function; an unknown article is refused.</summary>
+    <Fact>
+    Public Sub ChangedArticleIsExportedAndUnknownRefused()
+        Dim out As PBArray = Nothing
+        Assert.Null(Run("n_net_rhenusexport_Artikel", <Request><Type>ChangeArtikel</Type><ID><Key>Artikel</Key><Value>19001</Value></ID><ID><Key>DataNew</Key><Value>0</Value></ID></Request>, out))
+        Dim idoc = XElement.Parse(CType(out(1), PBString).Value)
+        Assert.Equal("005 0000019001", idoc...<E1MARAM>.<MSGFN>.Value & " " & idoc...<E1MARAM>.<MATNR>.Value)
+        Assert.Contains("19999", Run("n_net_rhenusexport_Artikel", <Request><Type>ChangeArtikel</Type><ID><Key>Artikel</Key><Value>19999</Value></ID></Request>))
+    End Sub
+
+    ''' <summary>Acknowledge: a SYSTAT01 status IDoc is protocolled as received (status 41) for its document.</summary>
+    <Fact>
+    Public Sub AcknowledgeIsProtocolled()
+        Dim prot As String = Nothing
+        Assert.Null(Run("n_net_rhenusimport_Acknowledge", <SYSTAT01><IDOC BEGIN="1"><EDI_DC40 SEGMENT="1"><DOCNUM>19000002</DOCNUM><DIRECT>2</DIRECT></EDI_DC40>
+                                                         <E1STATS SEGMENT="1"><LOGDAT>2026-12-14</LOGDAT><LOGTIM>10:15:00</LOGTIM><STATUS>41</STATUS><STATXT>IDoc erzeugt</STATXT><DOCNUM>B19-1</DOCNUM></E1STATS></IDOC></SYSTAT01>, Nothing, prot))
+        Assert.Equal("1 Information", XElement.Parse(prot)...<Status>.Value & " " & XElement.Parse(prot)...<Action>.Value)
     End Sub
 End Class

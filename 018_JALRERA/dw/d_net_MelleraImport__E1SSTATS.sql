@@ -1,0 +1,3 @@
+-- The status records (E1STATS) of a SYSTAT01 acknowledge from MELLERA; cf_Status is the status with its text.
+-- columns: logdat date LOGDAT, logtim time LOGTIM, status char(3) STATUS, statxt char(70) STATXT, docnum char(35) DOCNUM
+-- compute: cf_status char(80) = status + ' ' + statxt

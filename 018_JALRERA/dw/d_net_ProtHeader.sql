@@ -1,0 +1,2 @@
+-- The header of an interface protocol (n_net_Protocol; db names: its XML elements below Kopf and Kopf/Schnittstellenprofil).
+-- columns: section char(255) Section, object char(255) Object, function char(255) Function, header char(255) Header, prf_status long Status, prf_txt char(255) Text

@@ -1,0 +1,2 @@
+-- The positions of an interface protocol (n_net_Protocol; db names: the elements of Kopf/Position).
+-- columns: action char(255) Action, text char(4000) Text
