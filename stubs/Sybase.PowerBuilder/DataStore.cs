@@ -869,13 +869,14 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             try { e = DWExpression.Parse(expression.Value); } catch (FormatException) { return new PBLong(-1); }
             int count = data.Primary.Count;
             long from = start.Value, to = end.Value;
+            bool back = to < from;
             if (count == 0) return new PBLong(0);
             if (from < 1) from = 1;
             if (to > count) to = count;
-            if (from > count && to >= from) return new PBLong(0);
+            if (from > count && !back) return new PBLong(0);
             try
             {
-                if (to >= from)
+                if (!back)
                 {
                     for (long i = from; i <= to; i++)
                         if (e.IsTrue(Columns(data.Primary[(int)i - 1], (int)i), (int)i)) return new PBLong(i);

@@ -93,4 +93,36 @@ Public Class MelleraTests
                                                          <E1STATS SEGMENT="1"><LOGDAT>2026-12-14</LOGDAT><LOGTIM>10:15:00</LOGTIM><STATUS>41</STATUS><STATXT>IDoc erzeugt</STATXT><DOCNUM>B19-1</DOCNUM></E1STATS></IDOC></SYSTAT01>, Nothing, prot))
         Assert.Equal("1 Information", XElement.Parse(prot)...<Status>.Value & " " & XElement.Parse(prot)...<Action>.Value)
     End Sub
+
+    ''' <summary>Requesting units: the units of a package go out as receiver master data, the address taken from the house where the unit has none.</summary>
+    <Fact>
+    Public Sub RequestingUnitsAreExported()
+        ServiceFixture.Execute("DELETE FROM s6600afs WHERE afs = 1901", "INSERT INTO s6600afs (afs, mze, anfmaw, desxl) VALUES (1901, 19, 4711, 'Station 19')",
+                               "DELETE FROM s6602aft WHERE afs = 1901", "INSERT INTO s6602aft VALUES (1901, 1901, 1901, '2000-01-01', '2100-01-01')",
+                               "DELETE FROM s6610hau WHERE hau = 1901", "INSERT INTO s6610hau (hau, desxl, str, plz, ort) VALUES (1901, 'Haus A', 'Allee 9', '54321', 'Dorf')",
+                               "DELETE FROM s6832tua WHERE afs = 1901", "INSERT INTO s6832tua VALUES (1901, 19, 'R19/Rampe 19')",
+                               "DELETE FROM s8717afs WHERE paket = 19001", "INSERT INTO s8717afs VALUES (19001, 1901)")
+        Dim out As PBArray = Nothing
+        Assert.Null(Run("n_net_rhenusexport_Afs", <Request><Type>Mellera_Anforderungsstellen</Type><ID><Key>Paketnummer</Key><Value>19001</Value></ID></Request>, out))
+        Dim e = XElement.Parse(CType(out(1), PBString).Value)...<EMPFAENGER>
+        Assert.Equal("4711 Allee 9 R19 1901", String.Join(" ", e.<ANFORDERUNGSSTELLE>.Value, e.<STRASSE>.Value, e.<ANLIEFERSTELLE>.Value, e.<KOSTENSTELLE>.Value))
+    End Sub
+
+    ''' <summary>Supplier return: it goes out as a DELVRY03 of type RL to the supplier's return address; MELLERA's confirmation is checked against its positions (a differing quantity is an error).</summary>
+    <Fact>
+    Public Sub SupplierReturnIsExportedAndItsConfirmationChecked()
+        ServiceFixture.Execute("UPDATE s1200lie SET str2 = 'Retourenweg 2' WHERE lie = 1901", "DELETE FROM s2440zok WHERE zuo = 'Z19-1'", "INSERT INTO s2440zok VALUES ('Z19-1', 19, 1901, 'R-19')",
+                               "DELETE FROM s2445zop WHERE zuo = 'Z19-1'", "INSERT INTO s2445zop VALUES ('Z19-1', 1, 19001, 4, 4, 'L-77', 7)")
+        Dim out As PBArray = Nothing, prot As String = Nothing
+        Assert.Null(Run("n_net_rhenusexport_LieferantenRetoure", <Request><Type>LieferantenRetoure</Type><ID><Key>WareneingangBelegnummer</Key><Value>Z19-1</Value></ID></Request>, out))
+        Dim d = XElement.Parse(CType(out(1), PBString).Value)
+        Assert.Equal("RL RLIE19 Retourenweg 2 0000019001 4 ST 7", String.Join(" ", d...<LFART>.Value, d...<PARTNER_ID>.Value, d...<STREET1>.Value, d...<MATNR>.Value, d...<LGMNG>.Value, d...<MEINS>.Value, d...<LGORT>.Value))
+        Dim confirm = Function(qty As Integer) <DELVRY03><IDOC BEGIN="1"><EDI_DC40 SEGMENT="1"><DOCNUM>19000003</DOCNUM><DIRECT>2</DIRECT></EDI_DC40></IDOC>
+                                                 <E1EDL20 SEGMENT="1"><VBELN>Z19-1</VBELN><E1EDL21 SEGMENT="1"><LFART>RL</LFART></E1EDL21>
+                                                     <E1EDL24 SEGMENT="1"><POSNR>1</POSNR><MATNR>0000019001</MATNR><LGMNG><%= qty %></LGMNG></E1EDL24></E1EDL20></DELVRY03>
+        Run("n_net_rhenusimport_LieferantenRetoure", confirm(4), Nothing, prot)
+        Assert.Equal("1", XElement.Parse(prot)...<Status>.Value)
+        Run("n_net_rhenusimport_LieferantenRetoure", confirm(3), Nothing, prot)
+        Assert.Equal("0 Fehler", XElement.Parse(prot)...<Status>.Value & " " & XElement.Parse(prot)...<Action>.Last().Value)
+    End Sub
 End Class

@@ -1,0 +1,1 @@
+CREATE TABLE s8717afs (paket integer, afs integer, PRIMARY KEY (paket, afs));
