@@ -12,7 +12,7 @@ Public Class MelleraTests
                                "DELETE FROM s1207lrm WHERE lie = 1901", "INSERT INTO s1207lrm VALUES (1901, 19, 'Weg 1', '12345', 'Stadt', '0123', '0124')")
     End Sub
 
-    ''' <summary>Runs the export (xml a Request) or import (an IDoc) handler on profile 1902; returns the error text (Nothing on success) and the output and protocol.</summary>
+    ''' <summary>Runs the export (xml a Request) or import (an IDoc) handler on profile 1902; returns the error text (Nothing on success without errors) and the output and protocol.</summary>
     Private Function Run(handler As String, xml As XElement, Optional ByRef out As PBArray = Nothing, Optional ByRef prot As String = Nothing) As String
         Dim msg As String = Nothing, o As PBArray = New PBUnboundedStringArray(), p As String = Nothing
         f.InSession(Sub(app)
@@ -22,7 +22,7 @@ Public Class MelleraTests
                         Dim pr = CType(app.gobj.of_create(Nothing, New PBString("n_net_Protocol")), c__n_net_protocol)
                         Dim row = prf.of_getprf(New PBLong(1902), New PBLong(105), New PBLong(-1)), rc As Integer
                         If xml.Name = "Request" Then rc = CType(h, c__n_net_rhenusexport).of_export_6_345252223(err, pr, prf, row, New PBString(xml.ToString()), o) Else rc = CType(h, c__n_net_rhenusimport).of_import(err, pr, prf, row, New PBString(xml.ToString()))
-                        If rc <> 1 Then err.of_exportxml(msg)
+                        If rc <> 1 OrElse err.of_getcount().Value > 0 Then err.of_exportxml(msg)
                         pr.of_exportxml(p)
                     End Sub)
         out = o : prot = p
@@ -124,5 +124,15 @@ Public Class MelleraTests
         Assert.Equal("1", XElement.Parse(prot)...<Status>.Value)
         Run("n_net_rhenusimport_LieferantenRetoure", confirm(3), Nothing, prot)
         Assert.Equal("0 Fehler", XElement.Parse(prot)...<Status>.Value & " " & XElement.Parse(prot)...<Action>.Last().Value)
+    End Sub
+
+    ''' <summary>Inventory: a WMIVID01 count becomes an inventory package of counted lines in the client's store; an unknown article is left out with its error.</summary>
+    <Fact>
+    Public Sub InventoryCountIsImported()
+        ServiceFixture.Execute("UPDATE s6700mze SET lag = 1901 WHERE mze = 19", "DELETE FROM s6010alg WHERE art = 19001", "INSERT INTO s6010alg VALUES (19001, 1901)",
+                               "DELETE FROM s8890inv WHERE lagext = 'MEL19'")
+        Dim line = Function(art As String) <E1LINVX SEGMENT="1"><MATNR><%= art %></MATNR><KZINV>PZ</KZINV><IDATU>2026-12-14</IDATU><LGORT>MEL19</LGORT><MENGA>12</MENGA><ALTME>ST</ALTME></E1LINVX>
+        Assert.Contains("19999", Run("n_net_rhenusimport_Inventur", <WMIVID01><IDOC BEGIN="1"><EDI_DC40 SEGMENT="1"><DOCNUM>19000004</DOCNUM><DIRECT>2</DIRECT></EDI_DC40><%= line("0000019001") %><%= line("0000019999") %></IDOC></WMIVID01>))
+        Assert.Equal("19001 1901 12.0000 1 65", ServiceFixture.Scalar("SELECT i.art || ' ' || i.lag || ' ' || i.menge || ' ' || i.uni || ' ' || p.fmttyp FROM s8890inv i JOIN s8800pak p ON p.paket = i.paket WHERE i.lagext = 'MEL19'"))
     End Sub
 End Class

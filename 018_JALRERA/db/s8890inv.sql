@@ -1,0 +1,1 @@
+CREATE TABLE s8890inv (paket integer, sno integer, status integer, daterf timestamp, art integer, lag integer, lagext varchar(50), menge numeric(12,4), uni varchar(12), lagfak numeric(12,4), istbestand numeric(12,4), PRIMARY KEY (paket, sno));

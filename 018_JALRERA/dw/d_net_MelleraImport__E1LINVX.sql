@@ -1,0 +1,3 @@
+-- The counted stock lines (E1LINVX) of a WMIVID01 IDoc from MELLERA; cf_matnr is the article number.
+-- columns: matnr char(18) MATNR, kzinv char(2) KZINV, idatu date IDATU, lgort char(50) LGORT, menga char(20) MENGA, altme char(3) ALTME
+-- compute: cf_matnr long = long(matnr)
