@@ -1,1 +1,1 @@
-CREATE TABLE s2425bep (bes varchar(24), pos integer, mze integer, art integer, afs integer, lieartnum varchar(40), lieartbez varchar(80), ean varchar(20), menge numeric(12,4), verarb integer, PRIMARY KEY (bes, pos));
+CREATE TABLE s2425bep (bes varchar(24), pos integer, mze integer, art integer, afs integer, lieartnum varchar(40), lieartbez varchar(80), ean varchar(20), menge numeric(12,4), verarb integer, dsart varchar(40), PRIMARY KEY (bes, pos));

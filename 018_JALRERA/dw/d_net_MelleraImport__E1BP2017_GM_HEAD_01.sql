@@ -1,2 +1,2 @@
 -- The head of a goods movement (MBGMCR01) from MELLERA.
--- columns: doc_date date DOC_DATE, pstng_date date PSTNG_DATE, header_txt char(40) HEADER_TXT
+-- columns: doc_date date DOC_DATE, pstng_date date PSTNG_DATE, header_txt char(40) HEADER_TXT, ref_doc_no char(24) REF_DOC_NO, ext_ls_nr char(25) EXT_LS_NR

@@ -1,2 +1,2 @@
 -- The items of a goods movement (MBGMCR01) from MELLERA.
--- columns: material char(18) MATERIAL, move_type char(3) MOVE_TYPE, move_reas char(4) MOVE_REAS, entry_qnt char(20) ENTRY_QNT, entry_uom_iso char(3) ENTRY_UOM_ISO
+-- columns: material char(18) MATERIAL, move_type char(3) MOVE_TYPE, move_reas char(4) MOVE_REAS, entry_qnt char(20) ENTRY_QNT, entry_uom_iso char(3) ENTRY_UOM_ISO, mfrnr char(30) MFRNR, mfrpn char(30) MFRPN, po_number char(24) PO_NUMBER, po_item char(6) PO_ITEM, no_more_gr char(1) NO_MORE_GR, stge_loc char(4) STGE_LOC, spec_stock char(1) SPEC_STOCK

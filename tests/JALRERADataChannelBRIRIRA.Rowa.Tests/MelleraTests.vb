@@ -135,4 +135,16 @@ Public Class MelleraTests
         Assert.Contains("19999", Run("n_net_rhenusimport_Inventur", <WMIVID01><IDOC BEGIN="1"><EDI_DC40 SEGMENT="1"><DOCNUM>19000004</DOCNUM><DIRECT>2</DIRECT></EDI_DC40><%= line("0000019001") %><%= line("0000019999") %></IDOC></WMIVID01>))
         Assert.Equal("19001 1901 12.0000 1 65", ServiceFixture.Scalar("SELECT i.art || ' ' || i.lag || ' ' || i.menge || ' ' || i.uni || ' ' || p.fmttyp FROM s8890inv i JOIN s8800pak p ON p.paket = i.paket WHERE i.lagext = 'MEL19'"))
     End Sub
+
+    ''' <summary>Goods receipt: an MBGMCR01 of code 01 becomes a delivery-note package with its supplier (by number, if deliverable to the client) and positions; consignment stock (K) is left out.</summary>
+    <Fact>
+    Public Sub GoodsReceiptIsImported()
+        ServiceFixture.Execute("UPDATE s1200lie SET loe = 0 WHERE lie = 1901", "UPDATE s1207lrm SET disposperre = 0 WHERE lie = 1901", "DELETE FROM s8840zok WHERE zuoedi = 'LS19-1'")
+        Dim item = Function(qty As Integer, stock As String) <E1BP2017_GM_ITEM_CREATE SEGMENT="1"><MATERIAL>0000019001</MATERIAL><ENTRY_QNT><%= qty %></ENTRY_QNT><ENTRY_UOM_ISO>ST</ENTRY_UOM_ISO>
+                                                                 <MFRNR>LIE19</MFRNR><PO_NUMBER>B19-1</PO_NUMBER><PO_ITEM>1</PO_ITEM><NO_MORE_GR>J</NO_MORE_GR><SPEC_STOCK><%= stock %></SPEC_STOCK></E1BP2017_GM_ITEM_CREATE>
+        Assert.Null(Run("n_net_rhenusimport_Warenzugang", <MBGMCR01><IDOC BEGIN="1"><EDI_DC40 SEGMENT="1"><DOCNUM>19000005</DOCNUM><DIRECT>2</DIRECT></EDI_DC40>
+                                                              <E1BP2017_GM_HEAD_01 SEGMENT="1"><DOC_DATE>2026-12-14</DOC_DATE><REF_DOC_NO>LS19-1</REF_DOC_NO></E1BP2017_GM_HEAD_01>
+                                                              <E1BP2017_GM_CODE SEGMENT="1"><GM_CODE>01</GM_CODE></E1BP2017_GM_CODE><%= item(10, "K") %><%= item(5, "") %></IDOC></MBGMCR01>))
+        Assert.Equal("1901 19001 5.0000 1 B19-1 1 30", ServiceFixture.Scalar("SELECT k.lie || ' ' || z.art || ' ' || z.menge || ' ' || z.uni || ' ' || z.bes || ' ' || z.verarbbes || ' ' || p.fmttyp FROM s8840zok k JOIN s8845zop z ON z.paket = k.paket JOIN s8800pak p ON p.paket = k.paket WHERE k.zuoedi = 'LS19-1'"))
+    End Sub
 End Class

@@ -1,0 +1,1 @@
+CREATE TABLE s8845zop (paket integer, sno integer, pos integer, posedi integer, art integer, menge numeric(12,4), nr integer, uni varchar(12), lagfak numeric(12,4), bes varchar(24), posbes integer, verarbbes integer, lieartnum varchar(30), dsart varchar(40), PRIMARY KEY (paket, sno, pos));

@@ -1,0 +1,2 @@
+-- The order positions of pass-through special articles (Dsart).
+SELECT bes, pos, dsart FROM s2425bep
