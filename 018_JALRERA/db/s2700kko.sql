@@ -1,1 +1,1 @@
-CREATE TABLE s2700kko (abg varchar(24) PRIMARY KEY, mze integer, hau integer, kdn integer, afs integer, psr varchar(20));
+CREATE TABLE s2700kko (abg varchar(24) PRIMARY KEY, mze integer, hau integer, kdn integer, afs integer, psr varchar(20), rck integer, stalog integer, lag integer, dubu integer, auart varchar(4));

@@ -9,7 +9,8 @@ Public Class MelleraTests
                                "DELETE FROM s8040prf WHERE prf = 1902", "INSERT INTO s8040prf (prf, mze, srvid, fmtid, des, sta, dtint1, dtint2, dtint3, dtint4, dtch1, dtch2, dtch3, dtch4) VALUES (1902, 19, 1902, 105, 'RHENUS', 1, 91, 92, 93, 94, 'SAPZ19', 'Z19', 'SAPRHE', 'RHE')",
                                "DELETE FROM s8041uni WHERE prf = 1902", "INSERT INTO s8041uni VALUES (1902, '1', 'ST')",
                                "DELETE FROM s1200lie WHERE lie = 1901", "INSERT INTO s1200lie (lie, lienr, mat, des) VALUES (1901, 'LIE19', 'PHARMA', 'Pharma Handel')",
-                               "DELETE FROM s1207lrm WHERE lie = 1901", "INSERT INTO s1207lrm VALUES (1901, 19, 'Weg 1', '12345', 'Stadt', '0123', '0124')")
+                               "DELETE FROM s1207lrm WHERE lie = 1901", "INSERT INTO s1207lrm VALUES (1901, 19, 'Weg 1', '12345', 'Stadt', '0123', '0124')",
+                               "DELETE FROM s6600afs WHERE afs = 1901", "INSERT INTO s6600afs (afs, mze, anfmaw, desxl) VALUES (1901, 19, 4711, 'Station 19')")
     End Sub
 
     ''' <summary>Runs the export (xml a Request) or import (an IDoc) handler on profile 1902; returns the error text (Nothing on success without errors) and the output and protocol.</summary>
@@ -97,8 +98,7 @@ Public Class MelleraTests
     ''' <summary>Requesting units: the units of a package go out as receiver master data, the address taken from the house where the unit has none.</summary>
     <Fact>
     Public Sub RequestingUnitsAreExported()
-        ServiceFixture.Execute("DELETE FROM s6600afs WHERE afs = 1901", "INSERT INTO s6600afs (afs, mze, anfmaw, desxl) VALUES (1901, 19, 4711, 'Station 19')",
-                               "DELETE FROM s6602aft WHERE afs = 1901", "INSERT INTO s6602aft VALUES (1901, 1901, 1901, '2000-01-01', '2100-01-01')",
+        ServiceFixture.Execute("DELETE FROM s6602aft WHERE afs = 1901", "INSERT INTO s6602aft VALUES (1901, 1901, 1901, '2000-01-01', '2100-01-01')",
                                "DELETE FROM s6610hau WHERE hau = 1901", "INSERT INTO s6610hau (hau, desxl, str, plz, ort) VALUES (1901, 'Haus A', 'Allee 9', '54321', 'Dorf')",
                                "DELETE FROM s6832tua WHERE afs = 1901", "INSERT INTO s6832tua VALUES (1901, 19, 'R19/Rampe 19')",
                                "DELETE FROM s8717afs WHERE paket = 19001", "INSERT INTO s8717afs VALUES (19001, 1901)")
@@ -146,5 +146,18 @@ Public Class MelleraTests
                                                               <E1BP2017_GM_HEAD_01 SEGMENT="1"><DOC_DATE>2026-12-14</DOC_DATE><REF_DOC_NO>LS19-1</REF_DOC_NO></E1BP2017_GM_HEAD_01>
                                                               <E1BP2017_GM_CODE SEGMENT="1"><GM_CODE>01</GM_CODE></E1BP2017_GM_CODE><%= item(10, "K") %><%= item(5, "") %></IDOC></MBGMCR01>))
         Assert.Equal("1901 19001 5.0000 1 B19-1 1 30", ServiceFixture.Scalar("SELECT k.lie || ' ' || z.art || ' ' || z.menge || ' ' || z.uni || ' ' || z.bes || ' ' || z.verarbbes || ' ' || p.fmttyp FROM s8840zok k JOIN s8845zop z ON z.paket = k.paket JOIN s8800pak p ON p.paket = k.paket WHERE k.zuoedi = 'LS19-1'"))
+    End Sub
+
+    ''' <summary>Picking list: a delivery goes out as a DELVRY03 of type ZLR to its requesting unit, quantities unsigned; the document is marked sent.</summary>
+    <Fact>
+    Public Sub PickingListIsExportedAndMarkedSent()
+        ServiceFixture.Execute("DELETE FROM s2700kko WHERE abg = 'K19-2'", "INSERT INTO s2700kko VALUES ('K19-2', 19, NULL, NULL, 1901, NULL, 0, 1, 1901, 0, '02')",
+                               "DELETE FROM s2710kpo WHERE abg = 'K19-2'", "INSERT INTO s2710kpo VALUES ('K19-2', 1, 19001, 19, 'ANF-19', '2026-12-14', -6, NULL, NULL)",
+                               "DELETE FROM s8710kpo WHERE paket = 19002", "INSERT INTO s8710kpo VALUES (19002, 1, 'K19-2', 19001)")
+        Dim out As PBArray = Nothing
+        Assert.Null(Run("n_net_rhenusexport_Kommissionierliste", <Request><Type>KommissionierungBereitstellen</Type><ID><Key>KommissionierungBelegnummer</Key><Value>K19-2</Value></ID></Request>, out))
+        Dim d = XElement.Parse(CType(out(1), PBString).Value)
+        Assert.Equal("ZLR 4711 4711 0000019001 1 6 ST L-77 LIE19", String.Join(" ", d...<LFART>.Value, d...<PARTNER_ID>.Value, d...<KUNWE>.Value, d...<MATNR>.Value, d...<LGORT>.Value, d...<LGMNG>.Value, d...<MEINS>.Value, d...<MFRPN>.Value, d...<MFRNR>.Value))
+        Assert.Equal(2, ServiceFixture.Scalar("SELECT stalog FROM s2700kko WHERE abg = 'K19-2'"))
     End Sub
 End Class

@@ -1,0 +1,2 @@
+-- The order positions a picking position is booked through from (Durchbuchung).
+SELECT s2725kvk.abg, s2725kvk.pos, s2425bep.bes AS s2425bep_bes, s2425bep.pos AS s2425bep_pos, s2425bep.lieartnum AS s2425bep_lieartnum, (SELECT s1200lie.lienr FROM s2420bek JOIN s1200lie ON s1200lie.lie = s2420bek.lie WHERE s2420bek.bes = s2425bep.bes) AS s1200lie_lienr FROM s2725kvk JOIN s2425bep ON s2425bep.bes = s2725kvk.bes AND s2425bep.pos = s2725kvk.posbes
