@@ -1,1 +1,1 @@
-CREATE TABLE s8860apo (paket integer, pos integer, abg varchar(24), status integer, datbel timestamp, art integer, txt varchar(255), afs integer, menge numeric(12,4), uni varchar(12), lagfak numeric(12,4), PRIMARY KEY (paket, pos));
+CREATE TABLE s8860apo (paket integer, pos integer, abg varchar(24), status integer, datbel timestamp, art integer, txt varchar(255), afs integer, menge numeric(12,4), uni varchar(12), lagfak numeric(12,4), lag integer, hau integer, PRIMARY KEY (paket, pos));

@@ -1,2 +1,2 @@
 -- The deliveries (E1EDL20) of a DELVRY03 IDoc from MELLERA; sno_E1EDL20 numbers them.
--- columns: vbeln char(35) VBELN, sno_e1edl20 long
+-- columns: vbeln char(35) VBELN, podat date PODAT, sno_e1edl20 long

@@ -1,2 +1,2 @@
 -- The delivery items (E1EDL24) of a DELVRY03 IDoc, with the numbers of their delivery and item.
--- columns: posnr char(6) POSNR, matnr char(18) MATNR, lgmng char(20) LGMNG, sno_e1edl20 long, sno_e1edl24 long
+-- columns: posnr char(6) POSNR, matnr char(18) MATNR, lgmng char(20) LGMNG, meins char(3) MEINS, sno_e1edl20 long, sno_e1edl24 long

@@ -160,4 +160,16 @@ Public Class MelleraTests
         Assert.Equal("ZLR 4711 4711 0000019001 1 6 ST L-77 LIE19", String.Join(" ", d...<LFART>.Value, d...<PARTNER_ID>.Value, d...<KUNWE>.Value, d...<MATNR>.Value, d...<LGORT>.Value, d...<LGMNG>.Value, d...<MEINS>.Value, d...<MFRPN>.Value, d...<MFRNR>.Value))
         Assert.Equal(2, ServiceFixture.Scalar("SELECT stalog FROM s2700kko WHERE abg = 'K19-2'"))
     End Sub
+
+    ''' <summary>Picked delivery: a DELVRY03 of type ZLR becomes picking positions of a package; an item marked as subsequent delivery (KZTFL N) becomes an issue line; both take the document's requesting unit.</summary>
+    <Fact>
+    Public Sub PickedDeliveryIsImported()
+        ServiceFixture.Execute("DELETE FROM s2700kko WHERE abg = 'K19-3'", "INSERT INTO s2700kko (abg, mze, hau, afs) VALUES ('K19-3', 19, 5, 1901)",
+                               "DELETE FROM s8810kpo WHERE abg = 'K19-3'", "DELETE FROM s8860apo WHERE abg = 'K19-3'")
+        Dim item = Function(pos As Integer, kztfl As String) <E1EDL24 SEGMENT="1"><POSNR><%= pos %></POSNR><MATNR>0000019001</MATNR><LGMNG>6</LGMNG><MEINS>ST</MEINS><E1EDL26 SEGMENT="1"><KZTFL><%= kztfl %></KZTFL></E1EDL26></E1EDL24>
+        Assert.Null(Run("n_net_rhenusimport_Kommissionierliste", <DELVRY03><IDOC BEGIN="1"><EDI_DC40 SEGMENT="1"><DOCNUM>19000006</DOCNUM><DIRECT>2</DIRECT></EDI_DC40></IDOC>
+                                                                     <E1EDL20 SEGMENT="1"><VBELN>K19-3</VBELN><PODAT>2026-12-14</PODAT><E1EDL21 SEGMENT="1"><LFART>ZLR</LFART></E1EDL21><%= item(1, "") %><%= item(2, "N") %></E1EDL20></DELVRY03>))
+        Assert.Equal("1 19001 6.0000 1 1901 52", ServiceFixture.Scalar("SELECT k.pos || ' ' || k.art || ' ' || k.gmengege || ' ' || k.uniabg || ' ' || k.afs || ' ' || p.fmttyp FROM s8810kpo k JOIN s8800pak p ON p.paket = k.paket WHERE k.abg = 'K19-3'"))
+        Assert.Equal("NL zu K19-3/2 1901 60", ServiceFixture.Scalar("SELECT a.txt || ' ' || a.afs || ' ' || p.fmttyp FROM s8860apo a JOIN s8800pak p ON p.paket = a.paket WHERE a.abg = 'K19-3'"))
+    End Sub
 End Class

@@ -1,0 +1,2 @@
+-- The delivery types (E1EDL21) of a DELVRY03 IDoc, with the number of their delivery.
+-- columns: lfart char(4) LFART, sno_e1edl20 long

@@ -1,0 +1,2 @@
+-- The item details (E1EDL26) of a DELVRY03 IDoc; KZTFL N marks a subsequent delivery.
+-- columns: kztfl char(1) KZTFL, sno_e1edl20 long, sno_e1edl24 long
