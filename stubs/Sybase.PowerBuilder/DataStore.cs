@@ -681,7 +681,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
         {
             EnsureColumns();
             long before = row.Value;
-            if (before < 0 || before > data.Primary.Count) return new PBLong(-1);
+            if (before < 0 || before > data.Primary.Count + 1) return new PBLong(-1);
             Row r = NewRow();
             int index = before == 0 ? data.Primary.Count : (int)before - 1;
             data.Primary.Insert(index, r);

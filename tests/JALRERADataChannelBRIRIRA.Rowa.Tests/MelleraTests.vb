@@ -86,13 +86,15 @@ Public Class MelleraTests
         Assert.Contains("19999", Run("n_net_rhenusexport_Artikel", <Request><Type>ChangeArtikel</Type><ID><Key>Artikel</Key><Value>19999</Value></ID></Request>))
     End Sub
 
-    ''' <summary>Acknowledge: a SYSTAT01 status IDoc is protocolled as received (status 41) for its document.</summary>
+    ''' <summary>Acknowledge: a SYSTAT01 status IDoc is protocolled as received (status 41); the protocol is stored for the partner's profile.</summary>
     <Fact>
     Public Sub AcknowledgeIsProtocolled()
         Dim prot As String = Nothing
         Assert.Null(Run("n_net_rhenusimport_Acknowledge", <SYSTAT01><IDOC BEGIN="1"><EDI_DC40 SEGMENT="1"><DOCNUM>19000002</DOCNUM><DIRECT>2</DIRECT></EDI_DC40>
                                                          <E1STATS SEGMENT="1"><LOGDAT>2026-12-14</LOGDAT><LOGTIM>10:15:00</LOGTIM><STATUS>41</STATUS><STATXT>IDoc erzeugt</STATXT><DOCNUM>B19-1</DOCNUM></E1STATS></IDOC></SYSTAT01>, Nothing, prot))
-        Assert.Equal("1 Information", XElement.Parse(prot)...<Status>.Value & " " & XElement.Parse(prot)...<Action>.Value)
+        ServiceFixture.Execute("DELETE FROM s8048eko WHERE prf = 1902")
+        f.InSession(Sub(app) CType(app.gobj.of_create(Nothing, New PBString("n_net_Mellera")), c__n_net_mellera).of_protocol(New PBString("MELLERA"), New PBString(prot)))
+        Assert.Equal("1 START Information ENDE", ServiceFixture.Scalar("SELECT e.status || ' ' || string_agg(p.actioncode, ' ' ORDER BY p.prot_pos) FROM s8048eko e JOIN pab_protpos p ON p.prot_id = e.protid WHERE e.prf = 1902 GROUP BY e.status"))
     End Sub
 
     ''' <summary>Requesting units: the units of a package go out as receiver master data, the address taken from the house where the unit has none.</summary>

@@ -1,0 +1,1 @@
+CREATE TABLE pab_prot (prot_id integer PRIMARY KEY, start_date timestamp, user_id varchar(40), app_code varchar(40), pc_name varchar(80), db_session varchar(40), section varchar(255), sheet varchar(255), control varchar(255), prot_txt varchar(255), kennzprot integer, run_result integer);
