@@ -97,3 +97,7 @@ global using n_sys_messagemgr = c__n_sys_messagemgr;
 global using n_sys_protocolmgr = Group_pabwcf_pab_zentenor24.pabwcf_nv.c__n_sys_protocolmgr;
 global using n_sys_stringsrv = c__n_sys_stringsrv;
 global using n_sys_transactionmgr = c__n_sys_transactionmgr;
+
+// The test projects of 018 and of its MUSE handlers call the handlers behind the licence check.
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("018_JALRERA.Tests")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Muse.Tests")]

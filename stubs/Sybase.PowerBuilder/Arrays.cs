@@ -104,8 +104,9 @@ namespace Sybase.PowerBuilder
         // PowerBuilder does); an element is set from any value, also one the code has typed as object.
         public dynamic this[int index] { get { return new PBAny(GetAt(Offset(index))); } set { SetAt(Offset(index), (object)value); } }
         public dynamic this[PBLong index] { get { return this[index.Value]; } set { this[index.Value] = (object)value; } }
-        /// <summary>Index with a flag (set by the generated wrappers); the flag changes nothing here.</summary>
-        public dynamic this[int index, bool flag] { get { return this[index]; } set { this[index] = (object)value; } }
+        /// <summary>Index with a flag (set by the generated wrappers that pass an element by reference): the element
+        /// itself; an unbounded array's element past its end reads as a new one, as a by-reference argument does.</summary>
+        public dynamic this[int index, bool flag] { get { return flag && _bounds == null && Offset(index) >= _items.Count ? NewElement() : GetAt(Offset(index)); } set { this[index] = (object)value; } }
         public dynamic this[PBLong index, bool flag] { get { return this[index.Value]; } set { this[index.Value] = (object)value; } }
         public dynamic this[int i1, int i2] { get { return new PBAny(GetAt(Offset(new[] { i1, i2 }))); } set { SetAt(Offset(new[] { i1, i2 }), (object)value); } }
         public dynamic this[int i1, int i2, int i3] { get { return new PBAny(GetAt(Offset(new[] { i1, i2, i3 }))); } set { SetAt(Offset(new[] { i1, i2, i3 }), (object)value); } }

@@ -1,0 +1,1 @@
+CREATE TABLE s8201psr (psr varchar(20) NOT NULL, hau integer NOT NULL, psrext varchar(40), mandpv varchar(20), mailadr varchar(100), PRIMARY KEY (psr, hau));

@@ -1,0 +1,1 @@
+CREATE TABLE s8840zok (paket integer NOT NULL, sno integer NOT NULL, mze integer, zuoedi varchar(40), lie integer, lienr varchar(40), belnrext varchar(40), datbel timestamp, datgen timestamp, status integer, edistatus integer, abbrmze varchar(20), desmze varchar(60), deslie varchar(60), PRIMARY KEY (paket, sno));

@@ -1,0 +1,1 @@
+CREATE TABLE x8201psr (psr varchar(20) PRIMARY KEY, name varchar(60), chr varchar(60), sal varchar(20), desxl varchar(100), jog integer, birthd timestamp, datf timestamp, datt timestamp, street varchar(60), zip varchar(10), city varchar(60), nat varchar(10), phone varchar(40), office varchar(60));

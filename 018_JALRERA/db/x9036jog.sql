@@ -1,0 +1,1 @@
+CREATE TABLE x9036jog (jog integer PRIMARY KEY, des varchar(60));

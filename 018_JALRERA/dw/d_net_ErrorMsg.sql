@@ -1,0 +1,2 @@
+-- The messages an error object (n_net_error) collects for the answer's Error element; external.
+-- columns: errorid long, errormsg char(4000)

@@ -1,0 +1,2 @@
+-- The Key/Value pairs of a MUSE message's ID elements (n_net_museimport.of_parsexmlnotify); external.
+-- columns: key char(100), value char(4000)
