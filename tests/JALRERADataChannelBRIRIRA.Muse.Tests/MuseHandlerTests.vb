@@ -23,13 +23,21 @@ Public Class MuseHandlerTests
     Return CInt(Sql("SELECT COALESCE(MAX(" & column & "), 0) + 1 FROM " & table))
   End Function
 
-  Private Shared Function Service() As n_net_sqdataserviceamor3
-    Dim s As New n_net_sqdataserviceamor3()
-    s.of_setdbtransfer("ODBC")
-    s.of_setdbparm("ConnectString='" & ConnectString & "'")
-    Assert.Equal(1, s.of_init())
-    Return s
-  End Function
+  Private Shared ServiceObject As n_net_sqdataserviceamor3
+
+  ''' <summary>The service, started once for the tests (its application object is one per process).</summary>
+  Private Shared Sub Service()
+    If ServiceObject IsNot Nothing Then Return
+    For Each row In {"s6700mze (mze, mat, bez) VALUES (1701, 'M1701', 'Klinikum 1701')", "s6610hau (hau, abbr, des) VALUES (1701, 'H1701', 'Haus 1701')",
+                     "s6600afs (afs, mze, hau, des) VALUES (1701, 1701, 1701, 'Station 1701')", "s6601afm (afs, mze, fordkto) VALUES (1701, 1701, 'D-1701')",
+                     "s6611ham (hau, mze, afspsr, museakt) VALUES (1701, 1701, 1701, 2)"}
+      Sql("INSERT INTO " & row & " ON CONFLICT DO NOTHING")
+    Next
+    ServiceObject = New n_net_sqdataserviceamor3()
+    ServiceObject.of_setdbtransfer("ODBC")
+    ServiceObject.of_setdbparm("ConnectString='" & ConnectString & "'")
+    Assert.Equal(1, ServiceObject.of_init())
+  End Sub
 
   Private Shared Function Request(type As String, notify As String, ParamArray ids() As String) As String
     Dim x = "<Request><Type>" & type & "</Type><Notify>" & notify & "</Notify>"
@@ -54,25 +62,24 @@ Public Class MuseHandlerTests
   <Fact>
   Public Sub WareneingangAnswersTheReceiptOfAPackageAndNothingForAnUnknownOne()
     SyncLock Lock
-      Using s = Service()
+      Service()
         Dim paket = NewKey("s8840zok", "paket")
         Sql("INSERT INTO s8840zok (paket, sno, mze, zuoedi, lie, datbel, status) VALUES (?, 1, 1, 'LS-4711', 7, now(), 15)", paket)
         Sql("INSERT INTO s8845zop (paket, sno, pos, posedi, art, menge, uni, lagfak, chades, bes, posbes) VALUES (?, 1, 1, 1, 100, 5, 'ST', 1, 'CH-1', 'B-1', 1)", paket)
         Dim out As PBArray = Nothing, err As String = Nothing
-        Handle(c__n_net_muse.constmode_exportwareneingang, Request("Wareneingang", "FALSE", "Paketnummer", CStr(paket)), out, err)
-        Console.WriteLine(err) : Dim answer = CStr(CType(out(1), PBString))
+        Assert.Equal(1, Handle(c__n_net_muse.constmode_exportwareneingang, Request("Wareneingang", "FALSE", "Paketnummer", CStr(paket)), out, err))
+        Dim answer = CStr(CType(out(1), PBString))
         Assert.Contains("<Beleg>LS-4711</Beleg>", answer)
         Assert.Contains("<Charge>CH-1</Charge>", answer)
         Assert.Equal(1, Handle(c__n_net_muse.constmode_exportwareneingang, Request("Wareneingang", "FALSE", "Paketnummer", CStr(paket + 1)), out, err))
         Assert.DoesNotContain("<Header>", CStr(CType(out(1), PBString)))
-      End Using
     End SyncLock
   End Sub
 
   <Fact>
   Public Sub WareneingangCheckedMarksThePackageBooked()
     SyncLock Lock
-      Using s = Service()
+      Service()
         Dim paket = NewKey("s8840zok", "paket")
         Sql("INSERT INTO s8800pak (paket, status) VALUES (?, 15)", paket)
         Sql("INSERT INTO s8840zok (paket, sno, status) VALUES (?, 1, 15)", paket)
@@ -81,8 +88,23 @@ Public Class MuseHandlerTests
         Assert.Equal(20, CInt(Sql("SELECT status FROM s8800pak WHERE paket = ?", paket)))
         Assert.Equal(20, CInt(Sql("SELECT status FROM s8840zok WHERE paket = ?", paket)))
         Assert.Equal(-1, Handle(c__n_net_muse.constmode_importwareneingang, Request("WareneingangChecked", "TRUE", "Paketnummer", CStr(paket)), out, err))
-        Console.WriteLine(err) : Assert.Contains("verbuchen", err)
-      End Using
+        Assert.Contains("verbuchen", err)
+    End SyncLock
+  End Sub
+  <Fact>
+  Public Sub MitarbeiterAnswersThePersonOfAHouseAndRefusesAnUnknownOne()
+    SyncLock Lock
+      Service()
+      Dim psr = "P" & CInt(Sql("SELECT COUNT(*) + 1 FROM x8201psr"))
+      Sql("INSERT INTO x8201psr (psr, name, chr, sal) VALUES (?, 'Muster', 'Erika', 'Frau')", psr)
+      Sql("INSERT INTO s8201psr (psr, hau, psrext, mailadr) VALUES (?, 1701, 'EXT-1', 'erika@example.org')", psr)
+      Dim out As PBArray = Nothing, err As String = Nothing
+      Assert.Equal(1, Handle(c__n_net_muse.constmode_exportmitarbeiter, Request("Mitarbeiter", "FALSE", "Mandant_intern", "1701", "HausNummer_intern", "1701", "Personalnummer_intern", psr), out, err))
+      Dim answer = CStr(CType(out(1), PBString))
+      Assert.Contains("Muster", answer)
+      Assert.Contains("D-1701", answer)
+      Assert.Equal(-1, Handle(c__n_net_muse.constmode_exportmitarbeiter, Request("Mitarbeiter", "FALSE", "Mandant_intern", "1701", "HausNummer_intern", "1701", "Personalnummer_intern", psr & "X"), out, err))
+      Assert.Contains(psr & "X", err)
     End SyncLock
   End Sub
 End Class
