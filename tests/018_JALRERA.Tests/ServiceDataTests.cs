@@ -10,6 +10,7 @@ namespace JALRERA018.Tests
     /// connects its transaction to PostgreSQL through ODBC (the DSN that .ci/run creates) and loads the clients and
     /// the installation row, and the message queue n_net_amq reads a queued message and saves its new status.
     /// </summary>
+    [Collection("018 service")]
     public class ServiceDataTests
     {
         private static readonly string ConnectString =
