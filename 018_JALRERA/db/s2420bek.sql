@@ -1,1 +1,1 @@
-CREATE TABLE s2420bek (bes varchar(20) PRIMARY KEY, mze integer, lie integer, lag integer, afs integer, ladr integer, rahmen integer, direkt integer, datbel timestamp, cruser varchar(20), usrfre varchar(20), arcidkopf integer, arcidfuss integer, status integer);
+CREATE TABLE s2420bek (bes varchar(20) PRIMARY KEY, mze integer, lie integer, lag integer, afs integer, ladr integer, rahmen integer, direkt integer, datbel timestamp, cruser varchar(20), usrfre varchar(20), arcidkopf varchar(20), arcidfuss varchar(20), status integer);

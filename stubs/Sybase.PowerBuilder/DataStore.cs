@@ -858,7 +858,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             if (count == 0) return new PBLong(0);
             if (from < 1) from = 1;
             if (to > count) to = count;
-            if (from > count && to >= from) return new PBLong(0);
+            if (from > count && end.Value >= from) return new PBLong(0);
             try
             {
                 if (to >= from)

@@ -92,6 +92,28 @@ Public Class MuseHandlerTests
     End SyncLock
   End Sub
   <Fact>
+  Public Sub OffeneBestellungenAnswersTheOpenOrdersOfAClientAndRefusesAnUnknownClient()
+    SyncLock Lock
+      Service()
+      Dim bes = "B17-" & CInt(Sql("SELECT COUNT(*) + 1 FROM s2420bek"))
+      Sql("INSERT INTO s1000art (art, artnum, artcod, artbez) VALUES (17001, 'A-17001', 'NaCl 0,9%', 'Kochsalz') ON CONFLICT DO NOTHING")
+      Sql("INSERT INTO s6602aft (afs, hau, datf, datt) VALUES (1701, 1701, '2000-01-01', '2100-01-01') ON CONFLICT DO NOTHING")
+      Sql("INSERT INTO s1005arm (art, mze) VALUES (17001, 1701) ON CONFLICT DO NOTHING")
+      Sql("INSERT INTO s2420bek (bes, mze, rahmen, direkt, datbel, cruser) VALUES (?, 1701, 0, 0, now(), 'anna')", bes)
+      Sql("INSERT INTO s2425bep (bes, pos, mze, art, dsart, mengeges, uni, lagfak) VALUES (?, 1, 1701, 17001, 'Kochsalz 10 ml', 10, 'ST', 1)", bes)
+      Sql("INSERT INTO s2430blc (bes, pos, blc, afs, hau, menge) VALUES (?, 1, 1, 1701, 1701, 10)", bes)
+      Sql("INSERT INTO s2435beo (bes, pos, mze, menge, mengenr) VALUES (?, 1, 1701, 4, 0)", bes)
+      Dim out As PBArray = Nothing, err As String = Nothing
+      Assert.Equal(1, Handle(c__n_net_muse.constmode_exportoffenebestellung, Request("OffeneBestellungen", "FALSE", "Lieferstelle", "M1701", "Bestellnummer", bes), out, err))
+      Dim answer = CStr(CType(out(1), PBString))
+      Assert.Contains("<Bestellnummer>" & bes & "</Bestellnummer>", answer)
+      Assert.Contains("<Menge>4.0000</Menge>", answer)
+      Assert.Equal(-1, Handle(c__n_net_muse.constmode_exportoffenebestellung, Request("OffeneBestellungen", "FALSE", "Lieferstelle", "NOCLIENT"), out, err))
+      Assert.Contains("NOCLIENT", err)
+    End SyncLock
+  End Sub
+
+  <Fact>
   Public Sub MitarbeiterAnswersThePersonOfAHouseAndRefusesAnUnknownOne()
     SyncLock Lock
       Service()

@@ -1,0 +1,1 @@
+CREATE TABLE s6001lag (lag integer PRIMARY KEY, mze integer, des varchar(40), afs integer);

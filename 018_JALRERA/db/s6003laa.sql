@@ -1,0 +1,1 @@
+CREATE TABLE s6003laa (lag integer NOT NULL, afs integer NOT NULL, PRIMARY KEY (lag, afs));

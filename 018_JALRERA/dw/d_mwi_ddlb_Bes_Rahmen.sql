@@ -1,0 +1,2 @@
+-- The order types (s2420bek.rahmen) of the drop-down list; its code table is not in the repository, so it holds no rows.
+-- columns: datavalue long, displayvalue char(40)

@@ -1,0 +1,2 @@
+-- The delivery address of one order as the export writes it; external.
+-- columns: str char(40), ortst char(40), nat char(3), plz char(10), ort char(40)
