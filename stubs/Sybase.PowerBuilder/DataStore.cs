@@ -9,7 +9,7 @@
 //     -- arguments: al_art, al_mze          (order of the Retrieve arguments; default: order of first use)
 //     -- table: s1000art                    (the update table; none: the DataStore does not update)
 //     -- key: art, mze                      (key columns, by DataStore column name)
-//     -- columns: art long, bez char(40)    (names and types, for use before the first Retrieve)
+//     -- columns: art long, bez char(40)    (names and types, for use before the first Retrieve; as written, the dbName)
 //     -- sort: mze A, art D                 (sort criteria: Sort() and every Retrieve sort by them)
 //     -- group: mze; art, lag               (group expressions, levels 1, 2... separated by ";")
 //     -- compute: cf_x = if(a > 0, a, 0)    (a computed column, one a line; "cf_x char(10) = ..." gives its type)
@@ -240,7 +240,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
                             {
                                 string[] parts = c.Trim().Split(new[] { ' ' }, 2, StringSplitOptions.RemoveEmptyEntries);
                                 if (parts.Length == 0) continue;
-                                data.Columns.Insert(data.Columns.Count(x => x.Compute == null), new Column { Name = parts[0].ToLowerInvariant(), Type = parts.Length > 1 ? parts[1].Trim().ToLowerInvariant() : "char(255)" });
+                                data.Columns.Insert(data.Columns.Count(x => x.Compute == null), new Column { Name = parts[0].ToLowerInvariant(), DbName = parts[0], Type = parts.Length > 1 ? parts[1].Trim().ToLowerInvariant() : "char(255)" });
                             }
                             columnsKnown = data.Columns.Count(c => c.Compute == null) > 0;
                             break;
@@ -1310,7 +1310,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             switch (p.Substring(dot + 1))
             {
                 case "name": return c2.Name;
-                case "dbname": return string.IsNullOrEmpty(updateTable) ? c2.Name : updateTable.ToLowerInvariant() + "." + c2.DbName;
+                case "dbname": return string.IsNullOrEmpty(updateTable) ? c2.DbName ?? c2.Name : updateTable.ToLowerInvariant() + "." + c2.DbName;
                 case "coltype": return c2.Type;
                 case "type": return c2.Compute != null ? "compute" : "column";
                 case "id": return (col + 1).ToString(CultureInfo.InvariantCulture);

@@ -19,8 +19,9 @@ Public Class MuseHandlerTests
     End Using
   End Function
 
-  Private Shared Function NewKey(table As String, column As String) As Integer
-    Return CInt(Sql("SELECT COALESCE(MAX(" & column & "), 0) + 1 FROM " & table))
+  ''' <summary>A package number of the test's own, above those the service draws (from 1 on).</summary>
+  Private Shared Function NewPaket() As Integer
+    Return CInt(Sql("SELECT GREATEST(100000, (SELECT MAX(paket) FROM s8800pak) + 1, (SELECT MAX(paket) FROM s8840zok) + 1)"))
   End Function
 
   Private Shared ServiceObject As n_net_sqdataserviceamor3
@@ -29,8 +30,8 @@ Public Class MuseHandlerTests
   Private Shared Sub Service()
     If ServiceObject IsNot Nothing Then Return
     For Each row In {"s6700mze (mze, mat, bez) VALUES (1701, 'M1701', 'Klinikum 1701')", "s6610hau (hau, abbr, des) VALUES (1701, 'H1701', 'Haus 1701')",
-                     "s6600afs (afs, mze, hau, des) VALUES (1701, 1701, 1701, 'Station 1701')", "s6601afm (afs, mze, fordkto) VALUES (1701, 1701, 'D-1701')",
-                     "s6611ham (hau, mze, afspsr, museakt) VALUES (1701, 1701, 1701, 2)"}
+                     "s6600afs (afs, mze, hau, des, anfmaw) VALUES (1701, 1701, 1701, 'Station 1701', 17)", "s1200lie (lie, des) VALUES (1701, 'Lieferant 1701')", "s6601afm (afs, mze, fordkto) VALUES (1701, 1701, 'D-1701')",
+                     "s6611ham (hau, mze, afspsr, museakt, gkzls) VALUES (1701, 1701, 1701, 2, 1701)"}
       Sql("INSERT INTO " & row & " ON CONFLICT DO NOTHING")
     Next
     ServiceObject = New n_net_sqdataserviceamor3()
@@ -63,7 +64,7 @@ Public Class MuseHandlerTests
   Public Sub WareneingangAnswersTheReceiptOfAPackageAndNothingForAnUnknownOne()
     SyncLock Lock
       Service()
-        Dim paket = NewKey("s8840zok", "paket")
+        Dim paket = NewPaket()
         Sql("INSERT INTO s8840zok (paket, sno, mze, zuoedi, lie, datbel, status) VALUES (?, 1, 1, 'LS-4711', 7, now(), 15)", paket)
         Sql("INSERT INTO s8845zop (paket, sno, pos, posedi, art, menge, uni, lagfak, chades, bes, posbes) VALUES (?, 1, 1, 1, 100, 5, 'ST', 1, 'CH-1', 'B-1', 1)", paket)
         Dim out As PBArray = Nothing, err As String = Nothing
@@ -80,7 +81,7 @@ Public Class MuseHandlerTests
   Public Sub WareneingangCheckedMarksThePackageBooked()
     SyncLock Lock
       Service()
-        Dim paket = NewKey("s8840zok", "paket")
+        Dim paket = NewPaket()
         Sql("INSERT INTO s8800pak (paket, status) VALUES (?, 15)", paket)
         Sql("INSERT INTO s8840zok (paket, sno, status) VALUES (?, 1, 15)", paket)
         Dim out As PBArray = Nothing, err As String = Nothing
@@ -109,6 +110,30 @@ Public Class MuseHandlerTests
       Assert.Contains("<Bestellnummer>" & bes & "</Bestellnummer>", answer)
       Assert.Contains("<Menge>4.0000</Menge>", answer)
       Assert.Equal(-1, Handle(c__n_net_muse.constmode_exportoffenebestellung, Request("OffeneBestellungen", "FALSE", "Lieferstelle", "NOCLIENT"), out, err))
+      Assert.Contains("NOCLIENT", err)
+    End SyncLock
+  End Sub
+
+  <Fact>
+  Public Sub EDIWareneingangAsksForTheReceiptAndImportsTheAnswer()
+    SyncLock Lock
+      Service()
+      Dim ls = "LS-EDI-" & CInt(Sql("SELECT COUNT(*) + 1 FROM s8840zok"))
+      Sql("INSERT INTO s1000art (art, artnum, artcod) VALUES (17001, 'A-17001', 'NaCl 0,9%') ON CONFLICT DO NOTHING")
+      Dim out As PBArray = Nothing, err As String = Nothing
+      Assert.Equal(1, Handle(c__n_net_muse.constmode_notifyediwareneingang, Request("EDIWareneingang", "TRUE", "Lieferstelle", "M1701"), out, err))
+      Assert.Contains("<Notify>false</Notify>", CStr(CType(out(1), PBString)))
+      Assert.Equal(1, Handle(c__n_net_muse.constmode_notifyediwareneingang, Request("EDIWareneingang", "TRUE", "Lieferstelle", "NOCLIENT"), out, err))
+      Assert.Equal(0, out.GetSize())
+      Dim answer = "<Response><Type>EDIWareneingang</Type><Return>1</Return><Data><Beleg><Lieferstelle>{0}</Lieferstelle><LieferantSchluessel>1701</LieferantSchluessel>" &
+                   "<LieferscheinID>" & ls & "</LieferscheinID><Belegdatum>2026-12-01</Belegdatum><Position><Nr>1</Nr><interne_Artikelnummer>17001</interne_Artikelnummer>" &
+                   "<Menge>3</Menge><Schluessel_Einheit>ST</Schluessel_Einheit><Faktor_GE>1</Faktor_GE><HausNummer>1701</HausNummer><Lieferadresse>17</Lieferadresse>" &
+                   "<Charge><Chargenbez>CH-9</Chargenbez><Verfalldatum>2027-06-30</Verfalldatum><Menge>3</Menge></Charge></Position></Beleg></Data></Response>"
+      Assert.Equal(1, Handle(c__n_net_muse.constmode_importediwareneingang, String.Format(answer, "M1701"), out, err))
+      Dim paket = CInt(Sql("SELECT paket FROM s8840zok WHERE zuoedi = ?", ls))
+      Assert.Equal("CH-9", CStr(Sql("SELECT chades FROM s8845zop WHERE paket = ?", paket)))
+      Assert.Equal(20, CInt(Sql("SELECT status FROM s8800pak WHERE paket = ?", paket)))
+      Assert.Equal(-1, Handle(c__n_net_muse.constmode_importediwareneingang, String.Format(answer, "NOCLIENT"), out, err))
       Assert.Contains("NOCLIENT", err)
     End SyncLock
   End Sub

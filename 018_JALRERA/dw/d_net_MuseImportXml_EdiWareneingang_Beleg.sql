@@ -1,0 +1,2 @@
+-- The Beleg of an EDI goods receipt from MUSE (Data/Beleg); external, column names as the XML elements.
+-- columns: Lieferstelle char(40), LieferantSchluessel long, LieferscheinID char(40), LieferantenLSNummer char(40), Belegdatum date

@@ -1,0 +1,2 @@
+-- The batches of a position of an EDI goods receipt (Position/Charge); external, column names as the XML elements.
+-- columns: Nr long, Chargenbez char(30), sernr char(30), Verfalldatum date, Menge number

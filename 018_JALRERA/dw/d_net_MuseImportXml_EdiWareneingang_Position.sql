@@ -1,0 +1,2 @@
+-- The positions of an EDI goods receipt (Data/Beleg/Position); external, column names as the XML elements.
+-- columns: Nr long, interne_Artikelnummer long, Artikeltext char(100), Menge number, Schluessel_Einheit char(20), Faktor_GE number, MengeNR number, Schluessel_EinheitNR char(20), Faktor_GE_NR number, Ref_Bestellnummer char(24), Ref_Bestellpos long, Erledigt long, ArztID char(12), Arztname char(40), Fallnummer char(12), Bemerkungstext char(255), Positionstext char(255), HausNummer char(20), Lieferadresse number

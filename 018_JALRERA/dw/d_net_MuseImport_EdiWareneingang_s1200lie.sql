@@ -1,0 +1,3 @@
+-- The supplier of an EDI goods receipt.
+-- compute: cf_lieferant char(300) = if(isnull(desxl), des, desxl)
+SELECT s1200lie.lie, s1200lie.lienr, s1200lie.des, s1200lie.desxl FROM s1200lie
