@@ -98,5 +98,6 @@ global using n_sys_protocolmgr = Group_pabwcf_pab_zentenor24.pabwcf_nv.c__n_sys_
 global using n_sys_stringsrv = c__n_sys_stringsrv;
 global using n_sys_transactionmgr = c__n_sys_transactionmgr;
 
-// The Rowa handlers' test runs them behind n_net_Rowa's licence check
+// The handlers' tests run them behind the licence checks
 [assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Rowa.Tests")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Partners.Tests")]
