@@ -1,2 +1,2 @@
--- The messages an error object (n_net_error) collects for the answer's Error element; external.
+-- The errors an n_net_Error collects (external: no SELECT).
 -- columns: errorid long, errormsg char(4000)

@@ -1,2 +1,2 @@
--- The batches of a position of an EDI goods receipt (Position/Charge); external, column names as the XML elements.
--- columns: Nr long, Chargenbez char(30), sernr char(30), Verfalldatum date, Menge number
+-- The batches of a position of an EDI goods receipt (Position/Charge); external, db names as the XML elements.
+-- columns: Nr long Nr, Chargenbez char(30) Chargenbez, sernr char(30) sernr, Verfalldatum date Verfalldatum, Menge number Menge
