@@ -1,1 +1,1 @@
-CREATE TABLE s2430blc (bes varchar(20) NOT NULL, pos integer NOT NULL, blc integer NOT NULL, afs integer, hau integer, lag integer, menge numeric(15,3), PRIMARY KEY (bes, pos, blc));
+CREATE TABLE s2430blc (bes varchar(24) NOT NULL, pos integer NOT NULL, sno integer NOT NULL, art integer, afs integer, hau integer, lag integer, cha integer, bla integer, menge numeric(15,3), mengeabg numeric(15,3), PRIMARY KEY (bes, pos, sno));

@@ -1,1 +1,1 @@
-CREATE TABLE s6026alu (art integer, lie integer, sno integer, uni varchar(10), lagfak numeric(12,4), pzn varchar(20), ean varchar(20), hibc varchar(80), lieartnum varchar(40), lieartbez varchar(80), txt varchar(255), hst integer);
+CREATE TABLE s6026alu (art integer, lie integer, sno integer, uni varchar(10), lagfak numeric(12,4), lagfakpreis numeric(12,4), pzn varchar(20), ean varchar(20), hibc varchar(80), lieartnum varchar(40), lieartbez varchar(80), txt varchar(255), hst integer);

@@ -116,7 +116,7 @@ ls_tag = lxmln_pos.Name;
 if( ( PBSystemFunctions.IsValid(lxmln_pos) ) )
 {
 ls_col = (PBString)ls_cols[ll_col];
-lxmln_valuenode = (XmlNode)lxmln_pos.SelectSingleNode( (string)("./" + ls_col) );
+lxmln_valuenode = (XmlNode)lxmln_pos.SelectSingleNode( (string)("./" + ni + ls_col) );
 if( ( PBSystemFunctions.IsValid(lxmln_valuenode) ) )
 {
 if( ( PBSystemFunctions.IsValid(lxmln_valuenode.FirstChild) ) )

@@ -1309,6 +1309,9 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             switch (p)
             {
                 case "datawindow.column.count": return data.Columns.Count(c => c.Compute == null).ToString(CultureInfo.InvariantCulture);
+                case "datawindow.syntax":
+                    return "table(" + string.Concat(data.Columns.Where(c => c.Compute == null).Select(c => "column=(type=" + c.Type + " name=" + c.Name + " dbname=\"" + c.DbName + "\") "))
+                        + "retrieve=\"" + select.Replace("\"", "~\"") + "\" )";
                 case "datawindow.table.select": return select;
                 case "datawindow.table.updatetable": return string.IsNullOrEmpty(updateTable) ? "?" : updateTable;
                 case "datawindow.table.sort": return sort.Length == 0 ? "?" : sort;
@@ -1353,6 +1356,26 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             if (modifications.IsNull) return new PBString("Modify: null");
             string text = modifications.Value.Trim();
             EnsureColumns();
+            Match table = Regex.Match(text, @"^table\s*\((.*)\)\s*$", RegexOptions.IgnoreCase | RegexOptions.Singleline);
+            if (table.Success)
+            {
+                // table(column=(type=.. name=.. dbname=..) ... retrieve=".."): the columns not there yet are added.
+                foreach (Match c in Regex.Matches(table.Groups[1].Value, @"column=\(((?:[^()]|\([^()]*\))*)\)", RegexOptions.IgnoreCase))
+                {
+                    Dictionary<string, string> a = ParseAttributes(c.Groups[1].Value);
+                    string name, type, dbname;
+                    if (!a.TryGetValue("name", out name) || ColumnIndex(name) >= 0) continue;
+                    int at = data.Columns.Count(x => x.Compute == null);
+                    data.Columns.Insert(at, new Column { Name = name.ToLowerInvariant(), DbName = a.TryGetValue("dbname", out dbname) ? dbname : name, Type = a.TryGetValue("type", out type) ? type.ToLowerInvariant() : "char(255)", Update = false });
+                    foreach (Row r in data.Primary.Concat(data.Filtered).Concat(data.Deleted))
+                    {
+                        r.Values = r.Values.Take(at).Concat(new object[] { null }).Concat(r.Values.Skip(at)).ToArray();
+                        r.Original = r.Original.Take(at).Concat(new object[] { null }).Concat(r.Original.Skip(at)).ToArray();
+                        r.Modified = r.Modified.Take(at).Concat(new[] { false }).Concat(r.Modified.Skip(at)).ToArray();
+                    }
+                }
+                return new PBString("");
+            }
             Match create = Regex.Match(text, @"^create\s+compute\s*\((.*)\)\s*$", RegexOptions.IgnoreCase | RegexOptions.Singleline);
             if (create.Success)
             {

@@ -7,9 +7,9 @@ Imports Sybase.PowerBuilder
 ''' </summary>
 Public Class MuseHandlerTests
   Private Shared ReadOnly ConnectString As String = "DSN=" & If(Environment.GetEnvironmentVariable("JALRERA17T_DSN"), "Z17T") & ";UID=jalrera;PWD=jalrera"
-  Private Shared ReadOnly Lock As New Object()
+  Friend Shared ReadOnly Lock As New Object()
 
-  Private Shared Function Sql(text As String, ParamArray values() As Object) As Object
+  Friend Shared Function Sql(text As String, ParamArray values() As Object) As Object
     Using connection As New OdbcConnection(ConnectString), command As New OdbcCommand(text, connection)
       For Each v In values
         command.Parameters.AddWithValue("p" & command.Parameters.Count, v)
@@ -27,8 +27,8 @@ Public Class MuseHandlerTests
   Private Shared ServiceObject As n_net_sqdataserviceamor3
 
   ''' <summary>The service, started once for the tests (its application object is one per process).</summary>
-  Private Shared Sub Service()
-    If ServiceObject IsNot Nothing Then Return
+  Friend Shared Function Service() As n_net_sqdataserviceamor3
+    If ServiceObject IsNot Nothing Then Return ServiceObject
     For Each row In {"s6700mze (mze, mat, bez) VALUES (1701, 'M1701', 'Klinikum 1701')", "s6610hau (hau, abbr, des) VALUES (1701, 'H1701', 'Haus 1701')",
                      "s6600afs (afs, mze, hau, des, anfmaw) VALUES (1701, 1701, 1701, 'Station 1701', 17)", "s1200lie (lie, des) VALUES (1701, 'Lieferant 1701')", "s6601afm (afs, mze, fordkto) VALUES (1701, 1701, 'D-1701')",
                      "s6611ham (hau, mze, afspsr, museakt, gkzls) VALUES (1701, 1701, 1701, 2, 1701)"}
@@ -38,7 +38,8 @@ Public Class MuseHandlerTests
     ServiceObject.of_setdbtransfer("ODBC")
     ServiceObject.of_setdbparm("ConnectString='" & ConnectString & "'")
     Assert.Equal(1, ServiceObject.of_init())
-  End Sub
+    Return ServiceObject
+  End Function
 
   Private Shared Function Request(type As String, notify As String, ParamArray ids() As String) As String
     Dim x = "<Request><Type>" & type & "</Type><Notify>" & notify & "</Notify>"
@@ -102,7 +103,7 @@ Public Class MuseHandlerTests
       Sql("INSERT INTO s1005arm (art, mze) VALUES (17001, 1701) ON CONFLICT DO NOTHING")
       Sql("INSERT INTO s2420bek (bes, mze, rahmen, direkt, datbel, cruser) VALUES (?, 1701, 0, 0, now(), 'anna')", bes)
       Sql("INSERT INTO s2425bep (bes, pos, mze, art, dsart, mengeges, uni, lagfak) VALUES (?, 1, 1701, 17001, 'Kochsalz 10 ml', 10, 'ST', 1)", bes)
-      Sql("INSERT INTO s2430blc (bes, pos, blc, afs, hau, menge) VALUES (?, 1, 1, 1701, 1701, 10)", bes)
+      Sql("INSERT INTO s2430blc (bes, pos, sno, afs, hau, menge) VALUES (?, 1, 1, 1701, 1701, 10)", bes)
       Sql("INSERT INTO s2435beo (bes, pos, mze, menge, mengenr) VALUES (?, 1, 1701, 4, 0)", bes)
       Dim out As PBArray = Nothing, err As String = Nothing
       Assert.Equal(1, Handle(c__n_net_muse.constmode_exportoffenebestellung, Request("OffeneBestellungen", "FALSE", "Lieferstelle", "M1701", "Bestellnummer", bes), out, err))

@@ -1,0 +1,1 @@
+CREATE TABLE s1020dsa (art integer NOT NULL, dsart varchar(100) NOT NULL, dsartnorm varchar(100), lie integer, lieartnum varchar(40), herartnum varchar(40), pzn varchar(20), uni varchar(20), lagfak numeric(15,3), cur varchar(3), preis numeric(15,4), loe integer, PRIMARY KEY (art, dsart));

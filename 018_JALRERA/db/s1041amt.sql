@@ -1,0 +1,1 @@
+CREATE TABLE s1041amt (art integer NOT NULL, mze integer NOT NULL, typ integer NOT NULL, arcid varchar(20) NOT NULL, datt timestamp, PRIMARY KEY (art, mze, typ, arcid));

@@ -1,0 +1,2 @@
+-- The article texts per client and type.
+SELECT art, mze, typ, arcid, datt FROM s1041amt

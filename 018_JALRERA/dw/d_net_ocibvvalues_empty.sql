@@ -1,0 +1,1 @@
+-- The values of the OCI positions; external, its columns are added per interface profile (of_getfields).

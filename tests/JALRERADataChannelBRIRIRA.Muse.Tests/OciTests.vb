@@ -1,0 +1,37 @@
+Imports JALRERA.DataChannel.BRIRIRA.NET
+
+''' <summary>
+''' The OCI order as OciOrderWorker hands it on (PutOciOrder, n_net_ocibestellung): the positions of a punch-out go
+''' into the order header they name, through the interface profile of its supplier; an unknown header is refused.
+''' </summary>
+Public Class OciTests
+  <Fact>
+  Public Sub AnOciOrderAddsItsPositionsToTheOrderAndRefusesAnUnknownOrder()
+    SyncLock MuseHandlerTests.Lock
+      Dim service = MuseHandlerTests.Service()
+      Dim bes = "B17-OCI-" & CInt(MuseHandlerTests.Sql("SELECT COUNT(*) + 1 FROM s2420bek"))
+      MuseHandlerTests.Sql("DELETE FROM s6026alu WHERE lie = 1701")
+      For Each row In {"s8040prf (prf, mze, dtint2) VALUES (1701, 1701, 1)", "s1207lrm (lie, mze, ociprf) VALUES (1701, 1701, 1701)",
+                       "s1000art (art, artnum, artcod) VALUES (17001, 'A-17001', 'NaCl 0,9%')", "s1005arm (art, mze) VALUES (17001, 1701)", "s1000art (art, artnum, artcod) VALUES (17002, 'A-17002', 'Spritze 10 ml')", "s1005arm (art, mze) VALUES (17002, 1701)",
+                       "s6026alu (art, lie, lieartnum, uni, lagfak) VALUES (17001, 1701, 'V-1', 'ST', 1)", "s6026alu (art, lie, lieartnum, uni, lagfak) VALUES (17002, 1701, 'V-2', 'ST', 1)",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1701, 8, 1, 'NEW_ITEM-VENDORMAT', 's6026alu.lieartnum')",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1701, 8, 2, 'NEW_ITEM-DESCRIPTION', 's2405bvp.dsart')",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1701, 8, 3, 'NEW_ITEM-QUANTITY', 's2405bvp.menge')",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1701, 8, 4, 'NEW_ITEM-PRICE', 's2405bvp.preis')",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1701, 8, 5, 'NEW_ITEM-PRICEUNIT', 's2405bvp.preisuni')"}
+        MuseHandlerTests.Sql("INSERT INTO " & row & " ON CONFLICT DO NOTHING")
+      Next
+      MuseHandlerTests.Sql("INSERT INTO s2420bek (bes, mze, lie, afs, datbel, status, cur) VALUES (?, 1701, 1701, 1701, now(), 1, 'EUR')", bes)
+      Dim order = "<Request><Type>OciOrder</Type><Notify>True</Notify><ID><Key>ORDERID</Key><Value>{0}</Value></ID><Data>" &
+                  "<Position><NEW_ITEM-VENDORMAT>V-1</NEW_ITEM-VENDORMAT><NEW_ITEM-DESCRIPTION>0,9% &amp; Spritze</NEW_ITEM-DESCRIPTION><NEW_ITEM-QUANTITY>2</NEW_ITEM-QUANTITY><NEW_ITEM-PRICE>1.50</NEW_ITEM-PRICE><NEW_ITEM-PRICEUNIT>1</NEW_ITEM-PRICEUNIT></Position>" &
+                  "<Position><NEW_ITEM-VENDORMAT>V-2</NEW_ITEM-VENDORMAT><NEW_ITEM-DESCRIPTION>Spritze</NEW_ITEM-DESCRIPTION><NEW_ITEM-QUANTITY>5</NEW_ITEM-QUANTITY><NEW_ITEM-PRICE>0.20</NEW_ITEM-PRICE><NEW_ITEM-PRICEUNIT>1</NEW_ITEM-PRICEUNIT></Position></Data></Request>"
+      Dim answer = service.of_ocibestellung(String.Format(order, bes))
+      Assert.Contains("<Return>1</Return>", answer)
+      Assert.Equal(2, CInt(MuseHandlerTests.Sql("SELECT COUNT(*) FROM s2425bep WHERE bes = ?", bes)))
+      Assert.Equal("0,9% & Spritze", CStr(MuseHandlerTests.Sql("SELECT lieartbez FROM s2425bep WHERE bes = ? AND art = 17001", bes)))
+      answer = service.of_ocibestellung(String.Format(order, bes & "X"))
+      Assert.Contains("<Return>-1</Return>", answer)
+      Assert.Contains(bes & "X", answer)
+    End SyncLock
+  End Sub
+End Class
