@@ -11,6 +11,7 @@
 //     -- key: art, mze                      (key columns, by DataStore column name)
 //     -- columns: art long, bez char(40)    (names and types, for use before the first Retrieve)
 //     -- initial: allowed = 1               (initial values of columns in a new row)
+//     -- dbname: id = XML_Id                (the dbName of a column of an external DataWindow)
 //     -- sort: mze A, art D                 (sort criteria: Sort() and every Retrieve sort by them)
 //     -- group: mze; art, lag               (group expressions, levels 1, 2... separated by ";")
 //     -- compute: cf_x = if(a > 0, a, 0)    (a computed column, one a line; "cf_x char(10) = ..." gives its type)
@@ -252,6 +253,14 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
                                 string[] parts = c.Split('=');
                                 Column ic = data.Columns.FirstOrDefault(x => x.Name == parts[0].Trim().ToLowerInvariant());
                                 if (ic != null) ic.Initial = parts[1].Trim();
+                            }
+                            break;
+                        case "dbname":
+                            foreach (string c in SplitList(value))
+                            {
+                                string[] parts = c.Split('=');
+                                Column dc = data.Columns.FirstOrDefault(x => x.Name == parts[0].Trim().ToLowerInvariant());
+                                if (dc != null) dc.DbName = parts[1].Trim();
                             }
                             break;
                         case "sort": sort = value; break;
@@ -869,9 +878,9 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             int count = data.Primary.Count;
             long from = start.Value, to = end.Value;
             if (count == 0) return new PBLong(0);
+            if (from > count && to >= from) return new PBLong(0);
             if (from < 1) from = 1;
             if (to > count) to = count;
-            if (from > count && to >= from) return new PBLong(0);
             try
             {
                 if (to >= from)
@@ -1326,7 +1335,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             switch (p.Substring(dot + 1))
             {
                 case "name": return c2.Name;
-                case "dbname": return string.IsNullOrEmpty(updateTable) ? c2.Name : updateTable.ToLowerInvariant() + "." + c2.DbName;
+                case "dbname": return string.IsNullOrEmpty(updateTable) ? c2.DbName ?? c2.Name : updateTable.ToLowerInvariant() + "." + c2.DbName;
                 case "coltype": return c2.Type;
                 case "type": return c2.Compute != null ? "compute" : "column";
                 case "id": return (col + 1).ToString(CultureInfo.InvariantCulture);

@@ -1,6 +1,7 @@
 ' The SecurPharm plugin's jobs that go through the ZENTENOR database (BRIRIRA add-on on mwi.ini):
 ' logins, Requests stored in s9650spp and sent to the stand-in, Notifications and the cached ones,
-' and the verification duty of an article. Database Z20T (jalrera20t, set up by .ci/run); the
+' the verification duty of an article, the certificate archived at the start and the handling
+' messages. Database Z20T (jalrera20t, set up by .ci/run); the
 ' fixture writes its partner, client, profile and article rows before the service starts.
 Imports System.Data.Odbc
 Imports System.Threading
@@ -19,7 +20,8 @@ Public Class DbPluginHost
 
     Private Shared Function Prepare() As String
         Exec("DELETE FROM s9653spt WHERE sppid IN (SELECT sppid FROM s9650spp WHERE mze = 7)", "DELETE FROM s9650spp WHERE mze = 7",
-             "DELETE FROM s8200srv WHERE srvid IN (1, 2)", "DELETE FROM s6700mze WHERE mze = 7", "DELETE FROM s8040prf WHERE prf = 1",
+             "DELETE FROM s8200srv WHERE srvid IN (1, 2)", "DELETE FROM s6700mze WHERE mze = 7", "DELETE FROM s9651sph",
+             "DELETE FROM s9511arp WHERE bloid IN (SELECT dtint10 FROM s8040prf WHERE prf = 1)", "DELETE FROM s9510arc WHERE bloid IN (SELECT dtint10 FROM s8040prf WHERE prf = 1)", "DELETE FROM s8040prf WHERE prf = 1",
              "DELETE FROM s1000art WHERE art IN (1, 2)", "DELETE FROM s1005arm WHERE art IN (1, 2)", "DELETE FROM s6026alu WHERE art IN (1, 2)",
              "INSERT INTO s8200srv (srvid, des) VALUES (1, 'SecurPharm')",
              "INSERT INTO s8200srv (srvid, des, logid, logpass) VALUES (2, 'KIS', 'kis', 'geheim')",
@@ -125,5 +127,40 @@ Public Class SecurPharmDatabaseTests
         DbPluginHost.Exec(String.Format(insert, id + 1, Guid.NewGuid()))
         Assert.Equal(1, CInt(WaitStatus(id + 1)))
         Assert.Equal("SP-001", DbPluginHost.Exec("SELECT code FROM s9650spp WHERE sppid = " & (id + 1)))
+    End Sub
+
+    ''' <summary>Waits until the plugin's start has stored the profile's certificate file (SaveCertificate); its archive id.</summary>
+    Private Shared Function ArchivedCertificate() As Integer
+        For i = 1 To 60
+            Dim id = DbPluginHost.Exec("SELECT dtint10 FROM s8040prf WHERE prf = 1")
+            If Not IsDBNull(id) Then Return CInt(id)
+            Thread.Sleep(500)
+        Next
+        Throw New TimeoutException("s8040prf.dtint10")
+    End Function
+
+    <Fact>
+    Public Sub SaveCertificate_TheProfilesCertificateFile_IsArchivedAndTheProfilePointsToIt()
+        Dim id = ArchivedCertificate()
+        Dim file = Convert.ToBase64String(IO.File.ReadAllBytes(IO.Path.Combine(m_host.CertFolder, "users", PluginHost.CertificateId & ".p12")))
+        Assert.Equal(file, DbPluginHost.Exec("SELECT string_agg(part, '' ORDER BY partid) FROM s9511arp WHERE bloid = " & id))
+        Assert.Equal(file.Length, CInt(DbPluginHost.Exec("SELECT arcsize FROM s9510arc WHERE arcname = 'apotheke-test.p12' AND bloid = " & id)))
+        Assert.Equal("****|apotheke-test|false", DbPluginHost.Exec("SELECT dtch1 || '|' || dtch2 || '|' || (dtch4 = '246810') FROM s8040prf WHERE prf = 1"))
+    End Sub
+
+    ''' <summary>A restart reads the certificate back from the archive; with the last retrieval a week ago it fetches the server's handlings.</summary>
+    <Fact>
+    Public Sub HandlingMessages_LastRetrievalOld_AreFetchedAtStartWithTheArchivedCertificate()
+        ArchivedCertificate()
+        DbPluginHost.Exec("UPDATE s8040prf SET dtdatum1 = '2020-01-01' WHERE prf = 1", "DELETE FROM s9651sph")
+        m_host.Api("stop")
+        m_host.Api("start")
+        For i = 1 To 60
+            If CInt(DbPluginHost.Exec("SELECT count(*) FROM s9651sph")) = 2 Then Exit For
+            Thread.Sleep(500)
+        Next
+        Assert.Equal("H-001|H-002", DbPluginHost.Exec("SELECT string_agg(hid, '|' ORDER BY hid) FROM s9651sph"))
+        Assert.Equal("Packung nicht abgeben, Verifikation wiederholen.", DbPluginHost.Exec("SELECT text FROM s9651sph WHERE hid = 'H-001'"))
+        PluginHost.WaitForPort(m_host.PluginPort)
     End Sub
 End Class

@@ -1,0 +1,1 @@
+CREATE TABLE s9651sph (hid varchar(40) PRIMARY KEY, text varchar(500), crd timestamp, chd timestamp);

@@ -1,0 +1,2 @@
+-- columns: id char(40), text char(4000)
+-- dbname: id = XML_Id, text = XML_Text
