@@ -97,3 +97,7 @@ global using n_sys_messagemgr = c__n_sys_messagemgr;
 global using n_sys_protocolmgr = Group_pabwcf_pab_zentenor24.pabwcf_nv.c__n_sys_protocolmgr;
 global using n_sys_stringsrv = c__n_sys_stringsrv;
 global using n_sys_transactionmgr = c__n_sys_transactionmgr;
+
+// The handlers' tests run them behind the licence checks
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Rowa.Tests")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Partners.Tests")]

@@ -9,7 +9,8 @@
 //     -- arguments: al_art, al_mze          (order of the Retrieve arguments; default: order of first use)
 //     -- table: s1000art                    (the update table; none: the DataStore does not update)
 //     -- key: art, mze                      (key columns, by DataStore column name)
-//     -- columns: art long, bez char(40)    (names and types, for use before the first Retrieve)
+//     -- columns: art long, bez char(40)    (names and types, for use before the first Retrieve; a third word is
+//                                           an external column's db name, e.g. XML_OrderNumber)
 //     -- initial: allowed = 1               (initial values of columns in a new row)
 //     -- dbname: id = XML_Id                (the dbName of a column of an external DataWindow)
 //     -- sort: mze A, art D                 (sort criteria: Sort() and every Retrieve sort by them)
@@ -241,9 +242,9 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
                         case "columns":
                             foreach (string c in SplitTopLevel(value))
                             {
-                                string[] parts = c.Trim().Split(new[] { ' ' }, 2, StringSplitOptions.RemoveEmptyEntries);
+                                string[] parts = c.Trim().Split(new[] { ' ' }, 3, StringSplitOptions.RemoveEmptyEntries);
                                 if (parts.Length == 0) continue;
-                                data.Columns.Insert(data.Columns.Count(x => x.Compute == null), new Column { Name = parts[0].ToLowerInvariant(), Type = parts.Length > 1 ? parts[1].Trim().ToLowerInvariant() : "char(255)" });
+                                data.Columns.Insert(data.Columns.Count(x => x.Compute == null), new Column { Name = parts[0].ToLowerInvariant(), Type = parts.Length > 1 ? parts[1].Trim().ToLowerInvariant() : "char(255)", DbName = parts.Length > 2 ? parts[2].Trim() : null });
                             }
                             columnsKnown = data.Columns.Count(c => c.Compute == null) > 0;
                             break;
