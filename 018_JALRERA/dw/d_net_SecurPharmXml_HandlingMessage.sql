@@ -1,2 +1,1 @@
--- columns: id char(40), text char(4000)
--- dbname: id = XML_Id, text = XML_Text
+-- columns: id char(40) XML_Id, text char(4000) XML_Text

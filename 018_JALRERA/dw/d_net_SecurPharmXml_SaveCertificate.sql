@@ -1,2 +1,1 @@
--- columns: id long, file char(255), base64 char(65000), tancrypt char(255), validfrom datetime, validto datetime
--- dbname: id = XML_Id, file = XML_CertificateFile, base64 = XML_CertificateFileBase64, tancrypt = XML_CertificateTANCrypt, validfrom = XML_CertificateValidFrom, validto = XML_CertificateValidTo
+-- columns: id long XML_Id, file char(255) XML_CertificateFile, base64 char(65000) XML_CertificateFileBase64, tancrypt char(255) XML_CertificateTANCrypt, validfrom datetime XML_CertificateValidFrom, validto datetime XML_CertificateValidTo

@@ -12,7 +12,6 @@
 //     -- columns: art long, bez char(40)    (names and types, for use before the first Retrieve; a third word is
 //                                           an external column's db name, e.g. XML_OrderNumber)
 //     -- initial: allowed = 1               (initial values of columns in a new row)
-//     -- dbname: id = XML_Id                (the dbName of a column of an external DataWindow)
 //     -- sort: mze A, art D                 (sort criteria: Sort() and every Retrieve sort by them)
 //     -- group: mze; art, lag               (group expressions, levels 1, 2... separated by ";")
 //     -- compute: cf_x = if(a > 0, a, 0)    (a computed column, one a line; "cf_x char(10) = ..." gives its type)
@@ -254,14 +253,6 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
                                 string[] parts = c.Split('=');
                                 Column ic = data.Columns.FirstOrDefault(x => x.Name == parts[0].Trim().ToLowerInvariant());
                                 if (ic != null) ic.Initial = parts[1].Trim();
-                            }
-                            break;
-                        case "dbname":
-                            foreach (string c in SplitList(value))
-                            {
-                                string[] parts = c.Split('=');
-                                Column dc = data.Columns.FirstOrDefault(x => x.Name == parts[0].Trim().ToLowerInvariant());
-                                if (dc != null) dc.DbName = parts[1].Trim();
                             }
                             break;
                         case "sort": sort = value; break;
