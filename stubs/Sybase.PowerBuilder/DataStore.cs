@@ -870,9 +870,9 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
             int count = data.Primary.Count;
             long from = start.Value, to = end.Value;
             if (count == 0) return new PBLong(0);
+            if (from > count && to >= from) return new PBLong(0);
             if (from < 1) from = 1;
             if (to > count) to = count;
-            if (from > count && end.Value >= from) return new PBLong(0);
             try
             {
                 if (to >= from)
