@@ -1,0 +1,1 @@
+CREATE TABLE s6031agp (agp varchar(10), grt integer, des varchar(20), desxl varchar(60), sortseq integer, PRIMARY KEY (agp, grt));

@@ -1,0 +1,1 @@
+CREATE TABLE s6110her (her integer PRIMARY KEY, name varchar(60), str varchar(60), ortst varchar(40), nat varchar(3), plz varchar(10), ort varchar(40), tel varchar(30), fax varchar(30), txt varchar(255), herext varchar(20), hidesxl varchar(120), hifach varchar(20), hiplzfach varchar(10));

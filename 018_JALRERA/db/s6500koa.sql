@@ -1,0 +1,1 @@
+CREATE TABLE s6500koa (koa integer PRIMARY KEY, des varchar(40));

@@ -1,0 +1,1 @@
+CREATE TABLE x5470apl (apl varchar(10) PRIMARY KEY, des varchar(20), desxl varchar(60));

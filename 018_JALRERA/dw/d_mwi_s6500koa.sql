@@ -1,0 +1,4 @@
+-- The cost types (Kostenarten).
+-- table: s6500koa
+-- key: koa
+SELECT koa, des FROM s6500koa
