@@ -1,0 +1,50 @@
+Imports JALRERA.DataChannel.BRIRIRA
+Imports JALRERA.DataChannel.Common
+
+''' <summary>
+''' The BRIRIRA add-on as the data channel's host creates it (InitDB on an ini of the test database Z15T, which
+''' .ci/run sets up), answering requests through MessageReceived; Execute puts the tests' own rows in.
+''' </summary>
+Public Class AddOnFixture
+    Implements IDisposable
+
+    Public Const Dsn As String = "Z15T"
+    Public ReadOnly AddOn As New ZENTENOR3AddOn()
+    Private ReadOnly m_ini As String = Path.Combine(Path.GetTempPath(), "z15t-" & Guid.NewGuid().ToString("N") & ".ini")
+
+    Public Sub New()
+        File.WriteAllText(m_ini, "[General]" & vbLf & "FormatVersion=17" & vbLf & "[Database]" & vbLf & "DBTransfer=ODBC" & vbLf &
+                          "dbms=ODBC" & vbLf & "DBParm=ConnectString='DSN=" & Dsn & ";UID=jalrera;PWD=jalrera'" & vbLf)
+        Assert.Equal(1L, AddOn.InitDB(m_ini, "Database"))
+    End Sub
+
+    Public Shared Sub Execute(ParamArray sql As String())
+        Using c As New OdbcConnection("DSN=" & Dsn & ";UID=jalrera;PWD=jalrera")
+            c.Open()
+            For Each s In sql
+                Using cmd As New OdbcCommand(s, c)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Posts a request of the type with its ID keys for a partner of the type, as the host's web service does.</summary>
+    Public Function Ask(partnerType As CommunicationDataType, type As String, ParamArray ids As String()) As XElement
+        Dim req = <Request><Type><%= type %></Type></Request>
+        For i = 0 To ids.Length - 1 Step 2
+            req.Add(<ID><Key><%= ids(i) %></Key><Value><%= ids(i + 1) %></Value></ID>)
+        Next
+        Dim doc As New XmlDocument()
+        doc.LoadXml(req.ToString())
+        Dim partner As New CommunicationDataItem() With {.type = partnerType, .name = "T"}
+        partner.AddPartnerID("T")
+        Dim answer = AddOn.MessageReceived(doc, partner)
+        Return If(String.IsNullOrEmpty(answer), Nothing, XElement.Parse(answer))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        AddOn.Dispose()
+        File.Delete(m_ini)
+    End Sub
+End Class

@@ -1,0 +1,32 @@
+Imports JALRERA.DataChannel.Common
+
+Public Class MasterDataTests
+    Implements IClassFixture(Of AddOnFixture)
+
+    Private ReadOnly f As AddOnFixture
+
+    Public Sub New(fixture As AddOnFixture)
+        f = fixture
+    End Sub
+
+    ''' <summary>The lookups of one table each: found rows as Data, an unknown key as the type's own answer.</summary>
+    <Fact>
+    Public Sub LookupsAnswerFromTheirTable()
+        AddOnFixture.Execute("DELETE FROM x8400uni WHERE uni = 'T15'", "INSERT INTO x8400uni VALUES ('T15', 'Stk', 'Stück', 1)",
+                             "DELETE FROM s6500koa WHERE koa = 1515", "INSERT INTO s6500koa VALUES (1515, 'Arzneimittel')",
+                             "DELETE FROM s6031agp WHERE agp = 'T15'", "INSERT INTO s6031agp VALUES ('T15', 1, 'Analgetika', 'Analgetika N02', 1)")
+        Dim o = CommunicationDataType.ORBIS
+        Assert.Equal("Stück", f.Ask(o, "Verpackungsform", "Verpackungsform", "T15")...<Bezeichnung>.Value)
+        Assert.Equal("Arzneimittel", f.Ask(o, "Kostenart", "Kostenart", "1515")...<Bezeichnung>.Value)
+        Assert.Equal("Analgetika", f.Ask(o, "Warengruppe", "Warengruppe", "T15")...<Bezeichnung>.Value)
+        Assert.Equal("-1", f.Ask(o, "Warengruppe", "Warengruppe", "NIX")...<Return>.Value)
+    End Sub
+
+    ''' <summary>The group type and the group within a type answer only to a MUSEG3 partner.</summary>
+    <Fact>
+    Public Sub GroupTypesAnswerOnlyToMuseG3()
+        AddOnFixture.Execute("DELETE FROM s6030grt WHERE grt = 1515", "INSERT INTO s6030grt VALUES (1515, 'ATC', 'ATC-Gruppen', 1)")
+        Assert.Equal("ATC", f.Ask(CommunicationDataType.MUSEG3, "Warengruppentyp", "Warengruppentyp", "1515")...<Kurzbezeichnung>.Value)
+        Assert.Equal("-1", f.Ask(CommunicationDataType.ORBIS, "Warengruppentyp", "Warengruppentyp", "1515")...<Return>.Value)
+    End Sub
+End Class
