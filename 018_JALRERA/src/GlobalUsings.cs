@@ -97,3 +97,6 @@ global using n_sys_messagemgr = c__n_sys_messagemgr;
 global using n_sys_protocolmgr = Group_pabwcf_pab_zentenor24.pabwcf_nv.c__n_sys_protocolmgr;
 global using n_sys_stringsrv = c__n_sys_stringsrv;
 global using n_sys_transactionmgr = c__n_sys_transactionmgr;
+
+// 018's test reaches the classes behind the public wrappers
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("018_JALRERA.Tests")]

@@ -1,0 +1,42 @@
+using System;
+using JALRERA.DataChannel.BRIRIRA.NET;
+using Sybase.PowerBuilder;
+using Xunit;
+
+namespace JALRERA018.Tests
+{
+    /// <summary>Rules of the master-data requests, run in the data service's session.</summary>
+    public class MasterDataRulesTests
+    {
+        private static void InService(Action action)
+        {
+            using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
+            {
+                c__sqdataserviceamor3.InitSession(service.__nvo__.Session);
+                try { action(); } finally { c__sqdataserviceamor3.RestoreOldSession(); }
+            }
+        }
+
+        /// <summary>A GS1 code as the Barcode request decodes it: FNC1 "€", GTIN, expiry with day 00, batch ended by GS, serial.</summary>
+        [Fact]
+        public void Gs1DecoderReadsTheElementStringAndChecksTheGtin()
+        {
+            InService(() =>
+            {
+                c__n_mwi_barcodedecoder decoder = (c__n_mwi_barcodedecoder)c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(null, new PBString("n_mwi_BarcodeDecoder"));
+                c__str_mwi_barcode code = new c__str_mwi_barcode();
+                Assert.Equal(1, (int)decoder.of_decodebarcode_2_298640876(new PBString("€01041501234567821726110010CH-42\u001d21SN7"), ref code));
+                Assert.Equal(1, (int)code.l_typ);
+                Assert.Equal("04150123456782", (string)code.s_artikelnr);
+                Assert.Equal("CH-42", (string)code.s_chargennr);
+                Assert.Equal("SN7", (string)code.s_seriennr);
+                Assert.Equal(new DateTime(2026, 11, 30), (DateTime)code.dtm_verfalldatum);
+
+                Assert.Equal(-1, (int)decoder.of_decodebarcode_2_298640876(new PBString("(01)04150123456783(10)X"), ref code));
+                Assert.Contains("Prüfziffer", (string)code.s_errormsg);
+                Assert.True((bool)decoder.of_isbarcodeconform(c__mwi_s6027bar_typ.gtin__2, new PBString("4006381333931")));
+                Assert.False((bool)decoder.of_isbarcodeconform(c__mwi_s6027bar_typ.gtin__2, new PBString("4006381333932")));
+            });
+        }
+    }
+}
