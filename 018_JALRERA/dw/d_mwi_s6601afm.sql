@@ -1,4 +1,4 @@
 -- The requesting units per client.
 -- table: s6601afm
 -- key: afs, mze
-SELECT afs, mze, fordkto, museakt, musesrvid, sperre FROM s6601afm
+SELECT afs, mze, fordkto, museakt, musesrvid, sperre, abggrp FROM s6601afm

@@ -101,9 +101,9 @@ namespace Sybase.PowerBuilder
         }
 
         // An element reads as an any holding it (so that (PBString)a[i], (PBLong)a[i] or (c__class)a[i] convert as
-        // PowerBuilder does), a string or structure element as itself (so that (PBString)(object)a[i] casts too);
+        // PowerBuilder does), a string, structure or object element as itself (so that (PBString)(object)a[i] casts too);
         // an element is set from any value, also one the code has typed as object.
-        private dynamic Read(object v) { return v != null && (_elementType == typeof(PBString) || typeof(PBStructure).IsAssignableFrom(_elementType)) ? v : new PBAny(v); }
+        private dynamic Read(object v) { return v != null && (_elementType == typeof(PBString) || typeof(PBStructure).IsAssignableFrom(_elementType) || typeof(PBNonVisualObject).IsAssignableFrom(_elementType)) ? v : new PBAny(v); }
         public dynamic this[int index] { get { return Read(GetAt(Offset(index))); } set { SetAt(Offset(index), (object)value); } }
         public dynamic this[PBLong index] { get { return this[index.Value]; } set { this[index.Value] = (object)value; } }
         /// <summary>Index with a flag (set by the generated wrappers); the flag changes nothing here.</summary>

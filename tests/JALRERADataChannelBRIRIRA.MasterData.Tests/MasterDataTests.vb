@@ -29,4 +29,19 @@ Public Class MasterDataTests
         Assert.Equal("ATC", f.Ask(CommunicationDataType.MUSEG3, "Warengruppentyp", "Warengruppentyp", "1515")...<Kurzbezeichnung>.Value)
         Assert.Equal("-1", f.Ask(CommunicationDataType.ORBIS, "Warengruppentyp", "Warengruppentyp", "1515")...<Return>.Value)
     End Sub
+    ''' <summary>House and delivery address of the client given as Lieferstelle; the unit must belong to the client.</summary>
+    <Fact>
+    Public Sub HouseAndDeliveryAddressOfTheClient()
+        AddOnFixture.Execute("DELETE FROM s6610hau WHERE hau = 1515", "DELETE FROM s6611ham WHERE hau = 1515", "DELETE FROM s6600afs WHERE afs IN (1515, 1516)",
+                             "DELETE FROM s6601afm WHERE afs = 1515", "DELETE FROM s6602aft WHERE afs = 1515",
+                             "INSERT INTO s6610hau (hau, abbr, des) VALUES (1515, 'HT15', 'Haus Nord')", "INSERT INTO s6611ham (hau, mze) VALUES (1515, 1515)",
+                             "INSERT INTO s6600afs (afs, mze, hau, des, anfmaw, loe, sperre, chd) VALUES (1515, 1515, 1515, 'St. 3A', 151501, 0, 0, now()), (1516, 1515, 1515, 'St. 3B', 151502, 0, 0, now())",
+                             "INSERT INTO s6601afm (afs, mze, sperre, abggrp) VALUES (1515, 1515, 0, 4)",
+                             "INSERT INTO s6602aft VALUES (1515, 1515, 1, '2020-01-01', '2099-12-31')")
+        Dim o = CommunicationDataType.ORBIS
+        Assert.Equal("Haus Nord", f.Ask(o, "Haus", "Lieferstelle", "T15", "Haus", "HT15")...<Bezeichnung>.Value)
+        Assert.Equal("Mandant nicht gefunden", f.Ask(o, "Haus", "Lieferstelle", "NIX", "Haus", "HT15")...<ReturnMessage>.Value)
+        Assert.Equal("4", f.Ask(o, "Lieferadresse", "Lieferstelle", "T15", "Lieferadresse", "151501")...<Abgabegruppe>.Value)
+        Assert.Equal("Anforderungsstelle ist Mandant nicht zugeordnet!", f.Ask(o, "Lieferadresse", "Lieferstelle", "T15", "Lieferadresse", "151502")...<ReturnMessage>.Value)
+    End Sub
 End Class
