@@ -3,6 +3,9 @@ using JALRERA.DataChannel.BRIRIRA.NET;
 using Sybase.PowerBuilder;
 using Xunit;
 
+// The tests of this assembly share the PowerBuilder session of the data service, so they run one after the other.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace JALRERA018.Tests
 {
     /// <summary>Rules of the master-data requests, run in the data service's session.</summary>
