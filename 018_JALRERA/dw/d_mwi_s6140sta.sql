@@ -1,4 +1,4 @@
 -- The article states (Artikelstatus).
 -- table: s6140sta
 -- key: sta
-SELECT sta, des, desxl, lagstat, konsi, pfand, sortseq FROM s6140sta
+SELECT sta, mat, des, desxl, lagstat, konsi, pfand, sortseq FROM s6140sta

@@ -44,4 +44,21 @@ Public Class MasterDataTests
         Assert.Equal("4", f.Ask(o, "Lieferadresse", "Lieferstelle", "T15", "Lieferadresse", "151501")...<Abgabegruppe>.Value)
         Assert.Equal("Anforderungsstelle ist Mandant nicht zugeordnet!", f.Ask(o, "Lieferadresse", "Lieferstelle", "T15", "Lieferadresse", "151502")...<ReturnMessage>.Value)
     End Sub
+
+    ''' <summary>An article of the client with its supplier and barcodes; an unknown article is refused.</summary>
+    <Fact>
+    Public Sub ArticleWithSupplierAndBarcodes()
+        AddOnFixture.Execute("DELETE FROM s1000art WHERE art = 1515", "DELETE FROM s1005arm WHERE art = 1515", "DELETE FROM s6026alu WHERE art = 1515", "DELETE FROM s6027bar WHERE art = 1515",
+                             "INSERT INTO s1000art (art, artnum, artbez, artcod) VALUES (1515, 'A1515', 'Ibuprofen 400 mg', 'IBU 400')",
+                             "INSERT INTO s1005arm (art, mze, lie, lagfakabg) VALUES (1515, 1515, 1515, 20)",
+                             "INSERT INTO s1200lie (lie, lienr, des) VALUES (1515, 'L1515', 'Grosso') ON CONFLICT DO NOTHING",
+                             "INSERT INTO s1207lrm VALUES (1515, 1515) ON CONFLICT DO NOTHING",
+                             "INSERT INTO s6026alu (art, lie, sno, lieartnum) VALUES (1515, 1515, 1, 'G-4711')",
+                             "INSERT INTO s6027bar (art, typ, barcode) VALUES (1515, 2, '04150123456782')")
+        Dim a = f.Ask(CommunicationDataType.ORBIS, "Artikel", "Lieferstelle", "T15", "Artikel", "1515")
+        Assert.Equal("Ibuprofen 400 mg", a...<Artikelbezeichnung>.Value)
+        Assert.Equal("G-4711", a...<LieferantenArtikelNummer>.Value)
+        Assert.Equal("04150123456782", a...<Barcode>.<Code>.Value)
+        Assert.Equal("Artikel nicht gefunden", f.Ask(CommunicationDataType.ORBIS, "Artikel", "Lieferstelle", "T15", "Artikel", "1516")...<ReturnMessage>.Value)
+    End Sub
 End Class

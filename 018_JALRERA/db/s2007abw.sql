@@ -1,0 +1,1 @@
+CREATE TABLE s2007abw (art integer, mze integer, lek numeric(12,4), gdp numeric(12,4), gdpnew numeric(12,4), PRIMARY KEY (art, mze));

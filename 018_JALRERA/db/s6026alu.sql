@@ -1,0 +1,1 @@
+CREATE TABLE s6026alu (art integer, lie integer, sno integer, lieartnum varchar(20), lieartbez varchar(80), pzn varchar(20), ean varchar(20), hibc varchar(40), uni varchar(10), lagfak numeric(12,4), preisoeapo numeric(12,4), PRIMARY KEY (art, lie, sno));

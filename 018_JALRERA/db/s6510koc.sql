@@ -1,0 +1,1 @@
+CREATE TABLE s6510koc (koc integer PRIMARY KEY, koa integer);

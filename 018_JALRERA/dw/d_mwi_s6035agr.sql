@@ -1,0 +1,2 @@
+-- The article groups of an article per group type.
+SELECT art, grt, agp FROM s6035agr

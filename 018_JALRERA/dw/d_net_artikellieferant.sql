@@ -1,0 +1,2 @@
+-- The suppliers of an article for the client (with their article numbers and codes).
+SELECT s6026alu.art, s1200lie.lie AS s1200lie_lie, s6026alu.lieartnum AS s6026alu_lieartnum, s6026alu.lieartbez AS s6026alu_lieartbez, s6026alu.pzn AS s6026alu_pzn, s6026alu.ean AS s6026alu_ean, s6026alu.hibc AS s6026alu_hibc, s6026alu.uni AS s6026alu_uni, s6026alu.lagfak AS s6026alu_lagfak, s6026alu.sno AS s6026alu_sno FROM s6026alu JOIN s1200lie ON s1200lie.lie = s6026alu.lie JOIN s1207lrm ON s1207lrm.lie = s6026alu.lie
