@@ -1,0 +1,11 @@
+-- The stock postings (s2000bes) by document type (bla: 2 invoice, 3 delivery note, 11/12 issue, 31 order,
+-- 33 picking), summed per group; the caller sets cf_group's expression, copies it into dcf_group and groups on it.
+-- sort: dcf_group A
+-- group: dcf_group
+-- compute: cf_group char(60) = String(Mze) + "/" + String(Art)
+-- compute: cf_bestbestellung = sum(if(bla = 31, mng, 0) for group 1)
+-- compute: cf_bestkommission = sum(if(bla = 33, mng, 0) for group 1)
+-- compute: cf_bestrechnung = sum(if(bla = 2 or bla = 11 or bla = 12, mng, 0) for group 1)
+-- compute: cf_bestlieferschein = sum(if(bla = 3, mng, 0) for group 1)
+-- compute: cf_best = sum(if(bla = 31, 0, mng) for group 1)
+SELECT s2000bes.mze, s2000bes.art, s2000bes.lag, s2000bes.cha, s2000bes.datver, s2000bes.bla, s2000bes.mng, -1 AS dcf_lager, -2 AS dcf_entlag, CAST('' AS varchar(60)) AS dcf_group FROM s2000bes
