@@ -378,6 +378,13 @@ namespace Sybase.PowerBuilder
                     i++;
                     return new Literal { Value = sb.ToString() };
                 }
+                // a date or datetime literal (2026-12-15, 2026-12-15 08:30:00)
+                Match dm = Regex.Match(s.Substring(i), @"^\d{4}-\d{2}-\d{2}( \d{2}:\d{2}(:\d{2}(\.\d+)?)?)?");
+                if (dm.Success)
+                {
+                    i += dm.Length;
+                    return new Literal { Value = DateTime.Parse(dm.Value, CultureInfo.InvariantCulture) };
+                }
                 if (char.IsDigit(c) || (c == '.' && i + 1 < s.Length && char.IsDigit(s[i + 1])))
                 {
                     int start = i;

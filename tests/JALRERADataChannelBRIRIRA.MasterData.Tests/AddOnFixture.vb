@@ -3,7 +3,7 @@ Imports JALRERA.DataChannel.Common
 
 ''' <summary>
 ''' The BRIRIRA add-on as the data channel's host creates it (InitDB on an ini of the test database Z15T, which
-''' .ci/run sets up, with the client T15), answering requests through MessageReceived; Execute puts the tests' own rows in.
+''' .ci/run sets up, with the client T15 and the partner P15), answering requests through MessageReceived; Execute puts the tests' own rows in.
 ''' </summary>
 Public Class AddOnFixture
     Implements IDisposable
@@ -15,7 +15,8 @@ Public Class AddOnFixture
     Public Sub New()
         File.WriteAllText(m_ini, "[General]" & vbLf & "FormatVersion=17" & vbLf & "[Database]" & vbLf & "DBTransfer=ODBC" & vbLf &
                           "dbms=ODBC" & vbLf & "DBParm=ConnectString='DSN=" & Dsn & ";UID=jalrera;PWD=jalrera'" & vbLf)
-        Execute("INSERT INTO s6700mze (mze, mat, bez) VALUES (1515, 'T15', 'Klinikum') ON CONFLICT DO NOTHING")
+        Execute("INSERT INTO s6700mze (mze, mat, bez, museakt) VALUES (1515, 'T15', 'Klinikum', 2) ON CONFLICT (mze) DO UPDATE SET museakt = 2",
+                "INSERT INTO s8200srv (srvid, des) VALUES (1515, 'P15') ON CONFLICT DO NOTHING")
         Assert.Equal(1L, AddOn.InitDB(m_ini, "Database"))
     End Sub
 

@@ -1,0 +1,2 @@
+-- The units (house, unit, partner) an assortment is sent for; filled by the code, no SELECT.
+-- columns: al_srvid long, al_haus long, al_afs long

@@ -1,0 +1,2 @@
+-- The articles of an assortment.
+SELECT asm, art FROM s9191asa

@@ -1,0 +1,2 @@
+-- The houses of an assortment, with their validity.
+SELECT asm, hau, datf, datt FROM s9192ash
