@@ -1,4 +1,5 @@
 using System;
+using System.Data.Odbc;
 using JALRERA.DataChannel.BRIRIRA.NET;
 using Sybase.PowerBuilder;
 using Xunit;
@@ -11,10 +12,25 @@ namespace JALRERA018.Tests
     /// <summary>Rules of the master-data requests, run in the data service's session.</summary>
     public class MasterDataRulesTests
     {
+        private const string ConnectString = "DSN=Z15T;UID=jalrera;PWD=jalrera";
+
+        private static void Execute(params string[] sql)
+        {
+            using (OdbcConnection connection = new OdbcConnection(ConnectString))
+            {
+                connection.Open();
+                foreach (string s in sql) using (OdbcCommand command = new OdbcCommand(s, connection)) command.ExecuteNonQuery();
+            }
+        }
+
+        /// <summary>Runs the action in the session of the data service, started on the test database Z15T.</summary>
         private static void InService(Action action)
         {
             using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
             {
+                service.of_setdbtransfer("ODBC");
+                service.of_setdbparm("ConnectString='" + ConnectString + "'");
+                Assert.Equal(1, service.of_init());
                 c__sqdataserviceamor3.InitSession(service.__nvo__.Session);
                 try { action(); } finally { c__sqdataserviceamor3.RestoreOldSession(); }
             }
@@ -39,6 +55,22 @@ namespace JALRERA018.Tests
                 Assert.Contains("Prüfziffer", (string)code.s_errormsg);
                 Assert.True((bool)decoder.of_isbarcodeconform(c__mwi_s6027bar_typ.gtin__2, new PBString("4006381333931")));
                 Assert.False((bool)decoder.of_isbarcodeconform(c__mwi_s6027bar_typ.gtin__2, new PBString("4006381333932")));
+            });
+        }
+
+        /// <summary>The Barcode request behind its licence check: a GS1 code finds the client's article by its GTIN.</summary>
+        [Fact]
+        public void BarcodeHandlerFindsTheArticleOfAGs1Code()
+        {
+            Execute("DELETE FROM s1000art WHERE art = 1519", "DELETE FROM s1005arm WHERE art = 1519", "DELETE FROM s6027bar WHERE art = 1519",
+                    "INSERT INTO s1000art (art, artnum, artbez) VALUES (1519, 'A1519', 'Metformin 500 mg')", "INSERT INTO s1005arm (art, mze) VALUES (1519, 1519)",
+                    "INSERT INTO s6027bar (art, typ, barcode) VALUES (1519, 2, '4006381333931')");
+            InService(() =>
+            {
+                sqdataserviceamor3.c__n_net_stammdaten_barcode handler = (sqdataserviceamor3.c__n_net_stammdaten_barcode)c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(null, new PBString("n_net_stammdaten_barcode"));
+                string answer = (string)handler.of_responsebarcode(1519, new PBString("]C1010400638133393110LOT7"), false);
+                Assert.Contains("<GTIN>04006381333931</GTIN><Charge>LOT7</Charge>", answer);
+                Assert.Contains("<interne_Artikelnummer>1519</interne_Artikelnummer>", answer);
             });
         }
     }
