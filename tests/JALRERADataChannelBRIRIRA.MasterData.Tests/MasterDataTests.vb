@@ -87,4 +87,25 @@ Public Class MasterDataTests
         Assert.Equal("151801", s...<Nummer_Lieferadresse>.Value)
         Assert.Equal("Artikelsortiment unbekannt", f.Ask(CommunicationDataType.ORBIS, "ArtikelSortiment", "Kommunikationspartner", "P15", "Lieferstelle", "T15", "Artikelsortiment", "Nix")...<ReturnMessage>.Value)
     End Sub
+
+    ''' <summary>Patients with their cases, found by case number or by name, in a house given by its number.</summary>
+    <Fact>
+    Public Sub PatientByCaseOrName()
+        AddOnFixture.Execute("DELETE FROM s6610hau WHERE hau = 1520", "DELETE FROM s6770pat WHERE per = 1520", "DELETE FROM s6772ptf WHERE per = 1520",
+                             "INSERT INTO s6610hau (hau, abbr, des) VALUES (1520, '1520', 'Haus 1520')", "INSERT INTO s6611ham (hau, mze) VALUES (1520, 1515) ON CONFLICT DO NOTHING",
+                             "INSERT INTO s6770pat (per, name, chr, namechrnorm, birthd) VALUES (1520, 'Muster', 'Erika', 'muster,erika', '1960-08-12')",
+                             "INSERT INTO s6772ptf VALUES ('F-1520', 1520, 1520, '2026-12-01', NULL, 1)")
+        Dim o = CommunicationDataType.ORBIS
+        Assert.Equal("Erika", f.Ask(o, "Patient", "HausNummer", "1520", "Fallnummer", "F-1520")...<PatientenVorname>.Value)
+        Assert.Equal("F-1520", f.Ask(o, "Patient", "HausNummer", "1520", "Patientenname", "Muster, Erika")...<Fallnummer>.Value)
+        Assert.Empty(f.Ask(o, "Patient", "HausNummer", "1520", "Fallnummer", "F-1521")...<Patient>)
+    End Sub
+
+    ''' <summary>With no licence rows, Barcode and Schrankdaten answer the code's refusal.</summary>
+    <Fact>
+    Public Sub LicenceChecksRefuse()
+        Dim o = CommunicationDataType.ORBIS
+        Assert.Contains("BARDECODE", f.Ask(o, "Barcode", "Lieferstelle", "T15", "Barcode", "]C10104006381333931")...<ReturnMessage>.Value)
+        Assert.Contains("nicht zugeordnet", f.Ask(o, "Schrankdaten", "Kommunikationspartner", "P15", "Lieferstelle", "T15", "SchrankBarcode", "1")...<ReturnMessage>.Value)
+    End Sub
 End Class

@@ -1,0 +1,1 @@
+CREATE TABLE s6420asr (asr integer PRIMARY KEY, mze integer, bcnum bigint, hau integer, afs integer, art integer, rau varchar(20), sra varchar(20), fch varchar(20), tfa varchar(20), modbest numeric(12,4), eibes numeric(12,4), maxbest numeric(12,4), loe integer, datloe timestamp);

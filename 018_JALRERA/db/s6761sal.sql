@@ -1,0 +1,1 @@
+CREATE TABLE s6761sal (sal integer PRIMARY KEY, des varchar(20));

@@ -1,0 +1,1 @@
+CREATE TABLE s6762tit (tit integer PRIMARY KEY, des varchar(20));

@@ -1,0 +1,1 @@
+CREATE TABLE s6770pat (per integer PRIMARY KEY, perx integer, perext varchar(20), name varchar(60), chr varchar(60), namechrnorm varchar(120), birthd timestamp, cli varchar(20), sal integer, tit integer, sex integer);

@@ -1,0 +1,1 @@
+CREATE TABLE x8901sex (sex integer PRIMARY KEY, des varchar(20));
