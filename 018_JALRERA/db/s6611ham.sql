@@ -1,1 +1,1 @@
-CREATE TABLE s6611ham (hau integer, mze integer, afspsr integer, museakt integer, musesrvid integer, taxgkz integer, PRIMARY KEY (hau, mze));
+CREATE TABLE s6611ham (hau integer, mze integer, afspsr integer, museakt integer, musesrvid integer, taxgkz integer, prf integer, PRIMARY KEY (hau, mze));

@@ -1,1 +1,1 @@
-CREATE TABLE s9190asm (asm integer PRIMARY KEY, mze integer, asmdes varchar(60), datf timestamp, datt timestamp, loe integer, datloe timestamp, gruppe integer, musesmkennz integer);
+CREATE TABLE s9190asm (asm integer PRIMARY KEY, mze integer, asmdes varchar(60), datf timestamp, datt timestamp, loe integer, datloe timestamp, gruppe integer, musesmkennz integer, status integer, prlkennz integer, cur varchar(3));

@@ -108,4 +108,37 @@ Public Class MasterDataTests
         Assert.Contains("BARDECODE", f.Ask(o, "Barcode", "Lieferstelle", "T15", "Barcode", "]C10104006381333931")...<ReturnMessage>.Value)
         Assert.Contains("nicht zugeordnet", f.Ask(o, "Schrankdaten", "Kommunikationspartner", "P15", "Lieferstelle", "T15", "SchrankBarcode", "1")...<ReturnMessage>.Value)
     End Sub
+
+    ''' <summary>The price engine's choice for a house whose profile sells at fixed prices: the unit's price list first,
+    ''' then the article's sale price, else (a stock article) the average purchase price; gross adds the article's tax rate.</summary>
+    <Fact>
+    Public Sub PricesFollowTheProfilesChoice()
+        AddOnFixture.Execute("DELETE FROM s1000art WHERE art BETWEEN 1521 AND 1523", "DELETE FROM s1005arm WHERE art BETWEEN 1521 AND 1523",
+                             "DELETE FROM s2007abw WHERE art = 1523", "DELETE FROM s1010fvk WHERE art = 1522", "DELETE FROM s9190asm WHERE asm = 1521",
+                             "DELETE FROM s9191asa WHERE asm = 1521", "DELETE FROM s9193aah WHERE asm = 1521", "DELETE FROM s6610hau WHERE hau = 1521",
+                             "DELETE FROM s6611ham WHERE hau = 1521", "DELETE FROM s6612prf WHERE prf = 1521", "DELETE FROM s6600afs WHERE afs = 1521",
+                             "INSERT INTO s1000art (art, artbez, tax) VALUES (1521, 'A', 15), (1522, 'B', 15), (1523, 'C', 15)",
+                             "INSERT INTO s1005arm (art, mze, sta) VALUES (1521, 1515, 1515), (1522, 1515, 1515), (1523, 1515, 1515)",
+                             "INSERT INTO s6140sta (sta, lagstat) VALUES (1515, 1) ON CONFLICT DO NOTHING",
+                             "INSERT INTO s2007abw (art, mze, gdp) VALUES (1523, 1515, 0.16)", "INSERT INTO s1010fvk VALUES (1522, '2020-01-01', '2099-12-31', 2.5, 2.6)",
+                             "INSERT INTO s9190asm (asm, mze, asmdes, datf, datt, status, prlkennz) VALUES (1521, 1515, 'Preisliste', '2020-01-01', '2099-12-31', 3, 1)",
+                             "INSERT INTO s9191asa VALUES (1521, 1521, 1.75)", "INSERT INTO s9193aah VALUES (1521, 1521, 1521, '2020-01-01', '2099-12-31')",
+                             "INSERT INTO s6610hau (hau, abbr, des) VALUES (1521, 'HT21', 'Haus')", "INSERT INTO s6611ham (hau, mze, prf) VALUES (1521, 1515, 1521)",
+                             "INSERT INTO s6612prf (prf, preissys) VALUES (1521, 2)", "INSERT INTO s6600afs (afs, mze, hau, anfmaw, loe, sperre, datf, datt) VALUES (1521, 1515, 1521, 152101, 0, 0, '2020-01-01', '2099-12-31')",
+                             "DELETE FROM s6601afm WHERE afs = 1521", "INSERT INTO s6601afm (afs, mze, sperre) VALUES (1521, 1515, 0)",
+                             "DELETE FROM s6602aft WHERE afs = 1521", "INSERT INTO s6602aft VALUES (1521, 1521, 1, '2020-01-01', '2099-12-31')",
+                             "INSERT INTO x8023tax (tax, taxvk) VALUES ('15', '15') ON CONFLICT DO NOTHING",
+                             "INSERT INTO x8028tad VALUES ('15', '2020-01-01', '2099-12-31', 19) ON CONFLICT DO NOTHING")
+        Dim req = <Request><Type>GetVerrechnungspreise</Type>
+                      <ID><Key>Lieferstelle</Key><Value>T15</Value></ID><ID><Key>Haus</Key><Value>HT21</Value></ID><ID><Key>Lieferadresse</Key><Value>152101</Value></ID>
+                      <Data><Artikel><IntArtNr>1521</IntArtNr></Artikel><Artikel><IntArtNr>1522</IntArtNr></Artikel><Artikel><IntArtNr>1523</IntArtNr></Artikel></Data>
+                  </Request>
+        Dim doc As New XmlDocument()
+        doc.LoadXml(req.ToString())
+        Dim partner As New CommunicationDataItem() With {.type = CommunicationDataType.ORBIS, .name = "T"}
+        partner.AddPartnerID("T")
+        Dim a = XElement.Parse(f.AddOn.MessageReceived(doc, partner))
+        Assert.Equal({"1.75", "2.5", "0.16"}, a...<PreisExklMwst>.Select(Function(p) p.Value))
+        Assert.Equal("2.975", a...<PreisInklMwst>(1).Value)
+    End Sub
 End Class

@@ -1,0 +1,1 @@
+CREATE TABLE x8028tad (tax varchar(4), datf timestamp, datt timestamp, taxset numeric(6,2), PRIMARY KEY (tax, datf));

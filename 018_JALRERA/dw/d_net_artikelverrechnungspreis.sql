@@ -1,0 +1,2 @@
+-- The prices per article of a GetVerrechnungspreise answer; filled by the code, no SELECT.
+-- columns: l_art long, l_errcode long, dec_preisnetto decimal(4), dec_preisbrutto decimal(4)
