@@ -1,1 +1,1 @@
-CREATE TABLE s6510koc (koc integer PRIMARY KEY, koa integer);
+CREATE TABLE s6510koc (koc integer PRIMARY KEY, rac varchar(20), koa integer);

@@ -1,4 +1,2 @@
--- The tax rates of the tax keys by validity.
--- table: x8028tad
--- key: tax, datf
+-- The tax rates per tax key and validity range.
 SELECT tax, datf, datt, taxset FROM x8028tad

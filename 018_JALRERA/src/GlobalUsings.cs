@@ -100,3 +100,5 @@ global using n_sys_transactionmgr = c__n_sys_transactionmgr;
 
 // 018's test reaches the classes behind the public wrappers
 [assembly: System.Runtime.CompilerServices.InternalsVisibleTo("018_JALRERA.Tests")]
+// The Rowa handlers' test runs them behind n_net_Rowa's licence check
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Rowa.Tests")]

@@ -3,7 +3,8 @@ Imports JALRERA.DataChannel.Common
 
 ''' <summary>
 ''' The BRIRIRA add-on as the data channel's host creates it (InitDB on an ini of the test database Z15T, which
-''' .ci/run sets up, with the client T15 and the partner P15), answering requests through MessageReceived; Execute puts the tests' own rows in.
+''' .ci/run sets up), answering requests through MessageReceived. The master data it caches at the start go in first
+''' (client T15, partner P15, house HT21 with its invoicing profile, tax key 15); Execute puts the tests' own rows in.
 ''' </summary>
 Public Class AddOnFixture
     Implements IDisposable
@@ -16,7 +17,12 @@ Public Class AddOnFixture
         File.WriteAllText(m_ini, "[General]" & vbLf & "FormatVersion=17" & vbLf & "[Database]" & vbLf & "DBTransfer=ODBC" & vbLf &
                           "dbms=ODBC" & vbLf & "DBParm=ConnectString='DSN=" & Dsn & ";UID=jalrera;PWD=jalrera'" & vbLf)
         Execute("INSERT INTO s6700mze (mze, mat, bez, museakt) VALUES (1515, 'T15', 'Klinikum', 2) ON CONFLICT (mze) DO UPDATE SET museakt = 2",
-                "INSERT INTO s8200srv (srvid, des) VALUES (1515, 'P15') ON CONFLICT DO NOTHING")
+                "INSERT INTO s8200srv (srvid, des) VALUES (1515, 'P15') ON CONFLICT DO NOTHING",
+                "INSERT INTO s6610hau (hau, abbr, des) VALUES (1521, 'HT21', 'Haus') ON CONFLICT DO NOTHING",
+                "INSERT INTO s6611ham (hau, mze, prf) VALUES (1521, 1515, 1521) ON CONFLICT DO NOTHING",
+                "INSERT INTO s6612prf (prf, preissys) VALUES (1521, 2) ON CONFLICT DO NOTHING",
+                "INSERT INTO x8023tax (tax, taxvk) VALUES ('15', '15') ON CONFLICT DO NOTHING",
+                "INSERT INTO x8028tad VALUES ('15', '2020-01-01', '2099-12-31', 19) ON CONFLICT DO NOTHING")
         Assert.Equal(1L, AddOn.InitDB(m_ini, "Database"))
     End Sub
 

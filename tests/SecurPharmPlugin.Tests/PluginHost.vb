@@ -41,13 +41,14 @@ Public Class PluginHost
         m_server = Run("mono", String.Format("SecurPharmServer.exe {0} SecurPharmServer/server.pfx localhost SecurPharmServer/users SecurPharmServer/packs.txt", ServerPort), outDir)
 
         Directory.CreateDirectory(m_folder)
-        For Each f In Directory.GetFiles(outDir, "*.dll").Concat({Path.Combine(outDir, "sqServiceTest.exe")})
-            File.Copy(f, Path.Combine(m_folder, Path.GetFileName(f)))
+        Directory.CreateDirectory(Path.Combine(m_folder, "ZENTENOR"))
+        For Each f In Directory.GetFiles(outDir, "*.dll").Concat(Directory.GetFiles(Path.Combine(outDir, "ZENTENOR"), "*.dll")).Concat({Path.Combine(outDir, "sqServiceTest.exe")})
+            File.Copy(f, Path.Combine(m_folder, f.Substring(outDir.Length + 1)))
         Next
         If dsn IsNot Nothing Then
             For Each f In Directory.GetFiles(outDir, "*", SearchOption.AllDirectories).Where(Function(x) Path.GetDirectoryName(x) <> outDir)
                 Directory.CreateDirectory(Path.GetDirectoryName(m_folder & f.Substring(outDir.Length)))
-                File.Copy(f, m_folder & f.Substring(outDir.Length))
+                File.Copy(f, m_folder & f.Substring(outDir.Length), True)
             Next
             File.WriteAllText(Path.Combine(m_folder, "mwi.ini"), Text.RegularExpressions.Regex.Replace(File.ReadAllText(Path.Combine(outDir, "mwi.ini")), "DSN=[^;]*", "DSN=" & dsn))
             Directory.CreateDirectory(Path.Combine(m_folder, "Certificate"))
