@@ -1,1 +1,1 @@
-CREATE TABLE s6035agr (art integer, grt integer, agp varchar(10), PRIMARY KEY (art, grt));
+CREATE TABLE s6035agr (art integer, grt integer, agp varchar(10), haupt integer, PRIMARY KEY (art, grt));

@@ -58,19 +58,27 @@ namespace JALRERA018.Tests
             });
         }
 
-        /// <summary>The Barcode request behind its licence check: a GS1 code finds the client's article by its GTIN.</summary>
+        /// <summary>The Barcode request behind its licence check: a GS1 code finds the client's article by its GTIN, in detail with its packs.</summary>
         [Fact]
         public void BarcodeHandlerFindsTheArticleOfAGs1Code()
         {
             Execute("DELETE FROM s1000art WHERE art = 1519", "DELETE FROM s1005arm WHERE art = 1519", "DELETE FROM s6027bar WHERE art = 1519",
+                    "DELETE FROM s6025aun WHERE art = 1519", "DELETE FROM s6026alu WHERE art = 1519",
                     "INSERT INTO s1000art (art, artnum, artbez) VALUES (1519, 'A1519', 'Metformin 500 mg')", "INSERT INTO s1005arm (art, mze) VALUES (1519, 1519)",
-                    "INSERT INTO s6027bar (art, typ, barcode) VALUES (1519, 2, '4006381333931')");
+                    "INSERT INTO s6027bar (art, typ, barcode, uni, sno) VALUES (1519, 2, '4006381333931', 'PK', 1)",
+                    "INSERT INTO s6025aun (art, sno, uni, lagfak) VALUES (1519, 1, 'PK', 30)",
+                    "INSERT INTO s6026alu (art, uni, sno, lie, lieartnum) VALUES (1519, 'PK', 1, 1519, 'G-1519')",
+                    "INSERT INTO s1200lie (lie, lienr) VALUES (1519, 'L1519') ON CONFLICT DO NOTHING", "INSERT INTO s1207lrm (lie, mze) VALUES (1519, 1519) ON CONFLICT DO NOTHING",
+                    "INSERT INTO s6700mze (mze, mat, lag) VALUES (1519, 'T19', 1) ON CONFLICT DO NOTHING");
             InService(() =>
             {
                 sqdataserviceamor3.c__n_net_stammdaten_barcode handler = (sqdataserviceamor3.c__n_net_stammdaten_barcode)c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(null, new PBString("n_net_stammdaten_barcode"));
                 string answer = (string)handler.of_responsebarcode(1519, new PBString("]C1010400638133393110LOT7"), false);
                 Assert.Contains("<GTIN>04006381333931</GTIN><Charge>LOT7</Charge>", answer);
                 Assert.Contains("<interne_Artikelnummer>1519</interne_Artikelnummer>", answer);
+                answer = (string)handler.of_responsebarcode(1519, new PBString("]C1010400638133393110LOT7"), true);
+                Assert.Contains("<Gebinde><Schluessel_Einheit>PK</Schluessel_Einheit><Faktor_Grundeinheit>30</Faktor_Grundeinheit>", answer);
+                Assert.Contains("<LieferantenArtikelNummer>G-1519</LieferantenArtikelNummer>", answer);
             });
         }
     }

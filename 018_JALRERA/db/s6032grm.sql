@@ -1,0 +1,1 @@
+CREATE TABLE s6032grm (grt integer, mze integer, PRIMARY KEY (grt, mze));
