@@ -1,0 +1,1 @@
+CREATE TABLE s8201psr (hau integer, psr varchar(20), prf integer, PRIMARY KEY (hau, psr));
