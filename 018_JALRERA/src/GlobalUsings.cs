@@ -103,3 +103,4 @@ global using n_sys_transactionmgr = c__n_sys_transactionmgr;
 [assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Partners.Tests")]
 [assembly: System.Runtime.CompilerServices.InternalsVisibleTo("018_JALRERA.Tests")]
 [assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Muse.Tests")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.MasterData.Tests")]
