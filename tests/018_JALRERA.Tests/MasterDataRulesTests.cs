@@ -10,9 +10,11 @@ using Xunit;
 namespace JALRERA018.Tests
 {
     /// <summary>Rules of the master-data requests, run in the data service's session.</summary>
+    [Collection("018 service")]
     public class MasterDataRulesTests
     {
-        private const string ConnectString = "DSN=Z15T;UID=jalrera;PWD=jalrera";
+        private static readonly string ConnectString =
+            "DSN=" + (Environment.GetEnvironmentVariable("JALRERA018_DSN") ?? "JALRERA018") + ";UID=jalrera;PWD=jalrera";
 
         private static void Execute(params string[] sql)
         {
@@ -23,7 +25,7 @@ namespace JALRERA018.Tests
             }
         }
 
-        /// <summary>Runs the action in the session of the data service, started on the test database Z15T.</summary>
+        /// <summary>Runs the action in the session of the data service, started on the test database.</summary>
         private static void InService(Action action)
         {
             using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
