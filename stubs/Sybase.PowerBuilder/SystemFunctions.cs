@@ -177,7 +177,8 @@ namespace Sybase.PowerBuilder
         public static PBDouble Double(PBAny v) { return PBConvert.ToDouble(StrictNumber(v)); }
         public static PBReal Real(PBAny v) { return PBConvert.ToReal(StrictNumber(v)); }
         public static PBDecimal Dec(PBAny v) { return PBConvert.ToDecimal(StrictNumber(v)); }
-        /// <summary>A string that is no number converts to 0 (PowerBuilder's Long("abc") is 0).</summary>
+        /// <summary>A string that is no number converts to 0 (PowerBuilder's Long("abc") is 0); a decimal comma reads as
+        /// the German regional settings that 018 writes its numbers for ("1,50").</summary>
         private static object StrictNumber(PBAny v)
         {
             var c = PBConvert.Clr(v);
@@ -185,7 +186,8 @@ namespace Sybase.PowerBuilder
             {
                 decimal d;
                 var s = ((string)c).Trim();
-                return decimal.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, out d) ? (object)d : 0m;
+                return decimal.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, out d)
+                    || decimal.TryParse(s, NumberStyles.Float, CultureInfo.GetCultureInfo("de-DE"), out d) ? (object)d : 0m;
             }
             return v;
         }
