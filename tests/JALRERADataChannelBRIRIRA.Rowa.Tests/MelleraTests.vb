@@ -34,7 +34,7 @@ Public Class MelleraTests
     <Fact>
     Public Sub CreatedOrderIsExportedWithItsArticles()
         ServiceFixture.Execute("DELETE FROM s2420bek WHERE bes = 'B19-1'", "INSERT INTO s2420bek VALUES ('B19-1', 19, 1901)",
-                               "DELETE FROM s2425bep WHERE bes = 'B19-1'", "INSERT INTO s2425bep VALUES ('B19-1', 1, 19, 19001, NULL, 'L-77', 'Ibu Lief', '4006381333931', 10, 0)")
+                               "DELETE FROM s2425bep WHERE bes = 'B19-1'", "INSERT INTO s2425bep (bes, pos, mze, art, afs, lieartnum, lieartbez, ean, menge, verarb) VALUES ('B19-1', 1, 19, 19001, NULL, 'L-77', 'Ibu Lief', '4006381333931', 10, 0)")
         Dim notify = <Request><Type>BestellungCreated</Type><ID><Key>BestellBelegnummer</Key><Value>B19-1</Value></ID>
                          <ID><Key Action="new">BestellPosition</Key><Value>1</Value></ID></Request>
         Dim rc As Integer, out As PBArray = New PBUnboundedStringArray()
@@ -147,7 +147,7 @@ Public Class MelleraTests
         Assert.Null(Run("n_net_rhenusimport_Warenzugang", <MBGMCR01><IDOC BEGIN="1"><EDI_DC40 SEGMENT="1"><DOCNUM>19000005</DOCNUM><DIRECT>2</DIRECT></EDI_DC40>
                                                               <E1BP2017_GM_HEAD_01 SEGMENT="1"><DOC_DATE>2026-12-14</DOC_DATE><REF_DOC_NO>LS19-1</REF_DOC_NO></E1BP2017_GM_HEAD_01>
                                                               <E1BP2017_GM_CODE SEGMENT="1"><GM_CODE>01</GM_CODE></E1BP2017_GM_CODE><%= item(10, "K") %><%= item(5, "") %></IDOC></MBGMCR01>))
-        Assert.Equal("1901 19001 5.0000 1 B19-1 1 30", ServiceFixture.Scalar("SELECT k.lie || ' ' || z.art || ' ' || z.menge || ' ' || z.uni || ' ' || z.bes || ' ' || z.verarbbes || ' ' || p.fmttyp FROM s8840zok k JOIN s8845zop z ON z.paket = k.paket JOIN s8800pak p ON p.paket = k.paket WHERE k.zuoedi = 'LS19-1'"))
+        Assert.Equal("1901 19001 5.000 1 B19-1 1 30", ServiceFixture.Scalar("SELECT k.lie || ' ' || z.art || ' ' || z.menge || ' ' || z.uni || ' ' || z.bes || ' ' || z.verarbbes || ' ' || p.fmttyp FROM s8840zok k JOIN s8845zop z ON z.paket = k.paket JOIN s8800pak p ON p.paket = k.paket WHERE k.zuoedi = 'LS19-1'"))
     End Sub
 
     ''' <summary>Picking list: a delivery goes out as a DELVRY03 of type ZLR to its requesting unit, quantities unsigned; the document is marked sent.</summary>

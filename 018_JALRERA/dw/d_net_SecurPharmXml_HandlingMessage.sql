@@ -1,0 +1,1 @@
+-- columns: id char(40) XML_Id, text char(4000) XML_Text
