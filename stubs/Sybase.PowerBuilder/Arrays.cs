@@ -100,9 +100,9 @@ namespace Sybase.PowerBuilder
             _items[off] = value == null ? (_elementType == typeof(PBAny) ? null : NullOf(_elementType)) : Coerce(value);
         }
 
-        // An element reads as an any holding it (so that (PBString)a[i], (PBLong)a[i] or (c__class)a[i] convert as
+        // An element of an any array reads as an any holding it, one of a typed array as itself (so that (PBString)a[i], (PBLong)a[i] or (c__class)a[i] convert as
         // PowerBuilder does); an element is set from any value, also one the code has typed as object.
-        public dynamic this[int index] { get { return new PBAny(GetAt(Offset(index))); } set { SetAt(Offset(index), (object)value); } }
+        public dynamic this[int index] { get { object v = GetAt(Offset(index)); return _elementType == typeof(PBAny) ? new PBAny(v) : v; } set { SetAt(Offset(index), (object)value); } }
         public dynamic this[PBLong index] { get { return this[index.Value]; } set { this[index.Value] = (object)value; } }
         /// <summary>Index with a flag (set by the generated wrappers); the flag changes nothing here.</summary>
         public dynamic this[int index, bool flag] { get { return this[index]; } set { this[index] = (object)value; } }

@@ -1,0 +1,6 @@
+-- The order states that n_net_auftragsstatus collects (no SELECT): grouped by state, with the state's total in request units.
+-- columns: s_typ char(20), s_beleg char(40), n_menge number, n_faktor number
+-- sort: s_typ A
+-- group: s_typ
+-- compute: cf_mengeae = if(n_faktor > 0, n_menge / n_faktor, n_menge)
+-- compute: cf_mengetypae = sum(cf_mengeae for group 1)

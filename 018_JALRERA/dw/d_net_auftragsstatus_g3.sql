@@ -1,0 +1,6 @@
+-- The order states of the G3 variant (no SELECT): grouped by state, with the state's total in base units (Menge x Faktor_GE_LE).
+-- columns: s_typ char(20), s_beleg char(40), pos long, n_menge number, uni char(10), n_faktor number, datter datetime, art long, dsart char(100), txt char(400), arcid char(40)
+-- sort: s_typ A, s_beleg A, pos A
+-- group: s_typ
+-- compute: cf_mengege = n_menge * n_faktor
+-- compute: cf_mengetypge = sum(cf_mengege for group 1)
