@@ -1,1 +1,1 @@
-CREATE TABLE s6602aft (afs integer, hau integer, ctr integer, PRIMARY KEY (afs, hau));
+CREATE TABLE s6602aft (afs integer, hau integer, ctr integer, datf timestamp, datt timestamp, PRIMARY KEY (afs, hau));

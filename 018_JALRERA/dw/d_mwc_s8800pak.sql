@@ -1,4 +1,4 @@
 -- The received/sent packages (Pakete) of the interfaces.
 -- table: s8800pak
 -- key: paket
-SELECT paket, mze, srvid, fmtid, fmttyp, status, datempf, usrempf, txt FROM s8800pak
+SELECT paket, mze, srvid, fmtid, fmttyp, status, datempf, usrempf, txt, paketext, extid FROM s8800pak

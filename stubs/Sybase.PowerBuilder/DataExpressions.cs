@@ -378,6 +378,8 @@ namespace Sybase.PowerBuilder
                     i++;
                     return new Literal { Value = sb.ToString() };
                 }
+                Match dm = Regex.Match(s.Substring(i), @"^\d{4}-\d{2}-\d{2}( \d{2}:\d{2}(:\d{2}(\.\d+)?)?)?");
+                if (dm.Success) { i += dm.Length; return new Literal { Value = DateTime.Parse(dm.Value, CultureInfo.InvariantCulture) }; } // date(time) literal
                 if (char.IsDigit(c) || (c == '.' && i + 1 < s.Length && char.IsDigit(s[i + 1])))
                 {
                     int start = i;

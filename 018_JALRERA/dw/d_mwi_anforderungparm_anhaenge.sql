@@ -1,0 +1,2 @@
+-- The attachments of one request line as n_net_anforderungparm collects them (no SELECT).
+-- columns: id long, typ long, dateiname char(255), kommentar char(400)
