@@ -6,9 +6,10 @@
 Public Class OrdersTests
 
     Shared Sub New()
-        OrdersRun.Sql("DELETE FROM s6700mze WHERE mze = 1601; DELETE FROM s6600afs WHERE afs = 1601")
-        OrdersRun.Sql("INSERT INTO s6700mze (mze, mat, bez, musekey) VALUES (1601, 'T16', 'Klinikum T16', 'T16')")
-        OrdersRun.Sql("INSERT INTO s6600afs (afs, mze, des, anfmaw, loe, sperre) VALUES (1601, 1601, 'Station 1', 4711, 0, 0)")
+        OrdersRun.Sql("DELETE FROM s6700mze WHERE mze = 1601; DELETE FROM s6600afs WHERE afs = 1601; DELETE FROM s6602aft WHERE afs = 1601")
+        OrdersRun.Sql("INSERT INTO s6700mze (mze, mat, bez, musekey, musesrvid) VALUES (1601, 'T16', 'Klinikum T16', 'T16', 1601)")
+        OrdersRun.Sql("INSERT INTO s6600afs (afs, mze, des, anfmaw, loe, sperre, datf, datt) VALUES (1601, 1601, 'Station 1', 4711, 0, 0, '2000-01-01', '2999-12-31')")
+        OrdersRun.Sql("INSERT INTO s6602aft (afs, hau, ctr, datf, datt) VALUES (1601, 16, 1, '2000-01-01', '2999-12-31')")
     End Sub
 
     Private Shared Function Totals(answer As XElement) As String()
@@ -31,6 +32,47 @@ Public Class OrdersTests
             OrdersRun.Sql("INSERT INTO s8600amq (amq, msg, typ, status, processingcount) VALUES (1601001, ?, 'Anforderung', -1, 16)",
                           "<Request><Type>Anforderung</Type><ID><Key>AnforderID</Key><Value>1699</Value></ID></Request>")
             Assert.Equal({"eingereiht:"}, Totals(run.Post("muse", "Auftragsstatus", False, ids)))
+        End Using
+    End Sub
+
+    Private Shared ReadOnly Archive As XElement =
+        <Category Name="BRIRIRA-Service"><Entries><Entry Name="Zentenor3MessageArchive-KeepDayCount"><Value>1</Value></Entry></Entries></Category>
+
+    <Fact>
+    Public Sub AnAnforderungIsQueuedFetchedFromThePartnerSavedAndAcknowledged()
+        OrdersRun.Sql("DELETE FROM s8850spo WHERE paket IN (SELECT paket FROM s8800pak WHERE extid = 16001); DELETE FROM s8852doc WHERE anf = '165002'; DELETE FROM s8800pak WHERE extid = 16001; " &
+                      "DELETE FROM s8600amq WHERE msg LIKE '%<Value>16001</Value>%'; DELETE FROM s8600arc WHERE msg LIKE '%<Value>16001</Value>%'")
+        Using run As New OrdersRun(Archive)
+            File.WriteAllText(Path.Combine(run.MuseFolder, "Anforderung_16001.xml"),
+                <Response><Return>1</Return><Data><Anforderung>
+                    <Nummer_Lieferadresse>4711</Nummer_Lieferadresse><Belegnummer>165002</Belegnummer><Unterzeichnungsdatum>2026-12-14</Unterzeichnungsdatum><Anforderungsart>N</Anforderungsart>
+                    <Positionen><Nummer>1</Nummer><interne_Artikelnummer>100</interne_Artikelnummer><Menge>30</Menge></Positionen>
+                    <Positionen><Nummer>2</Nummer><Freitext>Ibuprofen 400</Freitext><Menge>20</Menge>
+                        <Anhang><ID_Dateianhang>77</ID_Dateianhang><Dateityp>1</Dateityp><Dateiname>rezept.pdf</Dateiname></Anhang></Positionen>
+                </Anforderung></Data></Response>.ToString())
+            Dim ids = {"Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "AnforderID", "16001"}
+            Assert.Equal("1", run.Post("muse", "Anforderung", True, ids).<Return>.Value)
+            Assert.Equal("2", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8850spo s JOIN s8800pak p ON p.paket = s.paket WHERE p.extid = 16001 AND p.mze = 1601 AND s.afs = 1601 AND s.hau = 16 AND s.anf = '165002'")))
+            Assert.Equal("rezept.pdf", OrdersRun.Sql("SELECT documentname FROM s8852doc WHERE anf = '165002' AND pos = 2"))
+            Assert.Equal("1", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8600arc WHERE typ = 'AnforderungEmpfangen' AND msg LIKE '%<Value>16001</Value>%'")))
+            Dim ticket = XElement.Load(Directory.GetFiles(Path.Combine(run.MuseFolder, "received"), "AnforderungEmpfangen_*").Single())
+            Assert.Equal("T16", ticket.<ID>.First().<Value>.Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFailedAnforderungKeepsItsErrorStatusAndIsRetriedOnlyAfterItsPassesWaitingTime()
+        OrdersRun.Sql("DELETE FROM s8600amq WHERE amq IN (1601002, 1601003)")
+        Using run As New OrdersRun()
+            ' Failed once (processingcount 1): pass 1 takes it again once it was queued 60 s ago, not before.
+            For Each row In {"1601002,16002,120", "1601003,16003,0"}
+                Dim v = row.Split(","c)
+                OrdersRun.Sql("INSERT INTO s8600amq (amq, msg, typ, status, processingcount, processingstart, crd) VALUES (?, ?, 'Anforderung', -1, 1, now(), now() - CAST(? AS interval))",
+                              CInt(v(0)), "<Request><Type>Anforderung</Type><Notify>TRUE</Notify><ID><Key>Lieferstelle</Key><Value>T16</Value></ID><ID><Key>Kommunikationspartner</Key><Value>MUSE</Value></ID><ID><Key>AnforderID</Key><Value>" & v(1) & "</Value></ID></Request>", v(2) & " seconds")
+            Next
+            ' No message 16002 at the partner: the retry fails again and the row stays with its error status.
+            Assert.Equal("2", CStr(OrdersRun.WaitFor("SELECT processingcount FROM s8600amq WHERE amq = 1601002 AND status = -1 AND processingcount > 1")))
+            Assert.Equal("1", CStr(OrdersRun.Sql("SELECT processingcount FROM s8600amq WHERE amq = 1601003 AND status = -1")))
         End Using
     End Sub
 End Class
