@@ -1004,6 +1004,7 @@ Public Class ZENTENOR3AddOn
           vbCrLf & "Statuscode: " & resp.StatusCode.ToString()
       Else
         Dim sHeader As String = resp.Headers.Get("Set-Cookie")
+        resp.Close()
 
         ' Kein Sauberes Jason-"Protokoll" fehlen Anführungszeichen!" 
         Dim recs As Dictionary(Of String, String) = New Dictionary(Of String, String)

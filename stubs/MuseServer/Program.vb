@@ -76,6 +76,7 @@ Module Program
             body = Text.Encoding.UTF8.GetBytes(ex.Message)
         End Try
         resp.StatusCode = status
+        resp.KeepAlive = False
         If body IsNot Nothing Then resp.OutputStream.Write(body, 0, body.Length)
         resp.Close()
     End Sub
