@@ -36,6 +36,7 @@ Public Class OrdersRun
         Dim psi As New ProcessStartInfo("mono", String.Format("MuseServer.exe {0} ""{1}"" anna """"", MusePort, MuseFolder)) With {
             .WorkingDirectory = DataChannelRun.OutFolder, .UseShellExecute = False, .RedirectStandardOutput = True}
         m_muse = Process.Start(psi)
+        DataChannelRun.Request("POST", url & "MUSE/message", "<IsAliveTest/>")
         m_run = New DataChannelRun(
             <Configuration>
                 <MessageQueueIntervall>2</MessageQueueIntervall>

@@ -75,4 +75,46 @@ Public Class OrdersTests
             Assert.Equal("1", CStr(OrdersRun.Sql("SELECT processingcount FROM s8600amq WHERE amq = 1601003 AND status = -1")))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub BudgetdatenAreAnsweredAndTheTicketsMarkTheirPackagesAsSent()
+        OrdersRun.Sql("DELETE FROM s8700pak WHERE paket IN (1601101, 1601102); DELETE FROM s8770akb WHERE paket = 1601101")
+        OrdersRun.Sql("INSERT INTO s8700pak (paket, mze, srvid, fmtid, fmttyp, status) VALUES (1601101, 1601, 1601, 3, 70, 15), (1601102, 1601, 1601, 3, 50, 15)")
+        OrdersRun.Sql("INSERT INTO s8770akb VALUES (1601101, 1601, 16, 1601, 400, 2026, 1, 1000, 800), (1601101, 1601, 16, 1601, 400, 2026, 2, 1000, 1200)")
+        Using run As New OrdersRun(Archive)
+            Dim budget = run.Post("muse", "Budgetdaten", False, "Lieferstelle", "T16", "Paketnummer", "1601101")
+            Assert.Equal({"4711 400 1:1000:800 2:1000:1200"}, budget...<Budget>.Select(Function(b) b.<Nummer_Lieferadresse>.Value & " " & b.<Schluessel_Kostenart>.Value & " " &
+                String.Join(" ", b.<Wert>.Select(Function(w) w.<MONAT>.Value & ":" & w.<Soll>.Value & ":" & w.<Ist>.Value))).ToArray())
+            run.Post("muse", "BudgetdatenEmpfangen", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Paketnummer", "1601101")
+            run.Post("muse", "LiefermeldungEmpfangen", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Paketnummer", "1601102")
+            Assert.Equal("2", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8700pak WHERE paket IN (1601101, 1601102) AND status = 20 HAVING count(*) = 2")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ForwardedRequestsAndNotificationsReachThePartner()
+        Using run As New OrdersRun()
+            File.WriteAllText(Path.Combine(run.MuseFolder, "OffenePositionen_ST1.xml"), "<Response><Return>1</Return><Data><Position><Beleg>B1</Beleg></Position></Data></Response>")
+            Assert.Equal("B1", run.Post("muse", "OffenePositionen", False, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Station", "ST1")...<Beleg>.Value)
+            Assert.Equal("-1", run.Post("muse", "OffenePositionen", False, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Station", "ST2").<Return>.Value)
+            run.Post("muse", "Budgetdaten", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Paketnummer", "1601101")
+            Dim received = Path.Combine(run.MuseFolder, "received")
+            For i = 1 To 60
+                If Directory.GetFiles(received, "Budgetdaten_*").Any() Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Assert.Equal("1601101", XElement.Load(Directory.GetFiles(received, "Budgetdaten_*").Single()).<ID>.Last().<Value>.Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GetMUSEDocumentFetchesTheDocumentFromThePartner()
+        Using run As New OrdersRun()
+            File.WriteAllText(Path.Combine(run.MuseFolder, "documents", "D77"), "%PDF-1.4 Befund")
+            Dim doc = run.Post("muse", "GetMUSEDocument", False, "Kommunikationspartner", "MUSE", "DocumentID", "D77")
+            Assert.Equal("OK", doc.<Status>.Value)
+            Assert.Equal("%PDF-1.4 Befund", Text.Encoding.UTF8.GetString(Convert.FromBase64String(doc.<Data>.Value)))
+            Assert.Equal("Error", run.Post("muse", "GetMUSEDocument", False, "Kommunikationspartner", "MUSE", "DocumentID", "D78").<Status>.Value)
+        End Using
+    End Sub
 End Class
