@@ -1,2 +1,2 @@
--- A row count; of_count puts its table and WHERE into this SELECT.
+-- Counts rows; ds_sys_BaseCount replaces the table and WHERE.
 SELECT count(*) AS count FROM s9001sno
