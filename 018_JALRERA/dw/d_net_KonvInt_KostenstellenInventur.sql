@@ -1,0 +1,4 @@
+-- The signed cost-centre inventory lines as n_net_kostenstelleninventur imports them (no SELECT), one group per inventory.
+-- columns: kiv char(24), belnrext char(24), datbel datetime, abbrhau char(12), anfmaw decimal, unzei char(30), pos long, art long, dsart char(100), menge number, txt char(255), usrzaehl char(12), dcf_mzemat char(20), uni char(10), lagfak number, hau long, afs long
+-- sort: kiv A, pos A
+-- group: kiv
