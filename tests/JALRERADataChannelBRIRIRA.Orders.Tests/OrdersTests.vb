@@ -117,4 +117,38 @@ Public Class OrdersTests
             Assert.Equal("Error", run.Post("muse", "GetMUSEDocument", False, "Kommunikationspartner", "MUSE", "DocumentID", "D78").<Status>.Value)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub KostenstelleninventurIsAnsweredAndTheSignedOneStopsAtTheMissingFormatAccess()
+        OrdersRun.Sql("DELETE FROM s2100kik WHERE kiv LIKE 'T16K%'; DELETE FROM s8205kfz WHERE srvid = 1601; DELETE FROM s8600amq WHERE msg LIKE '%T16K1%'")
+        OrdersRun.Sql("INSERT INTO s8205kfz VALUES (1601, 67, 3)")
+        OrdersRun.Sql("INSERT INTO s2100kik (kiv, pos, paketvers, datbel, mze, hau, afs, art, dsart, menge, uni, lagfak) VALUES " &
+                      "('T16K1', 1, 1601201, '2026-12-10', 1601, 16, 1601, 100, 'Paracetamol', 12.4, 'PK', 10), ('T16K1', 2, 1601201, '2026-12-10', 1601, 16, 1601, 101, 'Ibuprofen', 3, 'ST', 1)")
+        Using run As New OrdersRun()
+            Dim inventory = run.Post("muse", "Kostenstelleninventur", False, "Lieferstelle", "T16", "Paketnummer", "1601201")...<Kostenstelleninventur>.Single()
+            Assert.Equal("T16K1 4711 1:100:12 2:101:3", inventory.<Belegnummer>.Value & " " & inventory.<Nummer_Lieferadresse>.Value & " " &
+                         String.Join(" ", inventory...<Position>.Select(Function(p) p.<Nummer>.Value & ":" & p.<interne_Artikelnummer>.Value & ":" & p.<Menge>.Value)))
+            File.WriteAllText(Path.Combine(run.MuseFolder, "Kostenstelleninventur_T16K2.xml"),
+                "<Response><Return>1</Return><Data><Kostenstelleninventur><Belegnummer>T16K2</Belegnummer><Belegdatum>2026-12-14</Belegdatum><Nummer_Lieferadresse>4711</Nummer_Lieferadresse><Positionen>" &
+                "<Position><Nummer>1</Nummer><interne_Artikelnummer>100</interne_Artikelnummer><Menge>11</Menge></Position></Positionen></Kostenstelleninventur></Data></Response>")
+            run.Post("muse", "KostenstelleninventurUnterzeichnet", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "BelegNummer", "T16K2")
+            ' No Kfz_Access row: the validation refuses, the queue row keeps its error status and nothing is saved.
+            Assert.Equal("1", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8600amq WHERE typ = 'KostenstelleninventurUnterzeichnet' AND msg LIKE '%T16K2%' AND status = -1")))
+            Assert.Equal("0", CStr(OrdersRun.Sql("SELECT count(*) FROM s2100kik WHERE kiv = 'T16K2'")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DokudatenAndWarenabgangslieferscheinStopAtTheLicenceCheck()
+        OrdersRun.Sql("DELETE FROM s8205kfz WHERE srvid = 1601; DELETE FROM s8600amq WHERE msg LIKE '%T16D1%'; DELETE FROM s1000art WHERE art = 1601; DELETE FROM s1005arm WHERE art = 1601")
+        OrdersRun.Sql("INSERT INTO s8205kfz VALUES (1601, 80, 3); INSERT INTO s1000art (art, artnum) VALUES (1601, 'T16A'); INSERT INTO s1005arm (art, mze) VALUES (1601, 1601)")
+        Using run As New OrdersRun()
+            Assert.Contains("GALDENO", run.Post("muse", "Warenabgangslieferschein", False, "Lieferstelle", "T16").<ReturnMessage>.Value)
+            File.WriteAllText(Path.Combine(run.MuseFolder, "Dokudaten_T16D1.xml"), "<Response><Return>1</Return><Data><Dokumentation><interne_Artikelnummer>1601</interne_Artikelnummer>" &
+                              "<Menge>2</Menge><Lieferstelle>T16</Lieferstelle><DokumentationsID>T16D1</DokumentationsID></Dokumentation></Data></Response>")
+            run.Post("muse", "Dokudaten", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "DokumentationsID", "T16D1")
+            Assert.Equal("1", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8600amq WHERE typ = 'Dokudaten' AND msg LIKE '%T16D1%' AND status = -1")))
+            Assert.Equal("0", CStr(OrdersRun.Sql("SELECT count(*) FROM s8870dok WHERE dokuidext = 'T16D1'")))
+        End Using
+    End Sub
 End Class
