@@ -489,6 +489,7 @@ namespace Sybase.PowerBuilder.WinWebDataWindowCommon
         {
             if (name.StartsWith("for group ")) return GroupRows(row, rowNumber, int.Parse(name.Substring(10), CultureInfo.InvariantCulture));
             int col = ColumnIndex(name);
+            if (col < 0 && name.Contains(".")) col = ColumnIndex(name.Substring(name.LastIndexOf('.') + 1)); // table.column
             if (col < 0) throw new FormatException("Unknown column " + name);
             return ValueOf(row, col, false, rowNumber);
         }
