@@ -1,4 +1,5 @@
 -- The received goods-issue lines (Abgangspositionen) of the interfaces.
 -- table: s8860apo
 -- key: paket, pos
-SELECT paket, pos, abg, status, datbel, art, txt, afs, menge, uni, lagfak FROM s8860apo
+SELECT paket, pos, abg, status, datbel, art, txt, afs, menge, uni, lagfak, mze, chades, sernr, unzei, unzeiz, extid, extidz, artnum, artcod, zusbez, uniart, hau, hauz, afsz, abbrhau, abbrhauz, anfmaw,
+  anfmawz, des, desz, deshau, deshauz FROM s8860apo

@@ -164,4 +164,28 @@ Public Class OrdersTests
             Assert.Equal({"1:165004:20:4"}, lines(run.Post("muse", "Abgangsposition", False, "Abgangsbelegnummer", "T16B1", "Abgangsbelegposition", "1")))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AnUmbuchungIsFetchedFromThePartnerSavedAndAcknowledged()
+        OrdersRun.Sql("DELETE FROM s8205kfz WHERE srvid = 1601; DELETE FROM s6610hau WHERE hau = 16; DELETE FROM s6601afm WHERE mze = 1601; DELETE FROM s6600afs WHERE afs = 1602; " &
+                      "DELETE FROM s6602aft WHERE afs = 1602; DELETE FROM s1000art WHERE art = 1601; DELETE FROM s1005arm WHERE art = 1601; DELETE FROM s8860apo WHERE extid = 'T16Q1'")
+        OrdersRun.Sql("INSERT INTO s8205kfz VALUES (1601, 61, 3); INSERT INTO s6610hau (hau, abbr, des) VALUES (16, 'H16', 'Haus 16'); INSERT INTO s6601afm (afs, mze, sperre) VALUES (1601, 1601, 0), (1602, 1601, 0); " &
+                      "INSERT INTO s6600afs (afs, mze, des, anfmaw, loe, sperre, datf, datt) VALUES (1602, 1601, 'Station 2', 4712, 0, 0, '2000-01-01', '2999-12-31'); " &
+                      "INSERT INTO s6602aft VALUES (1602, 16, 1, '2000-01-01', '2999-12-31'); INSERT INTO s1000art (art, artnum) VALUES (1601, 'T16A'); INSERT INTO s1005arm (art, mze) VALUES (1601, 1601)")
+        Using run As New OrdersRun(Archive)
+            File.WriteAllText(Path.Combine(run.MuseFolder, "Umbuchung_T16U1.xml"),
+                <Response><Return>1</Return><Data><Umbuchung><interne_Artikelnummer>1601</interne_Artikelnummer><Menge>5</Menge><Hausnummer>H16</Hausnummer>
+                    <Nummer_Lieferadresse_Quelle>4711</Nummer_Lieferadresse_Quelle><Nummer_Lieferadresse_Ziel>4712</Nummer_Lieferadresse_Ziel>
+                    <DokumentationsID_Quelle>T16Q1</DokumentationsID_Quelle><Unterzeichnungszeitpunkt_Ziel>2026-12-14T11:00:00</Unterzeichnungszeitpunkt_Ziel>
+                </Umbuchung></Data></Response>.ToString())
+            run.Post("muse", "Umbuchung", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Umbuchung", "T16U1")
+            Assert.Equal("1601 5.0000 1602 1601", CStr(OrdersRun.WaitFor("SELECT art || ' ' || menge || ' ' || afs || ' ' || afsz FROM s8860apo WHERE extid = 'T16Q1' AND mze = 1601")))
+            Dim received = Path.Combine(run.MuseFolder, "received")
+            For i = 1 To 60
+                If Directory.GetFiles(received, "UmbuchungEmpfangen_*").Any() Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Assert.Equal("T16U1", XElement.Load(Directory.GetFiles(received, "UmbuchungEmpfangen_*").Single()).<ID>.Single(Function(i) i.<Key>.Value = "Umbuchung").<Value>.Value)
+        End Using
+    End Sub
 End Class

@@ -1,0 +1,2 @@
+-- The transfer lines of a partner's Umbuchung answer as n_net_statumbuchung reads them (no SELECT).
+-- columns: matmze char(12), art long, chades char(30), sernr char(30), menge decimal, abbrhau char(12), anfmawq decimal, anfmawz decimal, extidq char(24), extidz char(24), unzeiq char(30), unzeiz char(30), datbelq datetime, datbelz datetime
