@@ -139,10 +139,17 @@ Public Class OrdersTests
     End Sub
 
     <Fact>
-    Public Sub DokudatenAndWarenabgangslieferscheinStopAtTheLicenceCheck()
-        OrdersRun.Sql("DELETE FROM s8205kfz WHERE srvid = 1601; DELETE FROM s8600amq WHERE msg LIKE '%T16D1%'; DELETE FROM s1000art WHERE art = 1601; DELETE FROM s1005arm WHERE art = 1601")
-        OrdersRun.Sql("INSERT INTO s8205kfz VALUES (1601, 80, 3); INSERT INTO s1000art (art, artnum) VALUES (1601, 'T16A'); INSERT INTO s1005arm (art, mze) VALUES (1601, 1601)")
-        Using run As New OrdersRun()
+    Public Sub DokudatenAndWarenabgangslieferscheineStopAtTheLicenceCheck()
+        OrdersRun.Sql("DELETE FROM s8205kfz WHERE srvid = 1601; DELETE FROM s8600amq WHERE msg LIKE '%T16D1%'; DELETE FROM s1000art WHERE art = 1601; DELETE FROM s1005arm WHERE art = 1601; " &
+                      "DELETE FROM s8600arc WHERE typ = 'Warenabgangslieferscheine' AND msg LIKE '%<Value>T16</Value>%'")
+        OrdersRun.Sql("INSERT INTO s8205kfz VALUES (1601, 80, 3), (1601, 60, 3); INSERT INTO s1000art (art, artnum) VALUES (1601, 'T16A'); INSERT INTO s1005arm (art, mze) VALUES (1601, 1601)")
+        Using run As New OrdersRun(Archive)
+            ' The partner's consumption notes are fetched, their validation refuses (no licence), so no acknowledgement goes back.
+            File.WriteAllText(Path.Combine(run.MuseFolder, "Warenabgangslieferscheine_T16.xml"), "<Response><Return>1</Return><Data><Warenabgangslieferschein>" &
+                              "<VerbrauchID>T16V1</VerbrauchID><interne_Artikelnummer>1601</interne_Artikelnummer><Menge>2</Menge></Warenabgangslieferschein></Data></Response>")
+            run.Post("muse", "Warenabgangslieferscheine", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE")
+            Assert.Equal("1", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8600arc WHERE typ = 'Warenabgangslieferscheine' AND msg LIKE '%<Value>T16</Value>%'")))
+            Assert.Empty(Directory.GetFiles(Path.Combine(run.MuseFolder, "received"), "WarenabgangslieferscheineEmpfangen_*"))
             Assert.Contains("GALDENO", run.Post("muse", "Warenabgangslieferschein", False, "Lieferstelle", "T16").<ReturnMessage>.Value)
             File.WriteAllText(Path.Combine(run.MuseFolder, "Dokudaten_T16D1.xml"), "<Response><Return>1</Return><Data><Dokumentation><interne_Artikelnummer>1601</interne_Artikelnummer>" &
                               "<Menge>2</Menge><Lieferstelle>T16</Lieferstelle><DokumentationsID>T16D1</DokumentationsID></Dokumentation></Data></Response>")
