@@ -77,17 +77,16 @@ Public Class OrdersTests
     End Sub
 
     <Fact>
-    Public Sub BudgetdatenAreAnsweredAndTheTicketsMarkTheirPackagesAsSent()
-        OrdersRun.Sql("DELETE FROM s8700pak WHERE paket IN (1601101, 1601102); DELETE FROM s8770akb WHERE paket = 1601101")
-        OrdersRun.Sql("INSERT INTO s8700pak (paket, mze, srvid, fmtid, fmttyp, status) VALUES (1601101, 1601, 1601, 3, 70, 15), (1601102, 1601, 1601, 3, 50, 15)")
+    Public Sub BudgetdatenAreAnsweredAndTheirTicketMarksThePackageAsSent()
+        OrdersRun.Sql("DELETE FROM s8700pak WHERE paket = 1601101; DELETE FROM s8770akb WHERE paket = 1601101")
+        OrdersRun.Sql("INSERT INTO s8700pak (paket, mze, srvid, fmtid, fmttyp, status) VALUES (1601101, 1601, 1601, 3, 70, 15)")
         OrdersRun.Sql("INSERT INTO s8770akb VALUES (1601101, 1601, 16, 1601, 400, 2026, 1, 1000, 800), (1601101, 1601, 16, 1601, 400, 2026, 2, 1000, 1200)")
         Using run As New OrdersRun(Archive)
             Dim budget = run.Post("muse", "Budgetdaten", False, "Lieferstelle", "T16", "Paketnummer", "1601101")
             Assert.Equal({"4711 400 1:1000:800 2:1000:1200"}, budget...<Budget>.Select(Function(b) b.<Nummer_Lieferadresse>.Value & " " & b.<Schluessel_Kostenart>.Value & " " &
                 String.Join(" ", b.<Wert>.Select(Function(w) w.<MONAT>.Value & ":" & w.<Soll>.Value & ":" & w.<Ist>.Value))).ToArray())
             run.Post("muse", "BudgetdatenEmpfangen", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Paketnummer", "1601101")
-            run.Post("muse", "LiefermeldungEmpfangen", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Paketnummer", "1601102")
-            Assert.Equal("2", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8700pak WHERE paket IN (1601101, 1601102) AND status = 20 HAVING count(*) = 2")))
+            Assert.Equal("1", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8700pak WHERE paket = 1601101 AND status = 20")))
         End Using
     End Sub
 
@@ -193,6 +192,22 @@ Public Class OrdersTests
                 Threading.Thread.Sleep(500)
             Next
             Assert.Equal("T16U1", XElement.Load(Directory.GetFiles(received, "UmbuchungEmpfangen_*").Single()).<ID>.Single(Function(i) i.<Key>.Value = "Umbuchung").<Value>.Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LiefermeldungIsAnsweredPerBatchAndItsTicketMarksThePackageAsSent()
+        OrdersRun.Sql("DELETE FROM s8700pak WHERE paket = 1601102; DELETE FROM s8755alm WHERE paket = 1601102; DELETE FROM s8756alc WHERE paket = 1601102")
+        OrdersRun.Sql("INSERT INTO s8700pak (paket, mze, srvid, fmtid, fmttyp, status) VALUES (1601102, 1601, 1601, 3, 50, 15)")
+        OrdersRun.Sql("INSERT INTO s8755alm (paket, abg, pos, afs, art, menge, mengenach, nlkz, lagfak, anf, anfpos) VALUES " &
+                      "(1601102, 'T16B2', 1, 1601, 100, 3, 1, 1, 10, '165005', 1), (1601102, 'T16B2', 2, 1601, 101, 2, 0, 0, 1, '165005', 2)")
+        OrdersRun.Sql("INSERT INTO s8756alc VALUES (1601102, 'T16B2', 1, 1, 2, 'CH1', NULL, '2027-06-30'), (1601102, 'T16B2', 1, 2, 1, 'CH2', NULL, NULL)")
+        Using run As New OrdersRun()
+            Dim answer = run.Post("muse", "Liefermeldung", False, "Lieferstelle", "T16", "Paketnummer", "1601102")
+            Assert.Equal({"1:100:20:CH1:0", "1:100:10:CH2:0", "2:101:2::1"}, answer...<Liefermeldung>.Select(Function(l) l.<LSPosNr_MAWI>.Value & ":" & l.<interne_Artikelnummer>.Value & ":" &
+                         l.<Menge>.Value & ":" & l.<Chargennummer>.Value & ":" & l.<Position_erledigt>.Value).ToArray())
+            run.Post("muse", "LiefermeldungEmpfangen", True, "Lieferstelle", "T16", "Kommunikationspartner", "MUSE", "Paketnummer", "1601102")
+            Assert.Equal("1", CStr(OrdersRun.WaitFor("SELECT count(*) FROM s8700pak WHERE paket = 1601102 AND status = 20")))
         End Using
     End Sub
 End Class
