@@ -1,1 +1,1 @@
-CREATE TABLE s2420bek (bes varchar(24) PRIMARY KEY, mze integer, lie integer);
+CREATE TABLE s2420bek (bes varchar(24) PRIMARY KEY, mze integer, lie integer, lag integer, afs integer, hau integer, kdn integer, cur varchar(3), ladr integer, rahmen integer, direkt integer, datbel timestamp, cruser varchar(20), usrfre varchar(20), arcidkopf varchar(20), arcidfuss varchar(20), status integer, rabattproz numeric(6,2), ocistatus integer, nachbearb integer);

@@ -101,3 +101,6 @@ global using n_sys_transactionmgr = c__n_sys_transactionmgr;
 // The handlers' tests run them behind the licence checks
 [assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Rowa.Tests")]
 [assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Partners.Tests")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("018_JALRERA.Tests")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.Muse.Tests")]
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("JALRERADataChannelBRIRIRA.MasterData.Tests")]

@@ -1,0 +1,2 @@
+-- The Beleg of an EDI goods receipt from MUSE (Data/Beleg); external, db names as the XML elements.
+-- columns: Lieferstelle char(40) Lieferstelle, LieferantSchluessel long LieferantSchluessel, LieferscheinID char(40) LieferscheinID, LieferantenLSNummer char(40) LieferantenLSNummer, Belegdatum date Belegdatum

@@ -1,0 +1,1 @@
+-- columns: id long XML_Id, file char(255) XML_CertificateFile, base64 char(65000) XML_CertificateFileBase64, tancrypt char(255) XML_CertificateTANCrypt, validfrom datetime XML_CertificateValidFrom, validto datetime XML_CertificateValidTo
