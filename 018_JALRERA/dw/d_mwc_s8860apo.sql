@@ -2,4 +2,4 @@
 -- table: s8860apo
 -- key: paket, pos
 SELECT paket, pos, abg, status, datbel, art, txt, afs, menge, uni, lagfak, mze, chades, sernr, unzei, unzeiz, extid, extidz, artnum, artcod, zusbez, uniart, hau, hauz, afsz, abbrhau, abbrhauz, anfmaw,
-  anfmawz, des, desz, deshau, deshauz FROM s8860apo
+  anfmawz, des, desz, deshau, deshauz, matmze, desmze, fallnr FROM s8860apo
