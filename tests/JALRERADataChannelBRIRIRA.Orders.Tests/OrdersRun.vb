@@ -86,6 +86,8 @@ Public Class OrdersRun
         m_run.Dispose()
         Try
             m_muse.Kill()
+            Directory.Delete(MuseFolder, True)
+            File.Delete(MuseFolder & ".ini")
         Catch
         End Try
     End Sub
