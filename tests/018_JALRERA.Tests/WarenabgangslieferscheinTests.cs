@@ -5,10 +5,12 @@ using Xunit;
 
 namespace JALRERA018.Tests
 {
-    /// <summary>The Warenabgangslieferschein request behind its licence check (GALDENO), on the test database Z16T.</summary>
+    /// <summary>The Warenabgangslieferschein request behind its licence check (GALDENO).</summary>
+    [Collection("018 service")]
     public class WarenabgangslieferscheinTests
     {
-        private const string ConnectString = "DSN=Z16T;UID=jalrera;PWD=jalrera";
+        private static readonly string ConnectString =
+            "DSN=" + (System.Environment.GetEnvironmentVariable("JALRERA018_DSN") ?? "JALRERA018") + ";UID=jalrera;PWD=jalrera";
 
         private static object Sql(string sql)
         {
