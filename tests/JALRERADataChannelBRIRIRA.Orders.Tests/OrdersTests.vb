@@ -119,7 +119,7 @@ Public Class OrdersTests
 
     <Fact>
     Public Sub KostenstelleninventurIsAnsweredAndTheSignedOneStopsAtTheMissingFormatAccess()
-        OrdersRun.Sql("DELETE FROM s2100kik WHERE kiv LIKE 'T16K%'; DELETE FROM s8205kfz WHERE srvid = 1601; DELETE FROM s8600amq WHERE msg LIKE '%T16K1%'")
+        OrdersRun.Sql("DELETE FROM s2100kik WHERE kiv LIKE 'T16K%'; DELETE FROM s8205kfz WHERE srvid = 1601; DELETE FROM s8600amq WHERE msg LIKE '%T16K2%'")
         OrdersRun.Sql("INSERT INTO s8205kfz VALUES (1601, 67, 3)")
         OrdersRun.Sql("INSERT INTO s2100kik (kiv, pos, paketvers, datbel, mze, hau, afs, art, dsart, menge, uni, lagfak) VALUES " &
                       "('T16K1', 1, 1601201, '2026-12-10', 1601, 16, 1601, 100, 'Paracetamol', 12.4, 'PK', 10), ('T16K1', 2, 1601201, '2026-12-10', 1601, 16, 1601, 101, 'Ibuprofen', 3, 'ST', 1)")
