@@ -4,7 +4,8 @@ using JALRERA.DataChannel.BRIRIRA.NET;
 using Sybase.PowerBuilder;
 using Xunit;
 
-// The tests of this assembly share the PowerBuilder session of the data service, so they run one after the other.
+// The tests of this assembly share the PowerBuilder session of the data service, so they run one after the other;
+// no test disposes its service, since destroying it takes the application's managers from the tests after it.
 [assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 namespace JALRERA018.Tests
@@ -28,7 +29,7 @@ namespace JALRERA018.Tests
         /// <summary>Runs the action in the session of the data service, started on the test database.</summary>
         private static void InService(Action action)
         {
-            using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
+            n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3();
             {
                 service.of_setdbtransfer("ODBC");
                 service.of_setdbparm("ConnectString='" + ConnectString + "'");

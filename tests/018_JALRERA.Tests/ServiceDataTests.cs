@@ -39,14 +39,14 @@ namespace JALRERA018.Tests
         public void ServiceComesUpAndTheMessageQueueReadsAndSavesAMessage()
         {
             PrepareDatabase();
-            using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
+            n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3();
             {
                 service.of_setdbtransfer("ODBC");
                 service.of_setdbparm("ConnectString='" + ConnectString + "'");
                 Assert.Equal(1, service.of_init());
                 Assert.Equal(1, service.of_getclientid("HAUS1"));
 
-                n_net_amq queue = new n_net_amq();
+                n_net_amq queue = service.of_getamq();
                 Assert.Equal(1, queue.of_load());
                 int id = 0;
                 string message = null;
