@@ -29,6 +29,7 @@ Public Class OciTests
       Assert.Contains("<Return>1</Return>", answer)
       Assert.Equal(2, CInt(MuseHandlerTests.Sql("SELECT COUNT(*) FROM s2425bep WHERE bes = ?", bes)))
       Assert.Equal("0,9% & Spritze", CStr(MuseHandlerTests.Sql("SELECT lieartbez FROM s2425bep WHERE bes = ? AND art = 17001", bes)))
+      Assert.Equal(1.5D, CDec(MuseHandlerTests.Sql("SELECT preis FROM s2425bep WHERE bes = ? AND art = 17001", bes)))
       answer = service.of_ocibestellung(String.Format(order, bes & "X"))
       Assert.Contains("<Return>-1</Return>", answer)
       Assert.Contains(bes & "X", answer)
