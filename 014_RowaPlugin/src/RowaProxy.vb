@@ -102,7 +102,7 @@ Public Class RowaProxy
             XmlHelper.ChangeUserValue(xdStockRequest, Settings.String("Rowa-Plugin", "ZENTENOR Service: User", ""), Settings.String("Rowa-Plugin", "ZENTENOR Service: Pwd", ""))
 
             SendToZentenorService(XmlHelper.ToXDocument(xdStockRequest).ToString, responsePack, statusDescription)
-            If (RequestOK(msgType, responsePack) = RET_OK And Me.InputGetHandling(responsePack, handlingZentenor, handlingMsg)) Then
+            If (RequestOK(msgType, responsePack) = RET_OK AndAlso Me.InputGetHandling(responsePack, handlingZentenor, handlingMsg)) Then
                 If Not handlingZentenor = InputHandling.Rejected Then
                     Dim xdResponse As XDocument = XDocument.Parse(responsePack)
                     Dim articleId As String = xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("ArticleId")(0).Value

@@ -396,7 +396,7 @@ Public Class Process
                             Case "MUSEG3" : dataType = CommunicationDataType.MUSEG3
                             Case "TORVORIX" : dataType = CommunicationDataType.TORVORIX
                             Case "EUL" : dataType = CommunicationDataType.EUL
-                            Case "ID" : dataType = CommunicationDataType.ID
+                            Case "ID" : dataType = CommunicationDataType.Idpharma
                             Case "MEDICONNECT" : dataType = CommunicationDataType.MEDICONNECT
                             Case "BARCODE" : dataType = CommunicationDataType.BARCODE
                             Case Else
