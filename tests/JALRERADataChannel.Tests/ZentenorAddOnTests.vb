@@ -27,15 +27,24 @@ Public Class ZentenorAddOnTests
                                    </User>
                                    <PartnerID>MUSE</PartnerID>
                                </Partner>
+                               <Partner Name="IDPHARMA">
+                                   <Type>ID</Type>
+                                   <Port><%= DataChannelRun.FreePort() %></Port>
+                                   <User>
+                                       <LoginName>idpharma</LoginName>
+                                       <CryptedPassWord>idpharma</CryptedPassWord>
+                                   </User>
+                                   <PartnerID>IDPHARMA</PartnerID>
+                               </Partner>
                            </Partners>
                        </Host>
                    </Hosts>
                </Configuration>
     End Function
 
-    Private Shared Function Post(url As String, password As String, type As String, Optional rest As XElement = Nothing) As XElement
+    Private Shared Function Post(url As String, password As String, type As String, Optional rest As XElement = Nothing, Optional login As String = "muse") As XElement
         Return XElement.Parse(DataChannelRun.Request("POST", url,
-            <Request><User><login>muse</login><password><%= password %></password></User><Type><%= type %></Type><%= rest %></Request>.ToString()))
+            <Request><User><login><%= login %></login><password><%= password %></password></User><Type><%= type %></Type><%= rest %></Request>.ToString()))
     End Function
 
     Private Shared Function Count(sql As String) As Integer
@@ -53,6 +62,16 @@ Public Class ZentenorAddOnTests
             Assert.StartsWith("A3 24.0", Post(url, "muse", "Version")...<Version>.Value)
             Assert.Equal("1", Post(url, "muse", "GibtEsNicht").<Return>.Value)
             Assert.Equal("-3", Post(url, "falsch", "Version").<Return>.Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnIdPharmaUserOfTheConfigGetsTheIdPharmaArticleAnswer()
+        Dim port = DataChannelRun.FreePort()
+        Using run As New DataChannelRun(Config(port))
+            Dim url = String.Format("http://localhost:{0}/ZENTENOR3Service/Message", port)
+            Dim answer = Post(url, "idpharma", "Artikel_external", <ID><Key>Lieferstelle</Key><Value>P18</Value></ID>, "idpharma")
+            Assert.Equal("Lizenz 'GALDENO' ist in ZENTENOR nicht vorhanden!", answer.<ReturnMessage>.Value)
         End Using
     End Sub
 
