@@ -89,6 +89,18 @@ Public Class RowaPluginTests
     End Sub
 
     <Fact>
+    Public Sub PackInput_RefusedByTheDataChannel_IsRejected()
+        ' The data channel's refusal (here: unknown user) has no Pack: the robot gets the refusal, not an error.
+        m_host.Zentenor.Answer = Function(b) If(b.<Type>.Value <> "RowaInputRequest", Nothing,
+            <Response><Return>-3</Return><ReturnMessage>Login ungueltig</ReturnMessage></Response>.ToString())
+        Try
+            Assert.StartsWith("REJECTED Rejected", m_host.PutPack("U-1;L1;2028-01-31;"))
+        Finally
+            m_host.Zentenor.Answer = Nothing
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PackInput_WithNothingListening_InputFinishedIsBufferedAndResent()
         m_host.Zentenor.DownAfterInputRequest = True
         Try
