@@ -75,4 +75,21 @@ Public Class ZentenorAddOnTests
             Assert.Equal(0, Count("SELECT count(*) FROM s8600amq WHERE msg LIKE '%" & mark & "%'"))
         End Using
     End Sub
+
+    ''' <summary>The Rowa plugin's user, password and partner from the shipped settings.xml, its partner from the shipped config: its event reaches the add-on's Rowa handler.</summary>
+    <Fact>
+    Public Sub TheShippedRowaUserReachesTheAddOn()
+        Dim settings = JALRERA.Service.Core.SqSettings.ReadFromFile(Path.Combine(DataChannelRun.OutFolder, "settings.xml"))
+        Dim login = settings.Value("Rowa-Plugin", "ZENTENOR Service: User")
+        Dim port = DataChannelRun.FreePort()
+        Dim shipped = Config(port)
+        shipped...<Partners>.Single().Add(XElement.Load(Path.Combine(DataChannelRun.OutFolder, "sqdatachannel.config"))...<Partner>.Single(Function(p) p.<User>.<LoginName>.Value = login))
+        Using run As New DataChannelRun(shipped)
+            Dim answer = XElement.Parse(DataChannelRun.Request("POST", String.Format("http://localhost:{0}/ZENTENOR3Service/Message", port),
+                <Request><Type>RowaInputRequest</Type><ID><Key>Kommunikationspartner</Key><Value><%= settings.Value("Rowa-Plugin", "ZENTENOR: Kommunikationspartner") %></Value></ID>
+                    <Pack><Scancode>4150000000011</Scancode><BatchNumber/><ExpiryDate/><SerialNumber/></Pack>
+                    <User><login><%= login %></login><password><%= settings.Value("Rowa-Plugin", "ZENTENOR Service: Pwd") %></password></User></Request>.ToString()))
+            Assert.Equal("RowaInputRequest", answer.<Type>.Value)
+        End Using
+    End Sub
 End Class
