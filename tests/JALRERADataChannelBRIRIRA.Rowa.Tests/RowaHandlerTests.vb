@@ -62,9 +62,10 @@ Public Class RowaHandlerTests
         Assert.Equal(1, f.Handle("n_net_Rowa_Kommissionierung", Request("RowaOutputRequestMessage",
             <OrderNumber>K19-1</OrderNumber>, <OutputProcessState>Completed</OutputProcessState>,
             <Pack><ArticleId>19001</ArticleId><BatchNumber>B1</BatchNumber><BoxNumber>1</BoxNumber></Pack>,
-            <Pack><ArticleId>19001</ArticleId><BatchNumber>B1</BatchNumber><BoxNumber>1</BoxNumber></Pack>), answer))
+            <Pack><ArticleId>19001</ArticleId><BatchNumber>B1</BatchNumber><BoxNumber>1</BoxNumber></Pack>,
+            <Pack><ArticleId>19001</ArticleId><BatchNumber>B2</BatchNumber><BoxNumber>1</BoxNumber></Pack>), answer))
         Assert.Equal("1", answer.<Return>.<Status>.Value)
-        Assert.Equal("B1 2.0000 P19", ServiceFixture.Scalar("SELECT chades || ' ' || gmengege || ' ' || psr FROM s8810kpo WHERE abg = 'K19-1'"))
+        Assert.Equal("19001 B1 2.0000 P19; 19001 B2 1.0000 P19", ServiceFixture.Scalar("SELECT string_agg(format('%s %s %s %s', artid, chades, gmengege, psr), '; ' ORDER BY pos) FROM s8810kpo WHERE abg = 'K19-1'"))
 
         Assert.Equal(1, f.Handle("n_net_Rowa_KommissionierungOffen", Request("RowaIncompleteOutputs"), answer))
         Assert.Equal({"K19-OPEN"}, answer.<OrderNumber>.Select(Function(o) o.Value))
