@@ -424,7 +424,10 @@ Public Class PluginManager
         Try
             Dim ads As AppDomainSetup = New AppDomainSetup
             ads.ApplicationName = appDomainFriendlyName
-            ads.ApplicationBase = System.AppDomain.CurrentDomain.BaseDirectory
+            ' Under mono-service the host's domain has its own configuration file (probing ZENTENOR) and a base
+            ' folder without the closing separator; the plugin's domain gets both as under sqServiceTest.
+            ads.ApplicationBase = System.AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
+            ads.ConfigurationFile = System.AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
             ' The plugin's own folder is added to probing so that its dependencies resolve inside
             ' the new domain. An exception here yields Nothing and nothing is logged.
             ads.PrivateBinPath = System.AppDomain.CurrentDomain.BaseDirectory + ";" + System.IO.Path.GetDirectoryName(pluginPath)

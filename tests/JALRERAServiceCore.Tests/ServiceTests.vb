@@ -61,6 +61,33 @@ Public Class ServiceTests
         Assert.Empty(pm.Plugins)
     End Sub
 
+    ''' <summary>
+    ''' Runs in a plugin's domain: loads an assembly that lies only in ZENTENOR/.
+    ''' </summary>
+    Private Shared Sub LoadFromZentenor()
+        AppDomain.CurrentDomain.SetData("loaded", Reflection.Assembly.Load("Sybase.PowerBuilder").Location)
+    End Sub
+
+    <Fact>
+    Public Sub PluginDomainsProbeTheFoldersOfTheHostsConfigurationFile()
+        ' As under mono-service, this domain's configuration file (App.config: probing ZENTENOR) is not the process's exe's.
+        Dim folder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZENTENOR")
+        Directory.CreateDirectory(folder)
+        File.Copy(Path.Combine(ServiceRun.OutFolder, "ZENTENOR", "Sybase.PowerBuilder.dll"), Path.Combine(folder, "Sybase.PowerBuilder.dll"), True)
+        Dim dll = New Uri(GetType(EchoPlugin).Assembly.CodeBase).LocalPath
+        WriteSettings(Cat("Plugins", "PluginCount", "1", "Plugin1", dll, "Plugin1ClassCount", "1", "Plugin1:Class1", GetType(EchoPlugin).FullName))
+        Dim pm As New PluginManager()
+        pm.Init()
+        pm.LoadPlugins()
+        Try
+            Dim ad = pm.GetByName("echoplugin").AppDomain
+            ad.DoCallBack(AddressOf LoadFromZentenor)
+            Assert.Equal(Path.Combine(folder, "Sybase.PowerBuilder.dll"), CStr(ad.GetData("loaded")))
+        Finally
+            pm.UnloadPlugins()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ServiceTestProgramAnswersItsApiAndServesItsLogFile()
         Using run As New ServiceRun("sqServiceTest.exe", "sqServiceTest.exe.config")

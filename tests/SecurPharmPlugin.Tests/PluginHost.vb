@@ -1,8 +1,8 @@
 ' Test fixture: starts the stand-in stubs/SecurPharmServer (from out/, on a free port, with the test
 ' certificates of out/SecurPharmServer that stubs/SecurPharmServer/make-certs.sh makes) and
-' sqServiceTest.exe with the SecurPharm plugin from a copy of out/ in a temp folder, its API and the
-' plugin on free ports and the plugin pointed at the stand-in by settings.xml, then talks to the
-' plugin's HTTP port.
+' sqServiceTest.exe (or sqService.exe under mono-service) with the SecurPharm plugin from a copy of
+' out/ in a temp folder, its API and the plugin on free ports and the plugin pointed at the stand-in
+' by settings.xml, then talks to the plugin's HTTP port.
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -29,7 +29,7 @@ Public Class PluginHost
     End Sub
 
     ''' <summary>With an ODBC data source: the copy also gets mwi.ini on it, out/'s folders (dw, ...) and the certificate file.</summary>
-    Protected Sub New(dsn As String)
+    Protected Sub New(dsn As String, Optional exe As String = "sqServiceTest.exe")
         If Environment.GetEnvironmentVariable("MONO_IOMAP") Is Nothing AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
             Throw New InvalidOperationException("Run the tests with MONO_IOMAP=all set.")
         End If
@@ -42,7 +42,7 @@ Public Class PluginHost
 
         Directory.CreateDirectory(m_folder)
         Directory.CreateDirectory(Path.Combine(m_folder, "ZENTENOR"))
-        For Each f In Directory.GetFiles(outDir, "*.dll").Concat(Directory.GetFiles(Path.Combine(outDir, "ZENTENOR"), "*.dll")).Concat({Path.Combine(outDir, "sqServiceTest.exe")})
+        For Each f In Directory.GetFiles(outDir, "*.dll").Concat(Directory.GetFiles(Path.Combine(outDir, "ZENTENOR"), "*.dll")).Concat({Path.Combine(outDir, exe)})
             File.Copy(f, Path.Combine(m_folder, f.Substring(outDir.Length + 1)))
         Next
         If dsn IsNot Nothing Then
@@ -54,8 +54,8 @@ Public Class PluginHost
             Directory.CreateDirectory(Path.Combine(m_folder, "Certificate"))
             File.Copy(Path.Combine(CertFolder, "users", CertificateId & ".p12"), Path.Combine(m_folder, "Certificate", CertificateId & ".p12"), True)
         End If
-        File.WriteAllText(Path.Combine(m_folder, "sqServiceTest.exe.config"),
-                          Text.RegularExpressions.Regex.Replace(File.ReadAllText(Path.Combine(outDir, "sqServiceTest.exe.config")), "localhost:\d+/", "localhost:" & ApiPort & "/"))
+        File.WriteAllText(Path.Combine(m_folder, exe & ".config"),
+                          Text.RegularExpressions.Regex.Replace(File.ReadAllText(Path.Combine(outDir, exe & ".config")), "localhost:\d+/", "localhost:" & ApiPort & "/"))
         File.WriteAllText(Path.Combine(m_folder, "settings.xml"),
             <?xml version="1.0"?>
             <SqSettings>
@@ -79,7 +79,7 @@ Public Class PluginHost
                 </Categories>
             </SqSettings>.ToString())
 
-        m_service = Run("mono", "sqServiceTest.exe", m_folder)
+        m_service = If(exe = "sqService.exe", Run("mono-service", "--no-daemon -l:svc.lock sqService.exe", m_folder), Run("mono", exe, m_folder))
         WaitForPort(PluginPort)
         WaitForPort(ServerPort)
     End Sub
