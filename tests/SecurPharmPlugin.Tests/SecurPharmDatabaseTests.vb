@@ -1,8 +1,8 @@
 ' The SecurPharm plugin's jobs that go through the ZENTENOR database (BRIRIRA add-on on mwi.ini):
 ' logins, Requests stored in s9650spp and sent to the stand-in, Notifications and the cached ones,
 ' the verification duty of an article, the certificate archived at the start and the handling
-' messages. Database Z20T (jalrera20t, set up by .ci/run); the
-' fixture writes its partner, client, profile and article rows before the service starts.
+' messages. Database Z20T (jalrera20t, set up by .ci/run); the fixture writes its partner, client,
+' profile and article rows before the service (sqService.exe under mono-service) starts.
 Imports System.Data.Odbc
 Imports System.Threading
 
@@ -10,7 +10,7 @@ Public Class DbPluginHost
     Inherits PluginHost
 
     Public Sub New()
-        MyBase.New(Prepare())
+        MyBase.New(Prepare(), "sqService.exe")
         ' the plugin's port opens before its add-on has connected to the database
         For i = 1 To 60
             If Send(<AuthenticateRequest><User>kis</User><Password>geheim</Password><Partner>KIS</Partner></AuthenticateRequest>).<Return>.Value = "1" Then Exit For
@@ -106,6 +106,12 @@ Public Class SecurPharmDatabaseTests
         Dim destroyed = Done("DESTROY", "SN1000002")
         Assert.Equal({"SP-002", "INACTIVE", "DESTROYED"}, {destroyed.<Code>.Value, destroyed.<State>.Value, destroyed.<Message>.Value})
         Assert.True(CInt(DbPluginHost.Exec("SELECT count(*) FROM s9653spt WHERE sppid IN (SELECT sppid FROM s9650spp WHERE mze = 7 AND serialno = 'SN1000002')")) >= 1)
+    End Sub
+
+    <Fact>
+    Public Sub VersionRequest_AnswersTheReleaseOfPluginAndAddOn()
+        Dim r = m_host.Send(<VersionRequest><PartnerType>KIS</PartnerType><Partner>P1</Partner><Client>001</Client></VersionRequest>)
+        Assert.StartsWith("24.0.", r.<Version>.Value)
     End Sub
 
     <Fact>
