@@ -14,7 +14,7 @@ Public Class MasterDataTests
     Public Sub LookupsAnswerFromTheirTable()
         AddOnFixture.Execute("DELETE FROM x8400uni WHERE uni = 'T15'", "INSERT INTO x8400uni VALUES ('T15', 'Stk', 'Stück', 1)",
                              "DELETE FROM s6500koa WHERE koa = 1515", "INSERT INTO s6500koa VALUES (1515, 'Arzneimittel')",
-                             "DELETE FROM s6031agp WHERE agp = 'T15'", "INSERT INTO s6031agp VALUES ('T15', 1, 'Analgetika', 'Analgetika N02', 1)")
+                             "DELETE FROM s6031agp WHERE agp = 'T15'", "INSERT INTO s6031agp (agp, grt, des, desxl, sortseq) VALUES ('T15', 1, 'Analgetika', 'Analgetika N02', 1)")
         Dim o = CommunicationDataType.ORBIS
         Assert.Equal("Stück", f.Ask(o, "Verpackungsform", "Verpackungsform", "T15")...<Bezeichnung>.Value)
         Assert.Equal("Arzneimittel", f.Ask(o, "Kostenart", "Kostenart", "1515")...<Bezeichnung>.Value)
@@ -52,7 +52,7 @@ Public Class MasterDataTests
                              "INSERT INTO s1000art (art, artnum, artbez, artcod) VALUES (1515, 'A1515', 'Ibuprofen 400 mg', 'IBU 400')",
                              "INSERT INTO s1005arm (art, mze, lie, lagfakabg) VALUES (1515, 1515, 1515, 20)",
                              "INSERT INTO s1200lie (lie, lienr, des) VALUES (1515, 'L1515', 'Grosso') ON CONFLICT DO NOTHING",
-                             "INSERT INTO s1207lrm VALUES (1515, 1515) ON CONFLICT DO NOTHING",
+                             "INSERT INTO s1207lrm (lie, mze) VALUES (1515, 1515) ON CONFLICT DO NOTHING",
                              "INSERT INTO s6026alu (art, lie, sno, lieartnum) VALUES (1515, 1515, 1, 'G-4711')",
                              "INSERT INTO s6027bar (art, typ, barcode) VALUES (1515, 2, '04150123456782')")
         Dim a = f.Ask(CommunicationDataType.ORBIS, "Artikel", "Lieferstelle", "T15", "Artikel", "1515")
@@ -77,7 +77,7 @@ Public Class MasterDataTests
         AddOnFixture.Execute("DELETE FROM s9190asm WHERE asm = 1515", "DELETE FROM s9191asa WHERE asm = 1515", "DELETE FROM s9192ash WHERE asm = 1515", "DELETE FROM s9193aah WHERE asm = 1515",
                              "DELETE FROM s6600afs WHERE afs = 1518", "DELETE FROM s6601afm WHERE afs = 1518", "DELETE FROM s6602aft WHERE afs = 1518",
                              "INSERT INTO s9190asm (asm, mze, asmdes, datf, datt, loe, gruppe, musesmkennz) VALUES (1515, 1515, 'Sortiment T15', '2020-01-01', '2099-12-31', 0, 0, 1)",
-                             "INSERT INTO s9191asa VALUES (1515, 1517)", "INSERT INTO s9192ash VALUES (1515, 1518, '2020-01-01', '2099-12-31')",
+                             "INSERT INTO s9191asa (asm, art) VALUES (1515, 1517)", "INSERT INTO s9192ash VALUES (1515, 1518, '2020-01-01', '2099-12-31')",
                              "INSERT INTO s9193aah VALUES (1515, 1518, 1518, '2020-01-01', '2099-12-31')",
                              "INSERT INTO s6600afs (afs, mze, hau, des, anfmaw, loe, sperre, datf, datt) VALUES (1518, 1515, 1518, 'St. 5', 151801, 0, 0, '2020-01-01', '2099-12-31')",
                              "INSERT INTO s6601afm (afs, mze, sperre, museakt, musesrvid) VALUES (1518, 1515, 0, 2, 1515)",

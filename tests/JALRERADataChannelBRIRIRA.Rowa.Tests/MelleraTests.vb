@@ -9,7 +9,7 @@ Public Class MelleraTests
                                "DELETE FROM s8040prf WHERE prf = 1902", "INSERT INTO s8040prf (prf, mze, srvid, fmtid, des, sta, dtint1, dtint2, dtint3, dtint4, dtch1, dtch2, dtch3, dtch4) VALUES (1902, 19, 1902, 105, 'RHENUS', 1, 91, 92, 93, 94, 'SAPZ19', 'Z19', 'SAPRHE', 'RHE')",
                                "DELETE FROM s8041uni WHERE prf = 1902", "INSERT INTO s8041uni VALUES (1902, '1', 'ST')",
                                "DELETE FROM s1200lie WHERE lie = 1901", "INSERT INTO s1200lie (lie, lienr, mat, des) VALUES (1901, 'LIE19', 'PHARMA', 'Pharma Handel')",
-                               "DELETE FROM s1207lrm WHERE lie = 1901", "INSERT INTO s1207lrm VALUES (1901, 19, 'Weg 1', '12345', 'Stadt', '0123', '0124')",
+                               "DELETE FROM s1207lrm WHERE lie = 1901", "INSERT INTO s1207lrm (lie, mze, str, plz, ort, tel, fax) VALUES (1901, 19, 'Weg 1', '12345', 'Stadt', '0123', '0124')",
                                "DELETE FROM s6600afs WHERE afs = 1901", "INSERT INTO s6600afs (afs, mze, anfmaw, desxl) VALUES (1901, 19, 4711, 'Station 19')")
     End Sub
 
@@ -33,7 +33,7 @@ Public Class MelleraTests
     ''' <summary>Export: a created order goes out as its articles' material IDoc and the ORDERS05 IDoc of its positions.</summary>
     <Fact>
     Public Sub CreatedOrderIsExportedWithItsArticles()
-        ServiceFixture.Execute("DELETE FROM s2420bek WHERE bes = 'B19-1'", "INSERT INTO s2420bek VALUES ('B19-1', 19, 1901)",
+        ServiceFixture.Execute("DELETE FROM s2420bek WHERE bes = 'B19-1'", "INSERT INTO s2420bek (bes, mze, lie) VALUES ('B19-1', 19, 1901)",
                                "DELETE FROM s2425bep WHERE bes = 'B19-1'", "INSERT INTO s2425bep (bes, pos, mze, art, afs, lieartnum, lieartbez, ean, menge, verarb) VALUES ('B19-1', 1, 19, 19001, NULL, 'L-77', 'Ibu Lief', '4006381333931', 10, 0)")
         Dim notify = <Request><Type>BestellungCreated</Type><ID><Key>BestellBelegnummer</Key><Value>B19-1</Value></ID>
                          <ID><Key Action="new">BestellPosition</Key><Value>1</Value></ID></Request>
@@ -153,8 +153,8 @@ Public Class MelleraTests
     ''' <summary>Picking list: a delivery goes out as a DELVRY03 of type ZLR to its requesting unit, quantities unsigned; the document is marked sent.</summary>
     <Fact>
     Public Sub PickingListIsExportedAndMarkedSent()
-        ServiceFixture.Execute("DELETE FROM s2700kko WHERE abg = 'K19-2'", "INSERT INTO s2700kko VALUES ('K19-2', 19, NULL, NULL, 1901, NULL, 0, 1, 1901, 0, '02')",
-                               "DELETE FROM s2710kpo WHERE abg = 'K19-2'", "INSERT INTO s2710kpo VALUES ('K19-2', 1, 19001, 19, 'ANF-19', '2026-12-14', -6, NULL, NULL)",
+        ServiceFixture.Execute("DELETE FROM s2700kko WHERE abg = 'K19-2'", "INSERT INTO s2700kko (abg, mze, hau, kdn, afs, psr, rck, stalog, lag, dubu, auart) VALUES ('K19-2', 19, NULL, NULL, 1901, NULL, 0, 1, 1901, 0, '02')",
+                               "DELETE FROM s2710kpo WHERE abg = 'K19-2'", "INSERT INTO s2710kpo (abg, pos, art, mze, anf, anfdat, menge, komtyp, txt) VALUES ('K19-2', 1, 19001, 19, 'ANF-19', '2026-12-14', -6, NULL, NULL)",
                                "DELETE FROM s8710kpo WHERE paket = 19002", "INSERT INTO s8710kpo VALUES (19002, 1, 'K19-2', 19001)")
         Dim out As PBArray = Nothing
         Assert.Null(Run("n_net_rhenusexport_Kommissionierliste", <Request><Type>KommissionierungBereitstellen</Type><ID><Key>KommissionierungBelegnummer</Key><Value>K19-2</Value></ID></Request>, out))

@@ -54,7 +54,7 @@ Public Class RowaHandlerTests
     ''' <summary>Output: the robot's completed order becomes lines per batch of its picking document; the sent picking lists are the open ones.</summary>
     <Fact>
     Public Sub OutputRequestMessageIsStored_IncompleteOutputsListed()
-        ServiceFixture.Execute("DELETE FROM s2700kko WHERE abg = 'K19-1'", "INSERT INTO s2700kko VALUES ('K19-1', 19, 5, 6, 7, 'P19')",
+        ServiceFixture.Execute("DELETE FROM s2700kko WHERE abg = 'K19-1'", "INSERT INTO s2700kko (abg, mze, hau, kdn, afs, psr) VALUES ('K19-1', 19, 5, 6, 7, 'P19')",
                                "DELETE FROM s8810kpo WHERE abg = 'K19-1'",
                                "DELETE FROM s8700pak WHERE paket = 1901", "INSERT INTO s8700pak (paket, mze, srvid, status) VALUES (1901, 19, 1901, 20)",
                                "DELETE FROM s8710kpo WHERE paket = 1901", "INSERT INTO s8710kpo VALUES (1901, 1, 'K19-OPEN', 19001)")
