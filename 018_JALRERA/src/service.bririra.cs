@@ -1675,6 +1675,9 @@ internal class c__n_net_sqdataserviceamor3 : PBNonVisualObject
             itr_trans.of_dbdisconnect();
         }
 
+        // sqlca goes with the transaction manager destroyed below, so that the of_init of an object made
+        // again (the add-on's Reconnect) connects anew and gives the new managers their transaction manager.
+        c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbdisconnect();
 
         // Managers created through gobj are released through gobj. The object manager itself and
         // n_da were created directly, so they are released directly and last, after gobj has

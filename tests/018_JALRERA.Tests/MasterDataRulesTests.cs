@@ -5,7 +5,7 @@ using Sybase.PowerBuilder;
 using Xunit;
 
 // The tests of this assembly share the PowerBuilder session of the data service, so they run one after the other;
-// no test disposes its service, since destroying it takes the application's managers from the tests after it.
+// each disposes its service, so that the next one's of_init connects and loads its caches (clients) anew.
 [assembly: CollectionBehavior(DisableTestParallelization = true)]
 
 namespace JALRERA018.Tests
@@ -29,7 +29,7 @@ namespace JALRERA018.Tests
         /// <summary>Runs the action in the session of the data service, started on the test database.</summary>
         private static void InService(Action action)
         {
-            n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3();
+            using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
             {
                 service.of_setdbtransfer("ODBC");
                 service.of_setdbparm("ConnectString='" + ConnectString + "'");

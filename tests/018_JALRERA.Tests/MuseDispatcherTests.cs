@@ -23,7 +23,7 @@ namespace JALRERA018.Tests
                 connection.Open();
                 command.ExecuteNonQuery();
             }
-            n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3();
+            using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
             {
                 service.of_setdbtransfer("ODBC");
                 service.of_setdbparm("ConnectString='" + connect + "'");

@@ -39,7 +39,7 @@ namespace JALRERA018.Tests
         public void ServiceComesUpAndTheMessageQueueReadsAndSavesAMessage()
         {
             PrepareDatabase();
-            n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3();
+            using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
             {
                 service.of_setdbtransfer("ODBC");
                 service.of_setdbparm("ConnectString='" + ConnectString + "'");
@@ -66,6 +66,31 @@ namespace JALRERA018.Tests
                     Assert.Equal(2, Convert.ToInt32(reader.GetValue(0)));
                     Assert.Equal("verarbeitet", reader.GetString(1));
                 }
+            }
+        }
+
+        /// <summary>
+        /// The add-on's Reconnect (004): the service is disposed and made again in the same process; the new one's
+        /// of_init connects anew, and its queue writes a message with a generated id (through the transaction manager).
+        /// </summary>
+        [Fact]
+        public void AServiceMadeAgainAfterTheFirstIsDisposedConnectsAnewAndQueuesAMessage()
+        {
+            string mark = Guid.NewGuid().ToString("N");
+            for (int pass = 1; pass <= 2; pass++)
+                using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
+                {
+                    service.of_setdbtransfer("ODBC");
+                    service.of_setdbparm("ConnectString='" + ConnectString + "'");
+                    Assert.Equal(1, service.of_init());
+                    if (pass == 2) Assert.Equal(1, service.of_getamq().of_writetomessagequeue("<Message>" + mark + "</Message>"));
+                }
+
+            using (OdbcConnection connection = new OdbcConnection(ConnectString))
+            using (OdbcCommand command = new OdbcCommand("DELETE FROM s8600amq WHERE msg = '<Message>" + mark + "</Message>'", connection))
+            {
+                connection.Open();
+                Assert.Equal(1, command.ExecuteNonQuery());
             }
         }
     }

@@ -27,7 +27,7 @@ namespace JALRERA018.Tests
         {
             Sql("DELETE FROM s8860apo WHERE abg = 'T16V1'; DELETE FROM s6700mze WHERE mze = 1602; DELETE FROM s1000art WHERE art = 1602; DELETE FROM s1005arm WHERE art = 1602; " +
                 "INSERT INTO s6700mze (mze, mat, bez) VALUES (1602, 'T16W', 'Klinikum T16W'); INSERT INTO s1000art (art, artnum) VALUES (1602, 'T16W'); INSERT INTO s1005arm (art, mze) VALUES (1602, 1602)");
-            n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3();
+            using (n_net_sqdataserviceamor3 service = new n_net_sqdataserviceamor3())
             {
                 service.of_setdbtransfer("ODBC");
                 service.of_setdbparm("ConnectString='" + ConnectString + "'");
