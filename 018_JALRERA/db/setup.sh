@@ -2,7 +2,7 @@
 # Sets up the ZENTENOR database (run as root; .ci/run runs it): starts the cluster of Debian's postgresql package,
 # creates the user "jalrera" and the database $JALRERA_DB (default jalrera), the ODBC data source $JALRERA_DSN
 # (default ZENTENOR; psqlODBC's "PostgreSQL Unicode" driver) in /etc/odbc.ini, loads every table file <table>.sql
-# of this folder whose table is not there yet (and the columns a file has added to a table that is there), and adds
+# of this folder whose table is not there yet (and the columns a file has added to a table that is there, and their changed types), and adds
 # the installation row of s6800gsp to a new database.
 set -euo pipefail
 db=${JALRERA_DB:-jalrera}
@@ -37,6 +37,9 @@ for f in "$dir"/*.sql; do
   q -c "SET search_path = probe; $(cat "$f")"
   q -c "SELECT format('ALTER TABLE public.%I ADD COLUMN %I %s;', '$t', a.attname, format_type(a.atttypid, a.atttypmod)) FROM pg_attribute a
         WHERE a.attrelid = 'probe.$t'::regclass AND a.attnum > 0 AND NOT EXISTS (SELECT 1 FROM pg_attribute b WHERE b.attrelid = 'public.$t'::regclass AND b.attname = a.attname)" | q
+  # and the types its file has since changed (a unit key: integer to text)
+  q -c "SELECT format('ALTER TABLE public.%I ALTER COLUMN %I TYPE %s;', '$t', a.attname, format_type(a.atttypid, a.atttypmod)) FROM pg_attribute a JOIN pg_attribute b ON b.attrelid = 'public.$t'::regclass AND b.attname = a.attname
+        WHERE a.attrelid = 'probe.$t'::regclass AND a.attnum > 0 AND format_type(a.atttypid, a.atttypmod) <> format_type(b.atttypid, b.atttypmod)" | q
 done
 q -c "DROP SCHEMA probe CASCADE"
 [ -n "$(q -c "SELECT 1 FROM s6800gsp")" ] || q -c "INSERT INTO s6800gsp (gsp, versakt, cur) VALUES (0, 'A3 24.0.0', 'EUR')"

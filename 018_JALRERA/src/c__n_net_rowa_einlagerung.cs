@@ -91,7 +91,7 @@ internal class c__n_net_rowa_einlagerung : c__n_net_rowa_base
 					lds_xmlpack.SetItem(ll_row, "ArticleName", lds_s1000art.GetItemString(1, "artbez"));
 					lds_xmlpack.SetItem(ll_row, "DosageForm", PBSystemFunctions.String(lds_s1000art.GetItemNumber(1, "applform")));
 					lds_xmlpack.SetItem(ll_row, "Lagfak", PBSystemFunctions.String(PBSystemFunctions.Long(lds_s1000art.GetItemNumber(1, "s1005arm_LagFakAbg"))));
-					lds_xmlpack.SetItem(ll_row, "Uni", PBSystemFunctions.String(lds_s1000art.GetItemNumber(1, "s1005arm_UniAbg")));
+					lds_xmlpack.SetItem(ll_row, "Uni", lds_s1000art.GetItemString(1, "s1005arm_UniAbg"));
 				}
 			}
 			if (ll_session > 0)

@@ -49,7 +49,7 @@ Public Class MasterDataTests
     <Fact>
     Public Sub ArticleWithSupplierAndBarcodes()
         AddOnFixture.Execute("DELETE FROM s1000art WHERE art = 1515", "DELETE FROM s1005arm WHERE art = 1515", "DELETE FROM s6026alu WHERE art = 1515", "DELETE FROM s6027bar WHERE art = 1515",
-                             "INSERT INTO s1000art (art, artnum, artbez, artcod) VALUES (1515, 'A1515', 'Ibuprofen 400 mg', 'IBU 400')",
+                             "INSERT INTO s1000art (art, artnum, artbez, artcod, uni) VALUES (1515, 'A1515', 'Ibuprofen 400 mg', 'IBU 400', 'STK')",
                              "INSERT INTO s1005arm (art, mze, lie, lagfakabg) VALUES (1515, 1515, 1515, 20)",
                              "INSERT INTO s1200lie (lie, lienr, des) VALUES (1515, 'L1515', 'Grosso') ON CONFLICT DO NOTHING",
                              "INSERT INTO s1207lrm VALUES (1515, 1515) ON CONFLICT DO NOTHING",
@@ -59,6 +59,8 @@ Public Class MasterDataTests
         Assert.Equal("Ibuprofen 400 mg", a...<Artikelbezeichnung>.Value)
         Assert.Equal("G-4711", a...<LieferantenArtikelNummer>.Value)
         Assert.Equal("04150123456782", a...<Barcode>.<Code>.Value)
+        ' the article's unit is named by its key, as Verpackungsform knows it
+        Assert.Equal("STK", a...<Schluessel_Grundeinheit>.Value)
         Assert.Equal("Artikel nicht gefunden", f.Ask(CommunicationDataType.ORBIS, "Artikel", "Lieferstelle", "T15", "Artikel", "1516")...<ReturnMessage>.Value)
     End Sub
 

@@ -14,8 +14,8 @@ Public Class ServiceFixture
                 "DELETE FROM s8200srv WHERE srvid = 1901", "INSERT INTO s8200srv (srvid, des) VALUES (1901, 'ROWA-19')",
                 "DELETE FROM s8205kfz WHERE srvid = 1901", "INSERT INTO s8205kfz VALUES (1901, 52, 152)",
                 "DELETE FROM s8040prf WHERE prf = 1901", "INSERT INTO s8040prf (prf, mze, srvid, fmtid, dtint1, dtint6) VALUES (1901, 19, 1901, 152, 0, 0)",
-                "DELETE FROM s1000art WHERE art = 19001", "INSERT INTO s1000art (art, artnum, artbez, artcod, applform, uni) VALUES (19001, 'A19001', 'Ibuprofen 400', 'IBU400', 3, 1)",
-                "DELETE FROM s1005arm WHERE art = 19001", "INSERT INTO s1005arm (art, mze, lie, sta, chaaus, vdatzuo, lagfakabg, uniabg) VALUES (19001, 19, 1901, 1, 2, 0, 20, 1)",
+                "DELETE FROM s1000art WHERE art = 19001", "INSERT INTO s1000art (art, artnum, artbez, artcod, applform, uni) VALUES (19001, 'A19001', 'Ibuprofen 400', 'IBU400', 3, '1')",
+                "DELETE FROM s1005arm WHERE art = 19001", "INSERT INTO s1005arm (art, mze, lie, sta, chaaus, vdatzuo, lagfakabg, uniabg) VALUES (19001, 19, 1901, 1, 2, 0, 20, '1')",
                 "DELETE FROM s6026alu WHERE art = 19001", "INSERT INTO s6026alu (art, lie, pzn, ean, lieartnum, uni, lagfak) VALUES (19001, 1901, '19000014', '4006381333931', 'L-77', '1', 20)")
         Service.of_setdbtransfer("ODBC")
         Service.of_setdbparm("ConnectString='" & ConnectString & "'")
