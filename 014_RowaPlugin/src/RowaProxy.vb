@@ -93,6 +93,8 @@ Public Class RowaProxy
             )
 
         For Each pack As CareFusion.Lib.StorageSystem.Input.IInputPack In request.Packs
+            handlingZentenor = InputHandling.Rejected
+            handlingMsg = ""
             Dim strReqPack As XDocument = XDocument.Parse(strReqBase.ToString)
             Dim xePack As XElement = Me.InputGetOneInputPack(pack)
 

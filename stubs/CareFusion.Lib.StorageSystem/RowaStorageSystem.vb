@@ -2,10 +2,11 @@
 ' can't be had): a simulated robot holding its stock in memory.
 '
 ' Connect(host, port) makes the robot answer on that address (host must be this machine): a run
-' puts a pack into the robot by sending one line per pack over TCP,
-'     INPUT <scancode>;<batch number>;<expiry date yyyy-MM-dd>;<serial number>
-' The robot raises PackInputRequested for it; a pack the handler allows (Allowed/AllowedForFridge,
-' with an article id) is stored and PackStored raised. The answer line is
+' puts packs into the robot by sending one line per input over TCP,
+'     INPUT <scancode>;<batch number>;<expiry date yyyy-MM-dd>;<serial number>[|<next pack>...]
+' The robot raises one PackInputRequested holding all packs of the line; a pack the handler allows
+' (Allowed/AllowedForFridge, with an article id) is stored and PackStored raised. The answer line
+' holds one answer per pack, in the line's order, joined with " | ":
 '     STORED <article id> <pack id>   or   REJECTED <handling> <message>
 Imports System.Net
 Imports System.Net.Sockets
@@ -127,16 +128,25 @@ Public Class RowaStorageSystem
 
     Private Function Command(line As String) As String
         If Not line.StartsWith("INPUT ") Then Return "ERROR unknown command"
-        Dim f = line.Substring(6).Split(";"c)
-        Dim pack As New InputPack With {
-            .ScanCode = f(0),
-            .BatchNumber = If(f.Length > 1, f(1), ""),
-            .ExternalId = If(f.Length > 3, f(3), "")}
-        If f.Length > 2 AndAlso f(2) <> "" Then pack.ExpiryDate = Date.ParseExact(f(2), "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)
+        Dim packs As New List(Of InputPack)
+        For Each p In line.Substring(6).Split("|"c)
+            Dim f = p.Split(";"c)
+            Dim pack As New InputPack With {
+                .ScanCode = f(0),
+                .BatchNumber = If(f.Length > 1, f(1), ""),
+                .ExternalId = If(f.Length > 3, f(3), "")}
+            If f.Length > 2 AndAlso f(2) <> "" Then pack.ExpiryDate = Date.ParseExact(f(2), "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)
+            packs.Add(pack)
+        Next
 
-        Dim request As New InputRequest(New IInputPack() {pack})
+        Dim request As New InputRequest(packs.ToArray())
         RaiseEvent PackInputRequested(Me, request)
-        If Not request.Finished Then Return "REJECTED Rejected input request not finished"
+        Return String.Join(" | ", packs.Select(Function(p) Store(p, request.Finished)))
+    End Function
+
+    ''' <summary>Stores one pack of a finished input request if its handling allows it; returns its answer.</summary>
+    Private Function Store(pack As InputPack, finished As Boolean) As String
+        If Not finished Then Return "REJECTED Rejected input request not finished"
         If (pack.Handling <> InputHandling.Allowed AndAlso pack.Handling <> InputHandling.AllowedForFridge) OrElse String.IsNullOrEmpty(pack.ArticleId) Then
             Return "REJECTED " & pack.Handling.ToString() & " " & pack.HandlingMessage
         End If

@@ -101,6 +101,23 @@ Public Class RowaPluginTests
     End Sub
 
     <Fact>
+    Public Sub PackInput_TwoPacks_RefusedAfterAllowed_IsRejected()
+        ' One input request with two packs: the second, refused, doesn't keep the first one's handling.
+        m_host.Zentenor.Answer = Function(b) If(b.<Type>.Value <> "RowaInputRequest" OrElse b.<Pack>.<Scancode>.Value <> "M-2", Nothing,
+            <Response><Return>-3</Return><ReturnMessage>Login ungueltig</ReturnMessage></Response>.ToString())
+        Dim answers As String()
+        Try
+            answers = m_host.PutPack("M-1;L1;2028-01-31;|M-2;L1;2028-01-31;").Split({" | "}, StringSplitOptions.None)
+        Finally
+            m_host.Zentenor.Answer = Nothing
+        End Try
+        Assert.Equal(2, answers.Length)
+        Assert.StartsWith("STORED M-1 ", answers(0))
+        Assert.StartsWith("REJECTED Rejected", answers(1))
+        Assert.Empty(StockInfo("M-2").<Pack>)
+    End Sub
+
+    <Fact>
     Public Sub PackInput_WithNothingListening_InputFinishedIsBufferedAndResent()
         m_host.Zentenor.DownAfterInputRequest = True
         Try
