@@ -5,6 +5,7 @@ using Sybase.PowerBuilder;
 /// it and of_assemble joins it again; the callers read and change s_columns, s_tables, s_where
 /// and s_group.
 /// </summary>
+[PBAutoInstantiateAttribute]
 [PBGroup("n_cst_sqlattrib", PBGroupType.UserObject, "", "", null, "sqdataserviceamor3")]
 internal class c__n_cst_sqlattrib : PBNonVisualObject
 {

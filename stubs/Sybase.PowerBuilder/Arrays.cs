@@ -178,8 +178,8 @@ namespace Sybase.PowerBuilder
 
         private static object CloneItem(object v)
         {
-            var s = v as PBStructure;
-            return s != null ? s.Clone() : v;
+            var s = v as PBPowerObject;
+            return s is PBStructure || s != null && s.GetType().IsDefined(typeof(PBAutoInstantiateAttribute), false) ? s.Clone() : v;
         }
 
         /// <summary>Fills the array from a .NET array (the wrappers' in/out arguments).</summary>

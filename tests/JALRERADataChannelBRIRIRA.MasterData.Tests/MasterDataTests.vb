@@ -73,20 +73,20 @@ Public Class MasterDataTests
         Assert.Equal("160", f.Ask(CommunicationDataType.ORBIS, "Bestandsdaten", "Lieferstelle", "T15", "Artikel", "1517")...<Bestand>.Value)
     End Sub
 
-    ''' <summary>An assortment of the client for the partner: its articles and the units of its houses.</summary>
+    ''' <summary>An assortment of the client for the partner: its articles and every unit of its houses.</summary>
     <Fact>
     Public Sub AssortmentWithArticlesAndUnits()
         AddOnFixture.Execute("DELETE FROM s9190asm WHERE asm = 1515", "DELETE FROM s9191asa WHERE asm = 1515", "DELETE FROM s9192ash WHERE asm = 1515", "DELETE FROM s9193aah WHERE asm = 1515",
-                             "DELETE FROM s6600afs WHERE afs = 1518", "DELETE FROM s6601afm WHERE afs = 1518", "DELETE FROM s6602aft WHERE afs = 1518",
+                             "DELETE FROM s6600afs WHERE afs IN (1518, 1519)", "DELETE FROM s6601afm WHERE afs IN (1518, 1519)", "DELETE FROM s6602aft WHERE afs IN (1518, 1519)",
                              "INSERT INTO s9190asm (asm, mze, asmdes, datf, datt, loe, gruppe, musesmkennz) VALUES (1515, 1515, 'Sortiment T15', '2020-01-01', '2099-12-31', 0, 0, 1)",
                              "INSERT INTO s9191asa (asm, art) VALUES (1515, 1517)", "INSERT INTO s9192ash VALUES (1515, 1518, '2020-01-01', '2099-12-31')",
-                             "INSERT INTO s9193aah VALUES (1515, 1518, 1518, '2020-01-01', '2099-12-31')",
-                             "INSERT INTO s6600afs (afs, mze, hau, des, anfmaw, loe, sperre, datf, datt) VALUES (1518, 1515, 1518, 'St. 5', 151801, 0, 0, '2020-01-01', '2099-12-31')",
-                             "INSERT INTO s6601afm (afs, mze, sperre, museakt, musesrvid) VALUES (1518, 1515, 0, 2, 1515)",
-                             "INSERT INTO s6602aft VALUES (1518, 1518, 1, '2020-01-01', '2099-12-31')")
+                             "INSERT INTO s9193aah VALUES (1515, 1518, 1518, '2020-01-01', '2099-12-31'), (1515, 1519, 1518, '2020-01-01', '2099-12-31')",
+                             "INSERT INTO s6600afs (afs, mze, hau, des, anfmaw, loe, sperre, datf, datt) VALUES (1518, 1515, 1518, 'St. 5', 151801, 0, 0, '2020-01-01', '2099-12-31'), (1519, 1515, 1518, 'St. 6', 151901, 0, 0, '2020-01-01', '2099-12-31')",
+                             "INSERT INTO s6601afm (afs, mze, sperre, museakt, musesrvid) VALUES (1518, 1515, 0, 2, 1515), (1519, 1515, 0, 2, 1515)",
+                             "INSERT INTO s6602aft VALUES (1518, 1518, 1, '2020-01-01', '2099-12-31'), (1519, 1518, 1, '2020-01-01', '2099-12-31')")
         Dim s = f.Ask(CommunicationDataType.ORBIS, "ArtikelSortiment", "Kommunikationspartner", "P15", "Lieferstelle", "T15", "Artikelsortiment", "Sortiment T")
         Assert.Equal("1517", s...<interne_Artikelnummer>.Value)
-        Assert.Equal("151801", s...<Nummer_Lieferadresse>.Value)
+        Assert.Equal({"151801", "151901"}, s...<Nummer_Lieferadresse>.Select(Function(n) n.Value).OrderBy(Function(v) v))
         Assert.Equal("Artikelsortiment unbekannt", f.Ask(CommunicationDataType.ORBIS, "ArtikelSortiment", "Kommunikationspartner", "P15", "Lieferstelle", "T15", "Artikelsortiment", "Nix")...<ReturnMessage>.Value)
     End Sub
 
