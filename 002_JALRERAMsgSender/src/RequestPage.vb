@@ -19,13 +19,13 @@ Public Class RequestPage
         Try
             With New SqDataChannelConfig
                 ' URLs zur Auswahl vorbereiten
-                .GetHostPorts("MUSEService").ForEach(Function(sPort) m_cbUrls.Items.Add("http://localhost:" & sPort & "/MUSEService/message"))
-                .GetHostPorts("ZENTENOR3Service").ForEach(Function(sPort) m_cbUrls.Items.Add("http://localhost:" & sPort & "/ZENTENOR3Service/message"))
-                .GetPartnerPorts("ZENTENOR3Service", "MUSEService").ForEach(Function(sPort) m_cbUrls.Items.Add("http://localhost:" & sPort & "/ZENTENOR3Service/message"))
-                .GetPartnerPorts("MUSEService", "ZENTENOR3Service").ForEach(Function(sPort) m_cbUrls.Items.Add("http://localhost:" & sPort & "/MUSEService/message"))
+                .GetHostPorts("MUSEService").ForEach(Function(sPort) m_cbUrls.Items.Add("http://localhost:" & sPort & "/MUSEService/Message"))
+                .GetHostPorts("ZENTENOR3Service").ForEach(Function(sPort) m_cbUrls.Items.Add("http://localhost:" & sPort & "/ZENTENOR3Service/Message"))
+                .GetPartnerPorts("ZENTENOR3Service", "MUSEService").ForEach(Function(sPort) m_cbUrls.Items.Add("http://localhost:" & sPort & "/ZENTENOR3Service/Message"))
+                .GetPartnerPorts("MUSEService", "ZENTENOR3Service").ForEach(Function(sPort) m_cbUrls.Items.Add("http://localhost:" & sPort & "/MUSEService/Message"))
                 If m_cbUrls.Items.Count = 0 Then
-                    m_cbUrls.Items.Add("http://localhost:8000/MUSEService/message")
-                    m_cbUrls.Items.Add("http://localhost:8001/ZENTENOR3Service/message")
+                    m_cbUrls.Items.Add("http://localhost:8000/MUSEService/Message")
+                    m_cbUrls.Items.Add("http://localhost:8001/ZENTENOR3Service/Message")
                 End If
                 ' The fallback above keeps the list non-empty, so index 0 exists. If any config
                 ' read throws, the fallback and this selection are both skipped and the error is

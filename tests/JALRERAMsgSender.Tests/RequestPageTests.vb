@@ -58,4 +58,58 @@ Public Class RequestPageTests
             Assert.NotEqual("", CType(Member(page, "m_tbRespenseStatus"), TextBox).Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ThePresetUrlReachesTheDataChannelsWebService()
+        TestDisplay.Ensure()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        Dim port = FreePort()
+        ' The data channel's config with one BRIRIRA host, started as its plugin starts it; its
+        ' add-on is not there, so the host answers with its own XML.
+        Dim config = <Configuration>
+                         <Hosts>
+                             <Host Name="ZENTENOR3Service">
+                                 <Type>BRIRIRA</Type>
+                                 <AddOn>JALRERA.DataChannel.BRIRIRA.dll</AddOn>
+                                 <Port><%= port %></Port>
+                                 <Partners/>
+                             </Host>
+                         </Hosts>
+                     </Configuration>
+        File.WriteAllText("msgsendertest.config", config.ToString())
+        ' The page finds the data channel's config through settings.xml in the current folder.
+        File.WriteAllText("settings.xml", <SqSettings>
+                                              <Categories>
+                                                  <Category Name="sqDataChannel">
+                                                      <Entries>
+                                                          <Entry Name="ConfigFile">
+                                                              <Value>msgsendertest.config</Value>
+                                                          </Entry>
+                                                      </Entries>
+                                                  </Category>
+                                              </Categories>
+                                          </SqSettings>.ToString())
+        Dim p = JALRERA.DataChannel.Process.TheProcess
+        Try
+            Assert.Equal(1L, p.SetConfiguration(config.ToString()))
+            Assert.True(p.StartService())
+            Using page = NewPageWithTemplate("Version")
+                Dim url = CType(Member(page, "m_cbUrls"), ComboBox).Text
+                Assert.StartsWith("http://localhost:" & port & "/ZENTENOR3Service/", url, StringComparison.OrdinalIgnoreCase)
+                CallPrivate(page, "m_btSend_Click", page, EventArgs.Empty)
+
+                ' The status line holds the answer's status text (Mono's WCF sends none), no error.
+                Dim status = CType(Member(page, "m_tbRespenseStatus"), TextBox).Text
+                Assert.True(status = "" OrElse status = "OK", status)
+                ' The Version template has no login, so the data channel answers its login refusal.
+                Dim response = CStr(Member(Member(page, "RequestControl1"), "Response"))
+                Assert.NotEqual("", response)
+                Assert.Equal("-3", XElement.Parse(response).Element("Return").Value)
+            End Using
+        Finally
+            p.Dispose()
+            File.Delete("settings.xml")
+            File.Delete("msgsendertest.config")
+        End Try
+    End Sub
 End Class
