@@ -3,7 +3,8 @@ Imports System.Net.Sockets
 
 ''' <summary>
 ''' Runs out/sqServiceTest.exe from a temp copy of out/, with the data channel plugin in settings.xml
-''' (and the given further categories), the given sqDataChannel config file and the API on a free port.
+''' (and the given further categories; a given Plugins category takes its place), the given sqDataChannel
+''' config file and the API on a free port. Its log files go to its own folder (XDG_CONFIG_HOME).
 ''' </summary>
 Public Class DataChannelRun
     Implements IDisposable
@@ -47,10 +48,12 @@ Public Class DataChannelRun
         Dim config = Path.Combine(Folder, "sqServiceTest.exe.config")
         File.WriteAllText(config, Text.RegularExpressions.Regex.Replace(File.ReadAllText(config), "localhost:\d+/", "localhost:" & ApiPort & "/"))
         dataChannelConfig.Save(Path.Combine(Folder, "dc-test.config"))
+        Dim plugins = categories.FirstOrDefault(Function(c) c.@Name = "Plugins")
         File.WriteAllText(Path.Combine(Folder, "settings.xml"),
             <?xml version="1.0"?>
             <SqSettings>
                 <Categories>
+                    <%= If(plugins,
                     <Category Name="Plugins">
                         <Entries>
                             <Entry Name="PluginCount"><Value>1</Value></Entry>
@@ -58,18 +61,19 @@ Public Class DataChannelRun
                             <Entry Name="Plugin1ClassCount"><Value>1</Value></Entry>
                             <Entry Name="Plugin1:Class1"><Value>JALRERA.DataChannel.DataChannelPlugin</Value></Entry>
                         </Entries>
-                    </Category>
+                    </Category>) %>
                     <Category Name="sqDataChannel">
                         <Entries>
                             <Entry Name="ConfigFile"><Value>dc-test.config</Value></Entry>
                         </Entries>
                     </Category>
-                    <%= categories %>
+                    <%= categories.Where(Function(c) c IsNot plugins) %>
                 </Categories>
             </SqSettings>.ToString())
         Dim psi As New ProcessStartInfo("mono", "sqServiceTest.exe") With {.WorkingDirectory = Folder, .UseShellExecute = False,
             .RedirectStandardOutput = True, .RedirectStandardError = True, .RedirectStandardInput = True}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.EnvironmentVariables("XDG_CONFIG_HOME") = Path.Combine(Folder, "config")
         m_process = Process.Start(psi)
         m_process.BeginOutputReadLine()
         m_process.BeginErrorReadLine()

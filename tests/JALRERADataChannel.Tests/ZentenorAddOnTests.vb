@@ -111,4 +111,35 @@ Public Class ZentenorAddOnTests
             Assert.Equal("RowaInputRequest", answer.<Type>.Value)
         End Using
     End Sub
+
+    ''' <summary>The data channel and the Rowa plugin in the shipped settings.xml's order (renumbered), the shipped Rowa category on free ports (its PATHBUFFER . is the run's folder):
+    ''' the Rowa plugin's start-up request (RowaIncompleteOutputs) reaches the data channel and gets the add-on's refusal (not an empty response).</summary>
+    <Fact>
+    Public Sub TheRowaPluginsStartUpRequestReachesTheDataChannel()
+        Dim settings = XElement.Load(Path.Combine(DataChannelRun.OutFolder, "settings.xml"))
+        Dim entries = settings...<Category>.Single(Function(c) c.@Name = "Plugins")...<Entry>
+        Dim nr = Function(e As XElement) e.@Name.Substring(6).Split(":"c)(0).Replace("ClassCount", "")
+        Dim nrs = entries.Where(Function(e) e.<Value>.Value = "JALRERA.DataChannel.dll" OrElse e.<Value>.Value = "RowaPlugin.dll").Select(nr).OrderBy(Function(n) CInt(n)).ToList()
+        Dim plugins = <Category Name="Plugins"><Entries><Entry Name="PluginCount"><Value>2</Value></Entry>
+                          <%= From e In entries Where nrs.Contains(nr(e))
+                              Select <Entry Name=<%= "Plugin" & (nrs.IndexOf(nr(e)) + 1) & e.@Name.Substring(6 + nr(e).Length) %>><%= e.Nodes %></Entry> %>
+                      </Entries></Category>
+        Dim rowa = settings...<Category>.Single(Function(c) c.@Name = "Rowa-Plugin")
+        For Each e In rowa...<Entry>.Where(Function(x) x.@Name.EndsWith("Port"))
+            e.<Value>.Single().Value = DataChannelRun.FreePort().ToString()
+        Next
+        Dim login = rowa...<Entry>.Single(Function(e) e.@Name = "ZENTENOR Service: User").<Value>.Value
+        Dim shipped = Config(DataChannelRun.FreePort())
+        shipped...<Partners>.Single().Add(XElement.Load(Path.Combine(DataChannelRun.OutFolder, "sqdatachannel.config"))...<Partner>.Single(Function(p) p.<User>.<LoginName>.Value = login))
+        Using run As New DataChannelRun(shipped, plugins, rowa)
+            Dim log = ""
+            For i = 1 To 60
+                Dim names = XElement.Parse(run.ApiGet("logfiles")).Elements().ToList()
+                log = run.ApiGet("logfile/" & names.FindIndex(Function(e) e.Value.Contains("sqServiceTest-")))
+                If log.Contains("RowaIncompleteOutputs konnte") Then Exit For
+                Threading.Thread.Sleep(500)
+            Next
+            Assert.Contains("RowaIncompleteOutputs konnte vom ZENTENOR Service nicht verarbeitet werden.", log)
+        End Using
+    End Sub
 End Class
