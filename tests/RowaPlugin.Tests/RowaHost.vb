@@ -115,7 +115,7 @@ Public Class RowaHost
         End Using
     End Function
 
-    ''' <summary>Puts a pack into the robot ("scancode;batch;expiry;serial") and returns its answer line.</summary>
+    ''' <summary>Puts packs into the robot ("scancode;batch;expiry;serial", several joined by "|") and returns its answer line.</summary>
     Public Function PutPack(pack As String) As String
         Using c As New TcpClient("127.0.0.1", RobotPort)
             Dim s = c.GetStream()
