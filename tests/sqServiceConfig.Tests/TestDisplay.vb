@@ -19,7 +19,7 @@ Friend Module TestDisplay
             If m_ready Then Return
             If Environment.OSVersion.Platform = PlatformID.Unix AndAlso String.IsNullOrEmpty(Environment.GetEnvironmentVariable("DISPLAY")) Then
                 ' With -displayfd Xvfb takes a free display and writes its number once it listens.
-                Dim xvfb = Process.Start(New ProcessStartInfo("Xvfb", "-displayfd 1 -screen 0 1024x768x24 -nolisten tcp") With {
+                Dim xvfb = Process.Start(New ProcessStartInfo("Xvfb", "-displayfd 1 -screen 0 1024x768x24 -nolisten tcp -noreset") With {
                     .UseShellExecute = False, .RedirectStandardOutput = True})
                 AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() StopXvfb(xvfb)
                 AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() StopXvfb(xvfb)
