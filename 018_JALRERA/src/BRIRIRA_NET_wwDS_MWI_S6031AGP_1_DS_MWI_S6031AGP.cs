@@ -48,9 +48,9 @@ public virtual PBLong of_getagp([PBReadOnly()]PBLong al_grt, [PBReadOnly()]PBStr
 #line 367 "ed4c2d83:011910d951c:20650"
     if((bool)(PBBoolean)(li_find == (PBLong)new PBInt(0)))  {
 #line 370 "ed4c2d83:011910d951c:2064e"
-        // Unlike the other lookups, this retrieve sets no where clause of its own. It runs with
-        // whatever clause the object currently holds.
-        of_retrieveandcommit(_function); 
+        // Like the other lookups, this retrieve sets the where clause to the requested GRT
+        // before loading.
+        of_getagpforgrt(al_grt); 
 #line 372 "ed4c2d83:011910d951c:2064c"
         li_find= Find(ls_filter,(PBLong)new PBInt(1),RowCount()); 
 #line 373 "ed4c2d83:011910d951c:2064a"
