@@ -595,11 +595,13 @@ namespace JALRERA.DataChannel.BRIRIRA.NET
 			ll_mze = of_getclientid();
 			if ((bool)(ll_mze > new PBInt(1))) {
 				lds_constructordsa = of_getclientdatastore();
-				ll_row = lds_constructordsa.Find(new PBString("MZE='") + PBSystemFunctions.String(ll_mze, new PBString("0###############")), new PBInt(1), lds_constructordsa.RowCount());
+				ll_row = lds_constructordsa.Find(new PBString("MZE=") + PBSystemFunctions.String(ll_mze, new PBString("0###############")), new PBInt(1), lds_constructordsa.RowCount());
 				// The value read here is replaced in both branches below, so only the later
 				// assignments decide the result.
-				li_rtn = (PBInt) (((PBExtObject)lds_constructordsa.Object)[new PBString("pckzor"), new PBUInt(1), new PBUnboundedLongArray(new PBLong[] { ll_row }), PBBoolean.True]);
-				if ((bool)(ll_row < new PBInt(0))) {
+				if ((bool)(ll_row > new PBInt(0))) {
+					li_rtn = (PBInt) (((PBExtObject)lds_constructordsa.Object)[new PBString("pckzor"), new PBUInt(1), new PBUnboundedLongArray(new PBLong[] { ll_row }), PBBoolean.True]);
+				}
+				if ((bool)(ll_row <= new PBInt(0))) {
 					c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getmessagemgr().of_messagebox(new PBString("MWI_MSG_ALLES_GUT"));
 					li_rtn = new PBInt(0);
 				} else {
