@@ -186,9 +186,9 @@ public virtual PBLong of_checksource ([PBReadOnly] PBString as_source)
 				}
 				else if (swiVar0_1 == new PBString("\\")) // PB switch emulation line
 				{
-					// This sets the flag and does not toggle it, so in a double backslash the
-					// second one also marks the next character as escaped.
-					lb_skip = true;
+					// A double backslash toggles the flag back off, so the brace after it still
+					// counts toward the depth.
+					lb_skip = !lb_skip;
 				}
 				else // PB switch emulation line
 				{
@@ -346,6 +346,7 @@ public virtual PBLong of_processtag (ref PBString as_result)
 		if (ls_tag == new PBString("~"))
 		{
 			ls_dest += c__ch.tilde;
+			il_nchar++;
 		}
 		else
 		{
