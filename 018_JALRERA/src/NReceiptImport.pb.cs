@@ -87,7 +87,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						{
 							// Only the first child's text is read, trimmed; mixed or nested
 							// content beyond it is ignored.
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "ART", PBSystemFunctions.Long(ls_valtemp));
 						}
@@ -97,7 +97,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "CHADES", ls_valtemp);
 						}
@@ -107,7 +107,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "sernr", ls_valtemp);
 						}
@@ -118,7 +118,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
 							//Punkt durch das Dezimaltrennzeichen des Systems ersetzen
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							// The message uses a dot, but Double() parses with the system
 							// separator; on a comma locale "12.5" becomes "12,5" before
 							// conversion.
@@ -132,7 +132,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "ABBRHAU", ls_valtemp);
 						}
@@ -142,7 +142,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "ANFMAWQ", PBSystemFunctions.LongLong(ls_valtemp));
 						}
@@ -152,7 +152,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "ANFMAWZ", PBSystemFunctions.LongLong(ls_valtemp));
 						}
@@ -162,7 +162,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "EXTIDQ", ls_valtemp);
 						}
@@ -172,7 +172,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "EXTIDZ", ls_valtemp);
 						}
@@ -182,7 +182,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "UNZEIQ", ls_valtemp);
 						}
@@ -192,7 +192,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "UNZEIZ", ls_valtemp);
 						}
@@ -202,7 +202,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "DATBELQ", PBSystemFunctions.DateTime(ls_valtemp));
 						}
@@ -212,7 +212,7 @@ internal class c__n_net_statumbuchung : c__n_sys
 						//Wenn Knoten gefunden, Wert in weiterer Variable ablegen
 						if (PBSystemFunctions.IsValid((object)xml_node))
 						{
-							ls_valtemp = PBSystemFunctions.Trim((PBString)xml_node.FirstChild.Value);
+							ls_valtemp = PBSystemFunctions.Trim((PBString)(xml_node.FirstChild == null ? string.Empty : xml_node.FirstChild.Value));
 							//Wert in Ausgabe setzen
 							ads_dsresponse.SetItem(ll_row, "DATBELZ", PBSystemFunctions.DateTime(ls_valtemp));
 						}
