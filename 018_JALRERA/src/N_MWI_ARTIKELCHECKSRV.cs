@@ -664,7 +664,7 @@ internal partial class c__n_mwi_artikelchecksrv : n_sys_basesrv
 					lb_result = true;
 				}
 			}
-			if (lb_result)
+			if (!lb_result)
 			{
 				ld_menge_be = (PBDouble) PBSystemFunctions.Truncate((PBDecimal) (ads_view.GetItemNumber(al_row, (PBString) "arm_HoeAbg") / ld_lagfak), 0);
 				lb_result = ld_menge_be != 0 & ad_menge > ld_menge_be;
@@ -827,9 +827,12 @@ internal partial class c__n_mwi_artikelchecksrv : n_sys_basesrv
 			lnv_dddw = (n_mwi_dddwmgr) PBSystemFunctions.PBCheckNull((n_sys_dddwmgr) GetCurrentApplication().gmgr.of_getdddwmgr());
 			lds_ham = lnv_dddw.of_gets6611ham();
 			ll_row = lds_ham.of_gethaujemze(al_hau, al_mze);
-			if (lds_ham.GetItemNumber(ll_row, (PBString) "NoPatZuo") == 0)
+			if (ll_row > 0)
 			{
-				lb_ret = true;
+				if (lds_ham.GetItemNumber(ll_row, (PBString) "NoPatZuo") == 0)
+				{
+					lb_ret = true;
+				}
 			}
 		}
 		return lb_ret;
@@ -1081,7 +1084,7 @@ internal partial class c__n_mwi_artikelchecksrv : n_sys_basesrv
 					lb_result = true;
 				}
 			}
-			if (lb_result)
+			if (!lb_result)
 			{
 				ld_menge_be = (PBDouble) PBSystemFunctions.Truncate((PBDecimal) ((PBDouble) adw_view.getitemnumber(al_row, (PBString) "arm_HOEABG") / ld_faktor), 0);
 				lb_result = ld_menge_be != 0 & ad_menge > ld_menge_be;
