@@ -94,10 +94,9 @@ namespace Sq.CDP.DataChannel.BRIRIRA.NET
         (
         )
         {
-            // Null and non-positive cached rows both trigger a fresh lookup; comparing with null
-            // gives null, which counts as false here, so a null row is only replaced after the
-            // constructor's reset is overwritten.
-            if ((bool)(il_rowforactiveclient <= new PBInt(0)))
+            // Null and non-positive cached rows both trigger a fresh lookup; null is tested
+            // separately because comparing with null gives null, which counts as false here.
+            if ((bool)PBSystemFunctions.IsNull(il_rowforactiveclient) || (bool)(il_rowforactiveclient <= new PBInt(0)))
             {
                 // May still return null or c__const.error when no client row can be found.
                 ue_logonok();
@@ -117,9 +116,15 @@ namespace Sq.CDP.DataChannel.BRIRIRA.NET
             PBLong ll_mandant = PBLong.DefaultValue;
 
             ll_mandant = of_getmandant(al_mze);
-            // No check of ll_mandant: an unknown client passes c__const.error on as the row
-            // number.
-            ll_lagerknoten = (PBLong)GetItemDecimal(ll_mandant, "lag");
+            // An unknown client yields a non-positive row, which leaves the warehouse node null.
+            if ((bool)(ll_mandant > new PBInt(0)))
+            {
+                ll_lagerknoten = (PBLong)GetItemDecimal(ll_mandant, "lag");
+            }
+            else
+            {
+                ll_lagerknoten.SetNull();
+            }
             return ll_lagerknoten;
         }
 
