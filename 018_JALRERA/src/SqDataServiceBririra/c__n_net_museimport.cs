@@ -65,15 +65,15 @@ namespace SQDataServiceBririra
 							ll_index = ads_notify.InsertRow(0);
 							xml_child = xml_nodelist[(int)(ll_i)];
 							xml_element = xml_child.SelectSingleNode("Key");
-							if (PBSystemFunctions.IsValid(xml_element))
+							if (PBSystemFunctions.IsValid(xml_element) && PBSystemFunctions.IsValid(xml_element.FirstChild))
 							{
-								// FirstChild is read without a check, so a Key or Value element
-								// with no content makes this line throw.
+								// A Key or Value element with no content is skipped and leaves
+								// that column unset.
 								ls_value = (PBString)(xml_element.FirstChild.Value);
 								ads_notify.SetItem(ll_index, "Key", ls_value);
 							}
 							xml_element = xml_child.SelectSingleNode("Value");
-							if (PBSystemFunctions.IsValid(xml_element))
+							if (PBSystemFunctions.IsValid(xml_element) && PBSystemFunctions.IsValid(xml_element.FirstChild))
 							{
 								ls_value = (PBString)(xml_element.FirstChild.Value);
 								ads_notify.SetItem(ll_index, "Value", ls_value);
