@@ -579,7 +579,7 @@ namespace SqdataserviceamorNamespace {
         /// Returns true when the station matches a filter given in the request. The filter can be a
         /// delivery address value equal to the station's Anfmaw, or a house whose cf_HausMuse
         /// (valid on the document date, for the position's client) equals a requested house. The
-        /// caller discards rows for which this returns true.
+        /// caller keeps rows for which this returns true.
         /// </summary>
         private Sybase.PowerBuilder.PBBoolean of_isafsallowed([Sybase.PowerBuilder.PBReadOnlyAttribute()] Sybase.PowerBuilder.PBLong al_afs, c__ds_sys ads_request, c__ds_sys ads_bestellung, [Sybase.PowerBuilder.PBReadOnlyAttribute()] Sybase.PowerBuilder.PBLong al_rowbest, c__ds_sys ads_s6600afs, c__ds_sys ads_s6610hau) {
             Sybase.PowerBuilder.PBBoolean lb_fertig = Sybase.PowerBuilder.PBBoolean.DefaultValue;
@@ -663,21 +663,22 @@ namespace SqdataserviceamorNamespace {
                     lb_unerlaubt = new Sybase.PowerBuilder.PBBoolean(false);
                     li_afs = ((Sybase.PowerBuilder.PBLong)(ads_bestellung.GetItemNumber(li_rowbest, new Sybase.PowerBuilder.PBString("s2430blc_Afs"))));
                     if ((bool)(!((bool)(Sybase.PowerBuilder.PBSystemFunctions.IsNull(((Sybase.PowerBuilder.PBAny)(li_afs))))))) {
-                        if ((bool)(this.of_isafsallowed(li_afs, ads_request, ads_bestellung, li_rowbest, ads_s6600afs, ads_s6610hau))) {
+                        if ((bool)(!((bool)(this.of_isafsallowed(li_afs, ads_request, ads_bestellung, li_rowbest, ads_s6600afs, ads_s6610hau))))) {
                             lb_unerlaubt = new Sybase.PowerBuilder.PBBoolean(true);
                         }
                     }
                     else {
                         // A consignment line without a station is judged by every station of its
-                        // storage location. Any matching station marks the line as one to discard.
+                        // storage location. Any matching station keeps the line; without one it is discarded.
                         if ((bool)((ads_bestellung.GetItemNumber(li_rowbest, new Sybase.PowerBuilder.PBString("s2420bek_Rahmen")) == ((Sybase.PowerBuilder.PBDouble)c__mwi_bestellung_rahmen.konsignationsbestellung__4)))) {
+                            lb_unerlaubt = new Sybase.PowerBuilder.PBBoolean(true);
                             ls_time = (new Sybase.PowerBuilder.PBString("Lag = ") + Sybase.PowerBuilder.PBSystemFunctions.String(((Sybase.PowerBuilder.PBAny)(ads_bestellung.GetItemNumber(li_rowbest, new Sybase.PowerBuilder.PBString("s2430blc_Lag"))))));
                             li_row = ((Sybase.PowerBuilder.PBLong)(ads_s6001lag.Find(ls_time, ((Sybase.PowerBuilder.PBLong)(((Sybase.PowerBuilder.PBInt)new Sybase.PowerBuilder.PBInt(1)))), li_rowend)));
                             if ((bool)(li_row > ((Sybase.PowerBuilder.PBLong)(((Sybase.PowerBuilder.PBInt)new Sybase.PowerBuilder.PBInt(0)))))) {
                                 li_afs = ((Sybase.PowerBuilder.PBLong)(ads_s6001lag.GetItemNumber(li_row, new Sybase.PowerBuilder.PBString("Afs"))));
                                 if ((bool)(!((bool)(Sybase.PowerBuilder.PBSystemFunctions.IsNull(((Sybase.PowerBuilder.PBAny)(li_afs))))))) {
                                     if ((bool)(this.of_isafsallowed(li_afs, ads_request, ads_bestellung, li_rowbest, ads_s6600afs, ads_s6610hau))) {
-                                        lb_unerlaubt = new Sybase.PowerBuilder.PBBoolean(true);
+                                        lb_unerlaubt = new Sybase.PowerBuilder.PBBoolean(false);
                                     }
                                     else {
                                         // A station of the storage location that does not match is
@@ -693,7 +694,7 @@ namespace SqdataserviceamorNamespace {
                                     li_afs = ((Sybase.PowerBuilder.PBLong)(ads_s6001lag.GetItemNumber(li_row, new Sybase.PowerBuilder.PBString("s6003laa_Afs"))));
                                     if ((bool)(!((bool)(Sybase.PowerBuilder.PBSystemFunctions.IsNull(((Sybase.PowerBuilder.PBAny)(li_afs))))))) {
                                         if ((bool)(this.of_isafsallowed(li_afs, ads_request, ads_bestellung, li_rowbest, ads_s6600afs, ads_s6610hau))) {
-                                            lb_unerlaubt = new Sybase.PowerBuilder.PBBoolean(true);
+                                            lb_unerlaubt = new Sybase.PowerBuilder.PBBoolean(false);
                                         }
                                         else {
                                             ads_s6001lag.SetItem(li_row, new Sybase.PowerBuilder.PBString("s6003laa_Afs"), ((Sybase.PowerBuilder.PBAny)(ll_null)));
@@ -1123,10 +1124,10 @@ namespace SqdataserviceamorNamespace {
                 if ((bool)((li_rowadresslast > ((Sybase.PowerBuilder.PBLong)(((Sybase.PowerBuilder.PBInt)new Sybase.PowerBuilder.PBInt(0))))))) {
                     an_xmlwrite.of_writeelementstring(c__mwi_musexml.element__adressknoten, ads_s6650adr.GetItemString(li_rowadresslast, new Sybase.PowerBuilder.PBString("Name")));
                 }
-                // The approving user comes from s2420bek_CrUser and the creating user from
-                // s2420bek_UsrFre.
-                an_xmlwrite.of_writeelementstring(c__mwi_musexml.element__freigabebenutzer, ads_bestellung.GetItemString(li_row, new Sybase.PowerBuilder.PBString("s2420bek_CrUser")));
-                an_xmlwrite.of_writeelementstring(c__mwi_musexml.element__anlagebenutzer, ads_bestellung.GetItemString(li_row, new Sybase.PowerBuilder.PBString("s2420bek_UsrFre")));
+                // The approving user comes from s2420bek_UsrFre and the creating user from
+                // s2420bek_CrUser.
+                an_xmlwrite.of_writeelementstring(c__mwi_musexml.element__freigabebenutzer, ads_bestellung.GetItemString(li_row, new Sybase.PowerBuilder.PBString("s2420bek_UsrFre")));
+                an_xmlwrite.of_writeelementstring(c__mwi_musexml.element__anlagebenutzer, ads_bestellung.GetItemString(li_row, new Sybase.PowerBuilder.PBString("s2420bek_CrUser")));
                 an_xmlwrite.of_writeelementstring(c__mwi_musexml.element__strasseliefadr, lds_adressen.GetItemString(((Sybase.PowerBuilder.PBLong)(((Sybase.PowerBuilder.PBInt)new Sybase.PowerBuilder.PBInt(1)))), new Sybase.PowerBuilder.PBString("Str")));
                 an_xmlwrite.of_writeelementstring(c__mwi_musexml.element__plzliefadr, lds_adressen.GetItemString(((Sybase.PowerBuilder.PBLong)(((Sybase.PowerBuilder.PBInt)new Sybase.PowerBuilder.PBInt(1)))), new Sybase.PowerBuilder.PBString("Plz")));
                 an_xmlwrite.of_writeelementstring(c__mwi_musexml.element__ortliefadr, lds_adressen.GetItemString(((Sybase.PowerBuilder.PBLong)(((Sybase.PowerBuilder.PBInt)new Sybase.PowerBuilder.PBInt(1)))), new Sybase.PowerBuilder.PBString("Ort")));
