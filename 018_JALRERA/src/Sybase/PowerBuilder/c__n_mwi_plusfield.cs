@@ -423,11 +423,15 @@ namespace Sybase.PowerBuilder
                     lb_dwobjects[lb_dwobjects.Extend(11)] = (object)PBSystemFunctions.IsNumber(ads_daten.Describe(new PBString("dcf_lieartnumext.ID")));
                     lb_dwobjects[lb_dwobjects.Extend(12)] = (object)(PBSystemFunctions.Pos(ls_work, new PBString("dcf_liedesxl")) > (PBLong)(0));
 
-                    // Prices (index 9 and 10) are filled only when this block loads S1305LEK,
-                    // sorted by ART, LIE, UNI, SNO. lb_lek stays false when the list was already
-                    // loaded by the cascade above.
-                    if ((bool)(((PBBoolean)lb_dwobjects[(PBLong)(9)] | (PBBoolean)lb_dwobjects[(PBLong)(10)]) & !lb_lekloaded))
+                    // Prices (index 9 and 10) are filled from S1305LEK, loaded here for the chosen
+                    // articles and sorted by ART, LIE, UNI, SNO.
+                    if ((bool)((PBBoolean)lb_dwobjects[(PBLong)(9)] | (PBBoolean)lb_dwobjects[(PBLong)(10)]))
                     {
+                        if ((bool)(lds_work.RowCount() > (PBLong)(0)))
+                        {
+                            la_art.AssignFrom(la_empty);
+                            la_art.AssignFrom((PBArray)((PBExtObject)((PBExtObject)lds_work.Object)[new PBString("art"), PBBoolean.False].Value)[new PBString("primary"), PBBoolean.True]);
+                        }
                         of_retrievearray_5_1746598010_345412925(ln_dssrv, (PBUnboundedLongArray)la_art.ToUnbounded(typeof(PBLong)), new PBString("S1305LEK.ART"), new PBString("MZE = ") + PBSystemFunctions.String((PBAny)ll_fetchmandant), new PBString(""), lds_s1305lek);
                         lds_s1305lek.SetSort(new PBString("ART A, LIE A, UNI A, SNO A"));
                         lds_s1305lek.Sort();
@@ -524,8 +528,8 @@ namespace Sybase.PowerBuilder
                         {
                             if ((bool)(ll_row > (PBLong)(0)))
                             {
-                                ls_filter = new PBString(" ART = ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("ART"))) + new PBString(" AND LIE ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("LIE"))) + new PBString(" AND UNI ") + c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds.of_getitemforfind((Sybase.PowerBuilder.WinWebDataWindowCommon.PBDataStore)lds_work, ll_row, new PBString("UNI")) + new PBString(" AND SNO ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("SNO")));
-                                ll_lekrow = lds_s1305lek.of_find(ls_find);
+                                ls_filter = new PBString(" ART = ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("ART"))) + new PBString(" AND LIE = ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("LIE"))) + new PBString(" AND UNI = ") + c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds.of_getitemforfind((Sybase.PowerBuilder.WinWebDataWindowCommon.PBDataStore)lds_work, ll_row, new PBString("UNI")) + new PBString(" AND SNO = ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("SNO")));
+                                ll_lekrow = lds_s1305lek.of_find(ls_filter);
                                 if ((bool)(ll_lekrow > (PBLong)(0)))
                                 {
                                     if ((bool)(PBBoolean)lb_dwobjects[(PBLong)(9)])
@@ -649,8 +653,8 @@ namespace Sybase.PowerBuilder
                             {
                                 if ((bool)(ll_row > (PBLong)(0)))
                                 {
-                                    ls_filter = new PBString(" ART = ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("ART"))) + new PBString(" AND LIE ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("LIE"))) + new PBString(" AND UNI ") + c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds.of_getitemforfind((Sybase.PowerBuilder.WinWebDataWindowCommon.PBDataStore)lds_work, ll_row, new PBString("UNI")) + new PBString(" AND SNO ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("SNO")));
-                                    ll_lekrow = lds_s1305lek.of_find(ls_find);
+                                    ls_filter = new PBString(" ART = ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("ART"))) + new PBString(" AND LIE = ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("LIE"))) + new PBString(" AND UNI = ") + c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds.of_getitemforfind((Sybase.PowerBuilder.WinWebDataWindowCommon.PBDataStore)lds_work, ll_row, new PBString("UNI")) + new PBString(" AND SNO = ") + PBSystemFunctions.String((PBAny)lds_work.GetItemNumber(ll_row, new PBString("SNO")));
+                                    ll_lekrow = lds_s1305lek.of_find(ls_filter);
                                     if ((bool)(ll_lekrow > (PBLong)(0)))
                                     {
                                         if ((bool)(PBBoolean)lb_dwobjects[(PBLong)(9)])
