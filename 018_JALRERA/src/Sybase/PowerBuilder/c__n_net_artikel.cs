@@ -605,7 +605,7 @@ Sybase.PowerBuilder.PBString ls_rem = Sybase.PowerBuilder.PBString.DefaultValue;
             {
                 an_xmlwriter.of_writestartelement((Sybase.PowerBuilder.PBString)"Wirkstoff");
 
-                an_xmlwriter.of_writeelementstring((Sybase.PowerBuilder.PBString)"Key",ds_wirkst.GetItemString(ll_row,new Sybase.PowerBuilder.PBString("gen")));
+                an_xmlwriter.of_writeelementstring((Sybase.PowerBuilder.PBString)"Key",(Sybase.PowerBuilder.PBString)Sybase.PowerBuilder.PBSystemFunctions.String(ds_wirkst.GetItemNumber(ll_row,new Sybase.PowerBuilder.PBString("gen"))));
 
                 // Left with 20 limits "Einheit" to 20 characters. Longer unit texts are truncated,
                 // not rejected.
@@ -1630,7 +1630,16 @@ c__n_mwi_clientmgr ln_clientmgr = (c__n_mwi_clientmgr)null;c__n_mwi_dddwmgr ln_d
 
                     ln_xmlwriter.of_writeelementdouble((Sybase.PowerBuilder.PBString)"Faktor_Grundeinheit_Medikationseinheit",ds_artikel.GetItemNumber(ll_ix,new Sybase.PowerBuilder.PBString("lagfakapp")));
 
-                    ln_xmlwriter.of_writeelementstring((Sybase.PowerBuilder.PBString)"ArtMedikationseinheit",(Sybase.PowerBuilder.PBString)la_typunimed[(Sybase.PowerBuilder.PBLong)ds_artikel.GetItemNumber(ll_ix,new Sybase.PowerBuilder.PBString("typunimed"))]);
+                    // A typunimed that is null or outside 1 to 3 is sent as an empty element.
+                    ll_ret = (Sybase.PowerBuilder.PBLong)ds_artikel.GetItemNumber(ll_ix,new Sybase.PowerBuilder.PBString("typunimed"));
+                    if ((bool)!Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)ll_ret) && (bool)(ll_ret >= (Sybase.PowerBuilder.PBLong)1) && (bool)(ll_ret <= (Sybase.PowerBuilder.PBLong)3))
+                    {
+                        ln_xmlwriter.of_writeelementstring((Sybase.PowerBuilder.PBString)"ArtMedikationseinheit",(Sybase.PowerBuilder.PBString)la_typunimed[ll_ret]);
+                    }
+                    else
+                    {
+                        ln_xmlwriter.of_writeelementstring((Sybase.PowerBuilder.PBString)"ArtMedikationseinheit",new Sybase.PowerBuilder.PBString(""));
+                    }
 
                     ln_xmlwriter.of_writeelementlong((Sybase.PowerBuilder.PBString)"Patiententeilbarkeit",(Sybase.PowerBuilder.PBLong)ds_artikel.GetItemNumber(ll_ix,new Sybase.PowerBuilder.PBString("s1000art_teilbarpat")));
 
