@@ -38,10 +38,10 @@ internal partial class c__ds_mwi_s1207lrm : c__ds_mwi_dddwdata{
 				// Slot 1 holds the current WHERE text, kept so it can be restored after the
 				// narrowed retrieve.
 				lsf_old_where=((c__n_cst_sqlattrib)luans_sqlwhere[new PBInt(1)]).s_where;
-				((c__n_cst_sqlattrib)luans_sqlwhere[luans_sqlwhere.Extend(1)]).s_where=new PBString(" LIE = ")+PBSystemFunctions.String(al_lieferant)+new PBString(" AND MZE = ")+PBSystemFunctions.String(al_mandant);
+				((c__n_cst_sqlattrib)luans_sqlwhere[new PBInt(1)]).s_where=new PBString(" LIE = ")+PBSystemFunctions.String(al_lieferant)+new PBString(" AND MZE = ")+PBSystemFunctions.String(al_mandant);
 				this.of_assemble_1_2113381388_1_ds_426656963(this,luans_sqlwhere.ToUnbounded(typeof(c__n_cst_sqlattrib)));
 				this.of_retrieveandcommit(new PBString("Lesen Lieferant je Mandant"));
-				((c__n_cst_sqlattrib)luans_sqlwhere[luans_sqlwhere.Extend(1)]).s_where=lsf_old_where;
+				((c__n_cst_sqlattrib)luans_sqlwhere[new PBInt(1)]).s_where=lsf_old_where;
 				this.of_assemble_1_2113381388_1_ds_426656963(this,luans_sqlwhere.ToUnbounded(typeof(c__n_cst_sqlattrib)));
 				// Search again in the reloaded rows; this result, even 0 or negative, is returned
 				// to the caller.
