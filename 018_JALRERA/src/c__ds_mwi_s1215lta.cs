@@ -15,6 +15,7 @@ internal partial class c__ds_mwi_s1215lta : c__ds_sys_dddwdata{
 		PBString ls_function_title = new PBString("ds_mwi_s1215lta::of_Getlta");
 		PBLong li_rc=PBLong.DefaultValue;
 		PBArray luans_sqlwhere=new PBUnboundedArray(typeof(c__n_cst_sqlattrib));
+		PBArray luans_sqlorig=new PBUnboundedArray(typeof(c__n_cst_sqlattrib));
 		// The tax code is quoted as a string literal, so a value containing a quote changes the
 		// filter text.
 		li_rc=this.Find(new PBString(" LIE = ")+PBSystemFunctions.String(al_lie)+new PBString(" AND TAX = ")+new PBString("'")+as_tax+new PBString("'"),new PBInt(1),this.RowCount());
@@ -24,11 +25,13 @@ internal partial class c__ds_mwi_s1215lta : c__ds_sys_dddwdata{
 			// The reload narrows only by supplier, not by tax code, so every tax code row of that
 			// supplier comes in for later lookups.
 			this.of_parse_1_2113381388_1_ds_sys67915298(this,ref luans_sqlwhere);
+			this.of_parse_1_2113381388_1_ds_sys67915298(this,ref luans_sqlorig);
 			((c__n_cst_sqlattrib)luans_sqlwhere[luans_sqlwhere.Extend(1)]).s_where=new PBString(" LIE = ")+PBSystemFunctions.String(al_lie);
-			// The narrowed WHERE is not restored afterwards, so later retrieves on this object
-			// keep the supplier filter.
+			// The narrowed WHERE is restored after the retrieve, so later retrieves on this object
+			// start from the original filter.
 			this.of_assemble_1_2113381388_1_ds_426656963(this,luans_sqlwhere.ToUnbounded(typeof(c__n_cst_sqlattrib)));
 			this.of_retrieveandcommit(new PBString("Lesen Steuerkennzeichen je Lieferant"));
+			this.of_assemble_1_2113381388_1_ds_426656963(this,luans_sqlorig.ToUnbounded(typeof(c__n_cst_sqlattrib)));
 			li_rc=this.Find(new PBString(" LIE = ")+PBSystemFunctions.String(al_lie)+new PBString(" AND TAX = ")+new PBString("'")+as_tax+new PBString("'"),new PBInt(1),this.RowCount());
 		}
 		return li_rc;
