@@ -128,11 +128,11 @@ private  Sybase.PowerBuilder.PBDouble of_private_getlek_rab(Sybase.PowerBuilder.
 			ld_lek = ld_lek * (new Sybase.PowerBuilder.PBDouble(1) - (ld_rab / new Sybase.PowerBuilder.PBDouble(100)));
 	    }
 		
-		ld_rab += ld_rabau;
+		ld_lek += ld_rabau;
 	}
 	else
 	{
-		ld_rab += ld_rabau;
+		ld_lek += ld_rabau;
 		ld_rab = this.GetItemNumber(al_row, new Sybase.PowerBuilder.PBString("PROZRAB1"));
 	   	if (!(bool)c__sqdataserviceamor3.GetCurrentApplication().gsrv.conv.of_isempty(ld_rab))
 	   	{
@@ -146,8 +146,7 @@ private  Sybase.PowerBuilder.PBDouble of_private_getlek_rab(Sybase.PowerBuilder.
 	    }
 	}
 	
-	// The pack factor is applied last. Every step is a multiplication, so the order does not
-	// change the result.
+	// The pack factor is applied last, to the price including RABAUF.
 	ld_lek = ld_lek * ad_lagfak;
 	
 	}
@@ -183,6 +182,8 @@ public virtual Sybase.PowerBuilder.PBDouble of_getlek_aktcur(Sybase.PowerBuilder
 	// and client is taken whatever its supplier or pack.
 	ll_row = (Sybase.PowerBuilder.PBLong)of_getrow(al_artikel, ll_lie, al_mandant, ls_uni, ld_euro);
 	ld_lek = this.of_private_getlek(ll_row, ad_lagfak);
+	if ((bool)(ll_row > new Sybase.PowerBuilder.PBLong(0)))
+	{
 		
 	// A rate helper is created for each call and destroyed right after the rate is read.
 	luo_ds_euro = (c__ds_mwi_euro)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, new Sybase.PowerBuilder.PBString("ds_mwi_euro"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
@@ -190,6 +191,7 @@ public virtual Sybase.PowerBuilder.PBDouble of_getlek_aktcur(Sybase.PowerBuilder
 	// multiplied by it.
 	luo_ds_euro.of_getrateforcurrencies(this.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("CUR")), lnv_dddwmgr.of_gets6800gsp().of_getaktcur(Sybase.PowerBuilder.PBSystemFunctions.DateTime((Sybase.PowerBuilder.PBAny)Sybase.PowerBuilder.PBSystemFunctions.Today())), Sybase.PowerBuilder.PBSystemFunctions.DateTime((Sybase.PowerBuilder.PBAny)Sybase.PowerBuilder.PBSystemFunctions.Today()), ref ld_rate);
 	c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(luo_ds_euro);
+	}
 	
 	ld_lek = ld_lek * ld_rate;
 
