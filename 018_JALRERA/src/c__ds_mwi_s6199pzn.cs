@@ -46,9 +46,9 @@ internal class c__ds_mwi_s6199pzn : c__ds_mwi_dddwdata
             ll_rc = c__const.error;
         }
 
-        // c__const.ok is returned whatever the check gave, so callers cannot detect a missing
+        // The result of the check is returned, so callers can detect a missing
         // parameter from this result.
-        return (Sybase.PowerBuilder.PBInt)c__const.ok;
+        return (Sybase.PowerBuilder.PBInt)ll_rc;
     }
 
   public c__ds_mwi_s6199pzn()
