@@ -284,7 +284,11 @@ internal partial class c__ds_mwi_s6800gsp : c__ds_sys_dddwdata
                 this.ids_euro = (c__ds_mwi_euro)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj
                          .of_create(this, "ds_mwi_euro", ""));
             };
-            this.ids_euro.of_getrateforcurrency(as_currency, ref ld_rat, PBSystemFunctions.DateTime(PBSystemFunctions.Today()));
+            if ((PBLong)this.ids_euro.of_getrateforcurrency(as_currency, ref ld_rat, PBSystemFunctions.DateTime(PBSystemFunctions.Today())) == c__const.error)
+            {
+                ld_wert.SetNull();
+                return ld_wert;
+            }
             this.ids_euro.of_getrateforcurrency(this.GetItemString((PBLong)1, "cur"), ref ld_tagesrat, PBSystemFunctions.DateTime(PBSystemFunctions.Today()));
             // Both rates are fetched for today, not for any booking date, so the result changes
             // from day to day. Example: ad_wert 100, ld_tagesrat 2 and ld_rat 4 give 100 * (2 / 4)
@@ -317,7 +321,11 @@ internal partial class c__ds_mwi_s6800gsp : c__ds_sys_dddwdata
                     this.ids_euro = (c__ds_mwi_euro)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj
                              .of_create(this, "ds_mwi_euro", ""));
                 };
-                this.ids_euro.of_getrateforcurrency(as_currency, ref ld_rat, PBSystemFunctions.DateTime(PBSystemFunctions.Today()));
+                if ((PBLong)this.ids_euro.of_getrateforcurrency(as_currency, ref ld_rat, PBSystemFunctions.DateTime(PBSystemFunctions.Today())) == c__const.error)
+                {
+                    ld_wert.SetNull();
+                    return ld_wert;
+                }
                 this.ids_euro.of_getrateforcurrency(this.GetItemString((PBLong)1, "curnew"), ref ld_tagesrat, PBSystemFunctions.DateTime(PBSystemFunctions.Today()));
                 // This is the same formula as the old-currency conversion but uses curnew's rate
                 // as the numerator. Example: ad_wert 10, ld_tagesrat 3 and ld_rat 1.5 give 20.
