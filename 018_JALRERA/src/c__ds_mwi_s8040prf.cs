@@ -25,14 +25,14 @@ internal class c__ds_mwi_s8040prf : c__ds_mwi_dddwdata
         // For a null al_prf no search is made and c__const.error is returned.
         if (!((bool) (bool) PBSystemFunctions.IsNull((PBAny) ( al_prf ))))
         {
-            // This first Find only checks the rows already loaded. If no row has this PRF, ll_ret
-            // is 0 or negative and is returned without going to the database.
+            // This first Find only checks the rows already loaded. If a row has this PRF, its
+            // row number is returned without going to the database.
             ll_ret = Find((new PBString("PRF = ") + PBSystemFunctions.String((PBAny) ( al_prf ), (new PBString("")).Value)), (PBLong) (1), RowCount());
-            if ((bool) (ll_ret >= (new PBInt(1))))
+            if ((bool) (ll_ret < (new PBInt(1))))
             {
-                // A matching row is already loaded here, yet the data is retrieved again and
-                // searched a second time. The returned row number therefore refers to the freshly
-                // retrieved data.
+                // No matching row is loaded here, so the data is retrieved again and searched a
+                // second time. The returned row number therefore refers to the freshly retrieved
+                // data.
                 of_resetbeforeretrieve((new PBBoolean(false)));
                 // A read transaction is started only when none is running. Only a transaction
                 // started here is committed here, so a transaction the caller already holds is
@@ -213,8 +213,8 @@ internal class c__ds_mwi_s8040prf : c__ds_mwi_dddwdata
     {
         PBLong ll_row = PBLong.DefaultValue;
         PBString ls_ret = PBString.DefaultValue;
-        // This call may retrieve the profiles again from the database when the number is found in
-        // the loaded rows.
+        // This call may retrieve the profiles again from the database when the number is not found
+        // in the loaded rows.
         ll_row = of_getprf(al_prf);
         if ((bool) ((new PBBoolean((bool) (ll_row > (new PBInt(0)))))))
         {
