@@ -22,7 +22,7 @@ partial class c__ds_mwi_s8041uni : c__ds_mwi_dddwdata
     PBString ls_select = PBString.DefaultValue;
     PBAny lany_table;
     // Filteraufbau
-    ls_filter = new PBString(" PRF = ") + PBSystemFunctions.String(al_prf) + new PBString(" AND UNI = '") + as_uni + new PBString("'");
+    ls_filter = new PBString(" PRF = ") + PBSystemFunctions.String(al_prf) + new PBString(" AND UNI = '") + c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_prepareforfind(as_uni) + new PBString("'");
     // Suchen zuerst im geladenen DW, falls nicht dann Retrieve
     ll_anz = this.Find(ls_filter, (PBLong)new PBInt(1), this.RowCount());
     // A hit in the rows already loaded skips the database; only a miss triggers a filtered
@@ -33,7 +33,7 @@ partial class c__ds_mwi_s8041uni : c__ds_mwi_dddwdata
       // rows already loaded.
       this.of_resetbeforeretrieve(new PBBoolean(false));
       // The SQL filter doubles single quotes in the code so the value stays one string literal;
-      // the Find filter above uses the code unescaped.
+      // the Find filter above marks them with a tilde instead.
       ls_oldFilter = new PBString(" PRF = ") + PBSystemFunctions.String(al_prf) + new PBString(" AND UNI = '") + of_escapequotes(as_uni) + new PBString("'");
       lany_table = ((PBExtObject) this.Object)[new PBString("datawindow"), PBBoolean.False];
       lany_table = ((PBExtObject) lany_table.Value)[new PBString("table"), PBBoolean.False];
@@ -80,7 +80,7 @@ partial class c__ds_mwi_s8041uni : c__ds_mwi_dddwdata
     PBString ls_select = PBString.DefaultValue;
     PBAny lany_table;
     // Filteraufbau
-    ls_filter = new PBString(" PRF = ") + PBSystemFunctions.String(al_prf) + new PBString(" AND UNIEXT = '") + as_uniext + new PBString("'");
+    ls_filter = new PBString(" PRF = ") + PBSystemFunctions.String(al_prf) + new PBString(" AND UNIEXT = '") + c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_prepareforfind(as_uniext) + new PBString("'");
     // Suchen zuerst im geladenen DW, falls nicht dann Retrieve
     ll_anz = this.Find(ls_filter, (PBLong)new PBInt(1), this.RowCount());
     // Mirror of of_getuniext, searching by external code and returning the internal one; the same
