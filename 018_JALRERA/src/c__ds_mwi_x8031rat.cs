@@ -154,9 +154,13 @@ internal class c__ds_mwi_x8031rat :  c__ds_sys_dddwdata
                 ad_wkzkurs=ld_wkzkurs_akt / this.GetItemNumber(ll_kurs_akt, "fact");
                 ll_kurs_akt=c__const.ok;
             }
+            else
+            {
+                ll_kurs_akt=c__const.error;
+            }
         }
-        // A row found with a rejected factor still holds its row number, not error, so no message
-        // appears and the caller gets a positive value even though no rate was set.
+        // A row found with a rejected factor returns error, so the message can appear and
+        // the caller does not get a positive value without a rate being set.
         if(ll_kurs_akt==c__const.error & ab_message)
         {
             // The message box appears only when the caller asks for it and the result is error.
