@@ -999,7 +999,7 @@ internal partial class c__err_sys : Sybase.PowerBuilder.PBError
 		PBInt li_upperbound= new PBInt();
 		PBLong ll_row= new PBLong();
 		ls_scriptname =  new PBString(@"err_Sys::of_DefineMessage");
-		if ((bool)(of_findmessage(as_messageid, ref ls_tmpmessage) == c__const.ok)) 
+		if ((bool)(of_findmessage(as_messageid, ref ls_tmpmessage) == c__const.ok & ls_tmpmessage != as_messageid)) 
 		{
 			of_appwarning(this, ls_scriptname, new PBString(@"LZS-E-ERRORIDNOTUNIQUE"), (PBAny) as_messageid);
 			return new PBBoolean(false);
