@@ -43,9 +43,9 @@ internal class c__f_transformouterjoinoracle : PBFunction_Object
 				ls_token2 = lnv_string.of_gettoken(ref ls_token1, new PBString("LEFT OUTER JOIN"));
 				while ((ls_token2 != new PBString("")))
 				{
-					// Pos is case sensitive and finds the first ON, so a table name or alias
-					// holding ON in capitals would be cut at the wrong place.
-					ll_pos = PBSystemFunctions.Pos(ls_token2, new PBString("ON"));
+					// Pos is case sensitive; ON is searched with its surrounding spaces, so a
+					// table name or alias holding ON in capitals is not taken for the keyword.
+					ll_pos = PBSystemFunctions.Pos(ls_token2, new PBString(" ON "));
 					if ((ll_pos > 0))
 					{
 						// Each piece gets a leading comma; Mid from position 3 later drops the
@@ -59,7 +59,7 @@ internal class c__f_transformouterjoinoracle : PBFunction_Object
 						}
 
 						ls_on = ls_on + new PBString(" ( ");
-						ls_on = ls_on + PBSystemFunctions.Mid(ls_token2, ll_pos + 2) + new PBString(" (+)");
+						ls_on = ls_on + PBSystemFunctions.Mid(ls_token2, ll_pos + 3) + new PBString(" (+)");
 					}
 					else
 					{
