@@ -148,9 +148,8 @@ partial class c__msg_mwi : c__msg_sys
 		PBString ls_minor = default(PBString);
 		PBString ls_patch = default(PBString);
 
-		// The values filled in by the base are overwritten below with the locals, which are never
-		// assigned, so callers always receive default strings.
-		base.ue_getprogramversion(ref as_major, ref as_minor, ref as_patch);
+		// The base fills the locals, which are then copied to the reference parameters below.
+		base.ue_getprogramversion(ref ls_major, ref ls_minor, ref ls_patch);
 
 		as_major = ls_major;
 		as_minor = ls_minor;
