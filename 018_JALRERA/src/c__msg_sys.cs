@@ -368,10 +368,10 @@ internal partial class c__msg_sys : PBMessage
 			if ((bool) (position_blank > 0))
 			{
 				// The three characters just before that "_" become the prefix. The check below
-				// requires a "/", "\" or blank at or after that point, or the prefix position is
-				// cleared.
+				// requires a "/", "\" or blank at or after the character before that point, or the
+				// prefix position is cleared.
 				position_slash = position_blank - 3;
-				if ((bool) (!(PBSystemFunctions.Pos(ls_text, new PBString("/"), position_slash) > 0 || PBSystemFunctions.Pos(ls_text, new PBString("\\"), position_slash) > 0 || PBSystemFunctions.Pos(ls_text, new PBString(" "), position_slash) > 0)))
+				if ((bool) (!(PBSystemFunctions.Pos(ls_text, new PBString("/"), position_slash - 1) > 0 || PBSystemFunctions.Pos(ls_text, new PBString("\\"), position_slash - 1) > 0 || PBSystemFunctions.Pos(ls_text, new PBString(" "), position_slash - 1) > 0)))
 				{
 					position_slash = 0;
 				}
