@@ -237,6 +237,7 @@ internal partial class c__mwc_fmtid : PBNonVisualObject {
 	/// Value 40 continues the sequence; reusing it for another format would clash with this entry.
 	/// </summary>
 	[PBConstantAttribute()]
+	[PBVariableAttribute(VariableTypeKind.Constant, "zentenor1_40", null, "mwc_fmtid", 40, typeof(PBInt), PBModifier.None, "= 40")]
 	public static PBLong zentenor1_40 = (PBLong)(new PBInt(40));
 	
 	[PBConstantAttribute()]
