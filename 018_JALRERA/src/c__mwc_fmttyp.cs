@@ -345,6 +345,7 @@ internal partial class c__mwc_fmttyp : Sybase.PowerBuilder.PBNonVisualObject
 	/// <summary>
 	/// Internal
 	/// </summary>
+	[Sybase.PowerBuilder.PBVariableAttribute((Sybase.PowerBuilder.VariableTypeKind)2, "anforderung_50", (string)null, "mwc_fmttyp", (object)50, typeof(Sybase.PowerBuilder.PBInt), (Sybase.PowerBuilder.PBModifier)0, "= 50")]
 	[Sybase.PowerBuilder.PBConstantAttribute]
 	public static Sybase.PowerBuilder.PBLong anforderung_50;
 
