@@ -497,13 +497,13 @@ internal class c__n_mwc_communicationmgr : c__n_sys_basemgr
 						{
 							ll_return = c__const.error;
 						}
-						if (ll_return != c__const.error)
+						else
 						{
 							if (!(bool)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_execute(ls_sqlcommand2))
 							{
 								ll_return = c__const.error;
 							}
-							if (ll_return != c__const.error)
+							else
 							{
 								if (!(bool)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_execute(ls_sqlcommand3))
 								{
