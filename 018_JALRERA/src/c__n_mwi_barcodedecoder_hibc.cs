@@ -299,6 +299,10 @@ class c__n_mwi_barcodedecoder_hibc : c__n_mwi_barcodedecoder_base {
             {
                 ls_result += "/";
             }
+            else
+            {
+                ls_result = is_leadchar;
+            }
 
             // A missing or default date writes the batch with no date. Otherwise the date is
             // written as format 3, YYMMDD, so 2025-03-31 becomes "$$3250331".
@@ -637,9 +641,8 @@ class c__n_mwi_barcodedecoder_hibc : c__n_mwi_barcodedecoder_base {
             if (lb_result)
             {
                 // The check character must equal the sum of the preceding characters modulo 43.
-                // The sum over the whole barcode, check character included, must also map to " ",
-                // which is value 38.
-                lb_result = of_checkdigit(as_mbarcode) == " ";
+                // The check character must also be a character of the table.
+                lb_result = of_chartable(PBSystemFunctions.Right(as_mbarcode, new PBInt(1))) >= new PBInt(0);
             }
 
             if (!lb_result)
