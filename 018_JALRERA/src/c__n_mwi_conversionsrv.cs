@@ -253,7 +253,7 @@ partial class c__n_mwi_conversionsrv : c__n_sys_conversionsrv
             {
                 ld_date = PBSystemFunctions.Date( (PBInt) (PBLong) ( lll_date[(PBLong) new PBInt( 3 )] ), (PBInt) (PBLong) ( lll_date[(PBLong) new PBInt( 2 )] ), (PBInt) (PBLong) ( lll_date[(PBLong) new PBInt( 1 )] ) );
                 // Without both hour and minute, only the date part is used.
-                if ( ((bool)this.of_isempty( ll_hour )) | ((bool)this.of_isempty( ll_minute )) )
+                if ( ((bool)PBSystemFunctions.IsNull( ll_hour )) | ((bool)PBSystemFunctions.IsNull( ll_minute )) )
                 {
                     ldt_datetime = PBSystemFunctions.DateTime( ld_date );
                 }
