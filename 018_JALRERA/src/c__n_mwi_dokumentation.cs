@@ -109,9 +109,9 @@ internal partial class c__n_mwi_dokumentation : c__n_sys
                 {
                     ldt_appldt_time = PBSystemFunctions.Time((PBAny)ids_pos.GetItemDateTime(al_rowpos, new PBString("APPLDT_TIME")));
                 }
-                // A null separate time falls back to the time portion of APPLDT, so a single
-                // datetime column is enough.
-                if (PBSystemFunctions.IsNull((PBAny)ldt_appldt_time))
+                // A missing or null separate time falls back to the time portion of APPLDT, so a
+                // single datetime column is enough.
+                if (!(PBSystemFunctions.Pos(PBSystemFunctions.Upper(ids_pos.Describe(new PBString("datawindow.objects"))), new PBString("APPLDT_TIME")) > new PBLong(0)) | PBSystemFunctions.IsNull((PBAny)ldt_appldt_time))
                 {
                     ldt_appldt_time = PBSystemFunctions.Time((PBAny)ids_pos.GetItemDateTime(al_rowpos, new PBString("APPLDT")));
                 }
