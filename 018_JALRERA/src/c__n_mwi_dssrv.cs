@@ -513,15 +513,17 @@ internal partial class c__n_mwi_dssrv : c__n_eco_dssrv
 			if (!lb_continue)
 			{
 				li_rc = (PBInt)c__const.error;
+				ads_requestor.RowsDiscard((PBLong)(new PBInt(1)), ads_requestor.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary));
+				ads_requestor.RowsMove((PBLong)(new PBInt(1)), ll_buffercount, new PBDWBufferValue(PBDWBuffer.Filter), (IPBDataStore)(PBDataStore)(object)PBSystemFunctions.PBCheckNull((PBPowerObject)ads_requestor), (PBLong)(new PBInt(1)), new PBDWBufferValue(PBDWBuffer.Primary));
 			} else {
 				li_rc = (PBInt)c__const.ok;
 			}
-			// The saved rows are imported back even when Modify failed. Each saved string holds
+			// The saved rows are imported back only when Modify succeeded. Each saved string holds
 			// one row.
 			ll_buffercount = PBSystemFunctions.UpperBound((PBAny)ls_strings);
 			ll_i = (PBLong)(new PBInt(1));
 			
-			while ((bool)(ll_i <= ll_buffercount))
+			while ((bool)(ll_i <= ll_buffercount) && (bool)((PBLong)li_rc == c__const.ok))
 			{
 				ads_requestor.ImportString((PBString)ls_strings[ll_i]);
 				ll_i = ll_i + (PBLong)1;
