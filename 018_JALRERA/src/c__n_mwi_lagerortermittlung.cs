@@ -45,6 +45,12 @@ internal class c__n_mwi_lagerortermittlung : c__n_sys
 
 	protected PBBoolean ib_buffer;
 
+	private PBBoolean ib_buffer_adr = new PBBoolean(false);
+
+	private PBBoolean ib_buffer_elb = new PBBoolean(false);
+
+	private PBBoolean ib_buffer_mze = new PBBoolean(false);
+
 	protected c__ds_mwi_base ids_lagartikel;
 
 	protected c__ds_mwi_base ids_lagadressknoten;
@@ -94,6 +100,9 @@ internal class c__n_mwi_lagerortermittlung : c__n_sys
 		this.ids_lagmandant.Reset();
 		this.ids_lagmbs.Reset();
 		this.ib_buffer = new PBBoolean(false);
+		this.ib_buffer_adr = new PBBoolean(false);
+		this.ib_buffer_elb = new PBBoolean(false);
+		this.ib_buffer_mze = new PBBoolean(false);
 	}
 
 	public virtual PBLong of_getlagerort_adr([PBReadOnlyAttribute()]  PBLong al_lag, [PBReadOnlyAttribute()]  PBBoolean ab_up)
@@ -106,7 +115,7 @@ internal class c__n_mwi_lagerortermittlung : c__n_sys
 		// location only while no buffer load has happened. After a buffer load, a miss returns
 		// null without any query.
 		llrow = this.ids_lagadressknoten.of_find(new PBString("LAG = ") + PBSystemFunctions.String((PBAny)al_lag));
-		if ((bool)(llrow == (PBInt)0 & !this.ib_buffer))
+		if ((bool)(llrow == (PBInt)0 & !this.ib_buffer_adr))
 		{
 			if ((bool)ab_up)
 			{
@@ -150,7 +159,7 @@ internal class c__n_mwi_lagerortermittlung : c__n_sys
 		llrow = this.ids_lagmandant.of_find(new PBString("LAG = ") + PBSystemFunctions.String((PBAny)al_lag));
 		// This uses the same buffer-then-query rule as of_getlagerort_adr, but reads the client
 		// (MZE) assignment from S6700MZE.
-		if ((bool)(llrow == (PBInt)0 & !this.ib_buffer))
+		if ((bool)(llrow == (PBInt)0 & !this.ib_buffer_mze))
 		{
 			if ((bool)ab_up)
 			{
@@ -187,7 +196,7 @@ internal class c__n_mwi_lagerortermittlung : c__n_sys
 		// to later calls.
 		this.ids_lagentnahmebereich.SetFilter(new PBString("LAG = ") + PBSystemFunctions.String((PBAny)al_lag));
 		this.ids_lagentnahmebereich.Filter();
-		if ((bool)(this.ids_lagentnahmebereich.RowCount() == (PBInt)0 & !this.ib_buffer))
+		if ((bool)(this.ids_lagentnahmebereich.RowCount() == (PBInt)0 & !this.ib_buffer_elb))
 		{
 			if ((bool)ab_up)
 			{
@@ -464,6 +473,7 @@ internal class c__n_mwi_lagerortermittlung : c__n_sys
 		}
 		// ib_buffer is set even when the retrieve failed. Only of_reset clears it again.
 		this.ib_buffer = new PBBoolean(true);
+		this.ib_buffer_elb = new PBBoolean(true);
 		return llret;
 	}
 
@@ -491,6 +501,7 @@ internal class c__n_mwi_lagerortermittlung : c__n_sys
 			llret = this.ids_lagmandant.RowCount();
 		}
 		this.ib_buffer = new PBBoolean(true);
+		this.ib_buffer_mze = new PBBoolean(true);
 		return llret;
 	}
 
@@ -518,6 +529,7 @@ internal class c__n_mwi_lagerortermittlung : c__n_sys
 			llret = this.ids_lagadressknoten.RowCount();
 		}
 		this.ib_buffer = new PBBoolean(true);
+		this.ib_buffer_adr = new PBBoolean(true);
 		return llret;
 	}
 
