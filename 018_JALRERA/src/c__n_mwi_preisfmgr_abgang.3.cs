@@ -32,9 +32,9 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 			// profile falls back to the house profile.
 			if(((bool)(an_preisini.il_kundenprofil==c__mwi_abg_kunprf.hausmitarbeiter__1)))
 			{
-				// If a staff member is given, the house profile for this house and client is used.
+				// If no staff member is given, the house profile for this house and client is used.
 				// Otherwise the S8201PSR lookup below runs first.
-				if(!((bool)ln_strsrv.of_isempty(an_preisini.is_mitarbeiter)))
+				if(((bool)ln_strsrv.of_isempty(an_preisini.is_mitarbeiter)))
 				{
 					ll_row = lds_s6611.of_gethaujemze(an_preisini.il_haus,an_preisini.il_mandant);
 					if(((bool)(ll_row>0)))
