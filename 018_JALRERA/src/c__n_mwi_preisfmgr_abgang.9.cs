@@ -232,6 +232,8 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 						// Picking no row in the dialog (or a non-positive row) falls back to the
 						// ordinary condition lookup, so the caller still receives a price.
 						li_ret = this.of_getpreiskondition(an_preisini, ab_intern, ref ad_preis);
+						c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_sys);
+						return li_ret;
 					}
 				}
 			}
