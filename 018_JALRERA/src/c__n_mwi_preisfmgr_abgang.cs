@@ -486,9 +486,13 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 				
 				if((bool)(ls_cur!=an_preisini.is_cur))
 				{
-					// The return code of the rate lookup is not checked here, so a failed lookup
-					// leaves ld_rate at whatever it held, which starts at 0 on each call.
-					ids_euro.of_getrateforcurrencies(ls_cur,an_preisini.is_cur,an_preisini.idtm_datbel,ref ld_rate);
+					// A failed rate lookup gives an error and sets the price to 0.
+					if((bool)(ids_euro.of_getrateforcurrencies(ls_cur,an_preisini.is_cur,an_preisini.idtm_datbel,ref ld_rate)!=c__const.ok))
+					{
+						ad_preis = 0;
+						ll_rc = c__const.error;
+						return ll_rc;
+					}
 					
 					ad_preis = ad_preis * ld_rate;
 				}
@@ -597,7 +601,12 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 				
 				if((bool)(ls_cur!=an_preisini.is_cur))
 				{
-					ids_euro.of_getrateforcurrencies(ls_cur,an_preisini.is_cur,an_preisini.idtm_datbel,ref ld_rate);
+					if((bool)(ids_euro.of_getrateforcurrencies(ls_cur,an_preisini.is_cur,an_preisini.idtm_datbel,ref ld_rate)!=c__const.ok))
+					{
+						ad_preis = 0;
+						ll_rc = c__const.error;
+						return ll_rc;
+					}
 					
 					ad_preis = ad_preis * ld_rate;
 				}
@@ -652,8 +661,8 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 				
 				if((bool)(an_preisini.is_cur!=ls_cur))
 				{
-					// Unlike the FVK and GDP prices, a failed rate lookup here gives an error and
-					// sets the price to 0, and the rate is applied even for internal callers.
+					// As for the FVK and GDP prices, a failed rate lookup gives an error and sets
+					// the price to 0, and the rate is applied even for internal callers.
 					if((bool)(ids_euro.of_getrateforcurrencies(ls_cur,an_preisini.is_cur,an_preisini.idtm_datbel,ref ld_rate)!=c__const.ok))
 					{
 						ad_preis = 0;
