@@ -492,8 +492,12 @@ internal partial class c__n_mwi_textsrv : c__n_sys_basesrv
     {
       ll_return = ids_textobjects.ue_save();
     }
-    // Anything other than error is committed and reported as ok. If setting the text fails but
-    // does not return error, nothing is saved, yet the transaction is still committed.
+    else
+    {
+      ll_return = c__const.error;
+    }
+    // Anything other than error is committed and reported as ok. If setting the text fails,
+    // nothing is saved and the transaction is rolled back.
     if ((bool)(ll_return != c__const.error))
     {
       ltr.of_dbcommit();
