@@ -160,7 +160,7 @@ internal class c__n_net_abgangsbeleg : c__n_sys
 				// Issue rows are only fetched when there is no requisition row, or when no
 				// position was given. With a single position, a hit in S2710KPO is enough. With
 				// the whole document, both sources are merged.
-				if ((bool) (ll_pos == new Sybase.PowerBuilder.PBInt(0) | c__sqdataserviceamor3.GetCurrentApplication().gsrv.conv.of_isempty(al_pos)))
+				if ((bool) (ll_pos == new Sybase.PowerBuilder.PBInt(0) | c__sqdataserviceamor3.GetCurrentApplication().gsrv.conv.of_isempty(al_pos)) && (bool) (!(ll_pos == c__const.error)))
 				{
 					ll_count = lds_abgdetail.of_retrievewhere(ls_where_abt);
 					if ((bool) (ll_count > new Sybase.PowerBuilder.PBInt(0)))
