@@ -531,7 +531,7 @@ internal partial class c__n_net_anforderung : c__n_sys
 		lds_srv = ((c__ds_mwi_base)c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_base", "d_mwi_s8200srv", ""));
 		// After sorting by SORTSEQ the first partner is taken; if no partner has this format,
 		// c__const.error is returned.
-		ll_rows = lds_srv.of_retrievewhere(" EXISTS (SELECT 1 FROM S8205KFZ WHERE S8205KFZ.SRVID = S8200SRV.SRVID AND S8205KFZ.FMTID = " + pbsubstitutions.String(c__mwc_fmtid.muse3_3));
+		ll_rows = lds_srv.of_retrievewhere(" EXISTS (SELECT 1 FROM S8205KFZ WHERE S8205KFZ.SRVID = S8200SRV.SRVID AND S8205KFZ.FMTID = " + pbsubstitutions.String(c__mwc_fmtid.muse3_3) + ")");
 		lds_srv.SetSort("SORTSEQ A");
 		lds_srv.Sort();
 		if (ll_rows > 0)
