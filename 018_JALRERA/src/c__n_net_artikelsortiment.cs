@@ -158,9 +158,9 @@ internal class c__n_net_artikelsortiment : c__n_sys
             lnv_clientmgr.of_setactiveclient(lnv_clientmgr.of_getclientmatchcode(ll_mze));
         }
 
-        // The partner's name is placed between quotes without escaping, so a name with a single
-        // quote changes the find expression.
-        ll_row3 = lnv_dddwmgr.of_gets8200srv().of_find((new PBString("DES = '")) + (as_kommpartner) + (new PBString("'")));
+        // The partner's name is placed between quotes, with tildes and single quotes escaped so it
+        // stays inside the literal of the find expression.
+        ll_row3 = lnv_dddwmgr.of_gets8200srv().of_find((new PBString("DES = '")) + (of_escapefind(as_kommpartner)) + (new PBString("'")));
         if (ll_row3 > new PBInt(0))
         {
             ll_srvid = (PBLong)(lnv_dddwmgr.of_gets8200srv().GetItemNumber(ll_row3, new PBString("SRVID")));
@@ -357,6 +357,8 @@ internal class c__n_net_artikelsortiment : c__n_sys
                                     lnv_net_xml.of_writeendelement();
                                 }
                             }
+                            ls_afs_filter = (new PBString("al_Srvid = ")) + (PBSystemFunctions.String((PBAny)ll_srvid));
+                            this.ids_museafs.of_executefilter(ref ls_afs_filter);
                         }
                         else if (this.ids_museafs.of_find((new PBString("al_haus = ")) + (PBSystemFunctions.String((PBAny)ll_haus)) + (new PBString(" and al_afs = ")) + (PBSystemFunctions.String((PBAny)ll_afs))) > new PBInt(0))
                         {
@@ -420,6 +422,22 @@ internal class c__n_net_artikelsortiment : c__n_sys
         }
 
         return new PBString(ls_value.Replace("'", "''"));
+    }
+
+    private PBString of_escapefind ( PBString as_value )
+    {
+        if (object.ReferenceEquals(as_value, null))
+        {
+            return as_value;
+        }
+
+        string ls_value = as_value.ToString();
+        if (ls_value == null)
+        {
+            return as_value;
+        }
+
+        return new PBString(ls_value.Replace("~", "~~").Replace("'", "~'"));
     }
 
     /// <summary>
