@@ -6,9 +6,8 @@ internal partial class c__n_net_artikelverrechnungspreis : c__n_sys
 {
 	#region Custom properties:
 	/// <summary>
-	/// These fields hold the IDs read from the last parsed request. They are never reset between
-	/// calls, so a key missing from a request keeps the value from an earlier call on the same
-	/// instance.
+	/// These fields hold the IDs read from the last parsed request. They are cleared at the start
+	/// of each parse, so a key missing from a request leaves its field empty.
 	/// </summary>
 	protected Sybase.PowerBuilder.PBString is_lieferstelle; // Instance variable
 	protected Sybase.PowerBuilder.PBString is_hausnummer; // Instance variable
@@ -140,6 +139,9 @@ internal partial class c__n_net_artikelverrechnungspreis : c__n_sys
 			System.Xml.XmlNodeList lxml_idlist = null;
 			System.Xml.XmlNodeList lxml_valuelist = null;
 			ll_return = c__const.ok;
+			is_lieferstelle = new Sybase.PowerBuilder.PBString("");
+			is_hausnummer = new Sybase.PowerBuilder.PBString("");
+			is_nummer_lieferadresse = new Sybase.PowerBuilder.PBString("");
 			ln_dddwmgr = (c__n_mwi_dddwmgr) (c__n_sys_dddwmgr) (Sybase.PowerBuilder.PBPowerObject) Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr()); // n_mwi_dddwmgr ln_dddwmgr
 			ln_clientmgr = (c__n_mwi_clientmgr) (c__n_sys_clientmgr) (Sybase.PowerBuilder.PBPowerObject) Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getclientmgr()); // n_mwi_clientmgr ln_clientmgr
 			ln_matching = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getmatchingsrv(); // n_mwc_matchingsrv ln_matching
@@ -173,7 +175,7 @@ internal partial class c__n_net_artikelverrechnungspreis : c__n_sys
 											lxml_subnode2 = lxml_subnode.SelectSingleNode(new Sybase.PowerBuilder.PBString("Key")); // Assignment to local XmlNode lxml_subnode2
 											if (Sybase.PowerBuilder.PBSystemFunctions.IsValid(lxml_subnode2))
 												{
-													lis_key = Sybase.PowerBuilder.PBSystemFunctions.Trim(lxml_subnode2.FirstChild.Value); // Assignment to local String lis_key
+													lis_key = Sybase.PowerBuilder.PBSystemFunctions.Trim(lxml_subnode2.InnerText); // Assignment to local String lis_key
 													lis_value = new Sybase.PowerBuilder.PBString(""); // Assignment to local String lis_value
 													// For the museg3 partner, articles come as several
 													// Value nodes under an ID whose Key is "Artikel".
@@ -189,7 +191,7 @@ internal partial class c__n_net_artikelverrechnungspreis : c__n_sys
 																	for (lil_j = (Sybase.PowerBuilder.PBLong) new Sybase.PowerBuilder.PBInt(0); lil_j <= ll_httl_2_1; lil_j = lil_j + 1)
 																		{
 																			lxml_subnode2 = (System.Xml.XmlNode) lxml_valuelist[(int) lil_j]; // Assignment to local XmlNode lxml_subnode2
-																			lis_value = Sybase.PowerBuilder.PBSystemFunctions.Trim(lxml_subnode2.FirstChild.Value); // Assignment to local String lis_value
+																			lis_value = Sybase.PowerBuilder.PBSystemFunctions.Trim(lxml_subnode2.InnerText); // Assignment to local String lis_value
 																			// Extend to UpperBound + 1 appends, so articles keep
 																			// request order and duplicates are kept as separate
 																			// entries.
@@ -205,7 +207,7 @@ internal partial class c__n_net_artikelverrechnungspreis : c__n_sys
 															lxml_subnode2 = lxml_subnode.SelectSingleNode(new Sybase.PowerBuilder.PBString("Value")); // Assignment to local XmlNode lxml_subnode2
 															if (Sybase.PowerBuilder.PBSystemFunctions.IsValid(lxml_subnode2))
 																{
-																	lis_value = Sybase.PowerBuilder.PBSystemFunctions.Trim(lxml_subnode2.FirstChild.Value); // Assignment to local String lis_value
+																	lis_value = Sybase.PowerBuilder.PBSystemFunctions.Trim(lxml_subnode2.InnerText); // Assignment to local String lis_value
 																} // end if
 															// Keys are matched without regard to case. Unknown
 															// keys are ignored, and a repeated key keeps only
@@ -244,7 +246,7 @@ internal partial class c__n_net_artikelverrechnungspreis : c__n_sys
 													lxml_subnode2 = lxml_subnode.SelectSingleNode(new Sybase.PowerBuilder.PBString("IntArtNr")); // Assignment to local XmlNode lxml_subnode2
 													if (Sybase.PowerBuilder.PBSystemFunctions.IsValid(lxml_subnode2))
 														{
-															lis_value = Sybase.PowerBuilder.PBSystemFunctions.Trim(lxml_subnode2.FirstChild.Value); // Assignment to local String lis_value
+															lis_value = Sybase.PowerBuilder.PBSystemFunctions.Trim(lxml_subnode2.InnerText); // Assignment to local String lis_value
 															al_art[al_art.Extend(Sybase.PowerBuilder.PBSystemFunctions.UpperBound(al_art) + (Sybase.PowerBuilder.PBLong) new Sybase.PowerBuilder.PBInt(1))] = Sybase.PowerBuilder.PBSystemFunctions.Long(lis_value);
 														} // end if
 												} // end for 
