@@ -68,8 +68,8 @@ class c__n_net_bestand : c__n_sys
                     if (Upper(as_faktor) == "ABG")
                     {
                         // A zero LAGFAKABG or a "0" argument would make this value zero and the
-                        // division in the Bestand line would fail. Nothing here guards against
-                        // that.
+                        // division in the Bestand line would fail. A zero or null value is
+                        // replaced by 1 below.
                         ld_faktor = lds_artikel.GetItemNumber(ll_artrow, "s1005arm_LAGFAKABG");
                     }
                     else
@@ -85,6 +85,10 @@ class c__n_net_bestand : c__n_sys
                     }
                 }
                 else
+                {
+                    ld_faktor = new PBDouble(1);
+                }
+                if (IsNull(ld_faktor) || ld_faktor == 0)
                 {
                     ld_faktor = new PBDouble(1);
                 }
