@@ -215,7 +215,7 @@ internal partial class c__n_net_dokudaten : c__n_sys
         PBLong ll_return;
         c__n_mwi_dddwmgr lnv_dddw;
         lnv_dddw = (c__n_mwi_dddwmgr)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr());
-        ll_row = lnv_dddw.of_gets8200srv().of_findwithdb(new PBString(@"DES = '") + as_kommpartnermatchcode + new PBString(@"'"));
+        ll_row = lnv_dddw.of_gets8200srv().of_findwithdb(new PBString(@"DES = '") + this.of_escapechar(this.of_escapechar(as_kommpartnermatchcode, new PBString(@"~"), new PBString(@"~")), new PBString(@"'"), new PBString(@"~")) + new PBString(@"'"), new PBString(@"DES = '") + this.of_escapechar(as_kommpartnermatchcode, new PBString(@"'"), new PBString(@"'")) + new PBString(@"'"));
         if ((bool)(ll_row > 0))
         {
             this.il_srvid = (PBLong)lnv_dddw.of_gets8200srv().GetItemNumber(ll_row, new PBString(@"SRVID"));
