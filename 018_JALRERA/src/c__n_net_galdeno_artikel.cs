@@ -624,9 +624,9 @@ internal class c__n_net_galdeno_artikel : c__n_net_stammdaten_artikel {
                 // dashes fails the check and the PZN is left out.
                 if( (Sybase.PowerBuilder.PBBoolean)(Sybase.PowerBuilder.PBSystemFunctions.IsNumber(ls_key)) == Sybase.PowerBuilder.PBBoolean.True ) {
                     ls_key = c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_globalreplace(ls_key, new Sybase.PowerBuilder.PBString("-"), new Sybase.PowerBuilder.PBString(""));
-                    // The return value of of_right is not used. ls_key is passed by value here, so
-                    // the string written below is the one from of_globalreplace.
-                    lnv_strsrv.of_right(ls_key, new Sybase.PowerBuilder.PBInt(8), new Sybase.PowerBuilder.PBString("0"), new Sybase.PowerBuilder.PBString(" "));
+                    // The result of of_right, padded to eight characters, is the string written
+                    // below.
+                    ls_key = lnv_strsrv.of_right(ls_key, new Sybase.PowerBuilder.PBInt(8), new Sybase.PowerBuilder.PBString("0"), new Sybase.PowerBuilder.PBString(" "));
                     an_xmlwriter.of_writeelementstring(new Sybase.PowerBuilder.PBString("PZN"), ls_key);
                 }
             }
@@ -760,6 +760,7 @@ internal class c__n_net_galdeno_artikel : c__n_net_stammdaten_artikel {
         // 	Sybase.PowerBuilder.PBLong al_mze
         // 	n_net_xml an_xmlwriter
         Sybase.PowerBuilder.PBLong ll_find;
+        Sybase.PowerBuilder.PBLong ll_typ;
         Sybase.PowerBuilder.PBArray la_lst;
         la_lst = (Sybase.PowerBuilder.PBUnboundedStringArray)(new Sybase.PowerBuilder.PBBoundedStringArray(new Sybase.PowerBuilder.PBArray.ArrayBounds(new int[] { 1, 3 }, false), new Sybase.PowerBuilder.PBString[] { new Sybase.PowerBuilder.PBString("ohneBezug"), new Sybase.PowerBuilder.PBString("absolut"), new Sybase.PowerBuilder.PBString("relativ") })).ToUnbounded(typeof(Sybase.PowerBuilder.PBString));
         
@@ -777,8 +778,17 @@ internal class c__n_net_galdeno_artikel : c__n_net_stammdaten_artikel {
             an_xmlwriter.of_writeelementdouble(new Sybase.PowerBuilder.PBString("FaktorMedikationseinheit"), ids_s1000art.GetItemNumber(ll_find, new Sybase.PowerBuilder.PBString("lagfakapp")));
             an_xmlwriter.of_writeelementdouble(new Sybase.PowerBuilder.PBString("MengeMedikationseinheit"), ids_s1000art.GetItemNumber(ll_find, new Sybase.PowerBuilder.PBString("fakunimed")));
             // typunimed is used directly as a 1-based index into the three labels: 1 ohneBezug, 2
-            // absolut, 3 relativ. Values outside 1 to 3, or null, are not checked before indexing.
-            an_xmlwriter.of_writeelementstring(new Sybase.PowerBuilder.PBString("ArtMedikationseinheit"), (Sybase.PowerBuilder.PBString)la_lst[(Sybase.PowerBuilder.PBLong)ids_s1000art.GetItemNumber(ll_find, new Sybase.PowerBuilder.PBString("typunimed"))]);
+            // absolut, 3 relativ. Values outside 1 to 3, or null, write an empty string.
+            ll_typ = (Sybase.PowerBuilder.PBLong)ids_s1000art.GetItemNumber(ll_find, new Sybase.PowerBuilder.PBString("typunimed"));
+            if( (Sybase.PowerBuilder.PBBoolean)(Sybase.PowerBuilder.PBSystemFunctions.IsNull(ll_typ)) == Sybase.PowerBuilder.PBBoolean.True ) {
+                ll_typ = new Sybase.PowerBuilder.PBInt(0);
+            }
+            if( (Sybase.PowerBuilder.PBBoolean)((ll_typ >= new Sybase.PowerBuilder.PBInt(1)) & (ll_typ <= new Sybase.PowerBuilder.PBInt(3))) == Sybase.PowerBuilder.PBBoolean.True ) {
+                an_xmlwriter.of_writeelementstring(new Sybase.PowerBuilder.PBString("ArtMedikationseinheit"), (Sybase.PowerBuilder.PBString)la_lst[ll_typ]);
+            }
+            else {
+                an_xmlwriter.of_writeelementstring(new Sybase.PowerBuilder.PBString("ArtMedikationseinheit"), new Sybase.PowerBuilder.PBString(""));
+            }
             an_xmlwriter.of_writeelementstring(new Sybase.PowerBuilder.PBString("Patiententeilbarkeit"), Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBBoolean)((ids_s1000art.GetItemNumber(ll_find, new Sybase.PowerBuilder.PBString("s1000art_teilbarpat"))== new Sybase.PowerBuilder.PBInt(1).Value))));
             // Teilbarkeit is left out when teilbardos is null, instead of being written as an
             // empty element.
