@@ -140,6 +140,7 @@ internal class c__n_net_liefermeldung : c__n_sys
 				l_abgliefm_zusatzrow = ds_abgliefm_zusatz.of_find(@"s2800ako_ABG = '" +
 					ds_anforderung.GetItemString(l_paketrow,"ABG") + @"'" +
 					@" AND s2810apo_POS = " + PBSystemFunctions.String(ds_anforderung.GetItemNumber(l_paketrow,"POS")));
+				l_entryno = 0;
 				l_chargencount = ds_chargshost.RowCount();
 				// Positions with batch rows get one entry per batch; positions without batches, or
 				// flagged by b_negativeposition, get a single entry using the request quantities
