@@ -107,18 +107,21 @@ internal class c__n_net_objectmgr : c__n_sys_baseobjectmgr
 					else
 					{
 
-						// Try creating the class until a valid object is returned
+						// Try creating the class once
 						do
 						{
 
-							// Any other class name is created by name and retried until IsValid
-							// holds; a name that never yields a valid object makes this loop spin
-							// forever.
+							// Any other class name is created by name; if the result is not valid,
+							// the loop stops and the invalid result is returned.
 							lp_obj = (PBPowerObject)CreateInstance((string)as_classname);
 
 							if (PBSystemFunctions.IsValid(lp_obj) == true)
 							{
 								lb_created = true;
+							}
+							else
+							{
+								break;
 							}
 
 						}
