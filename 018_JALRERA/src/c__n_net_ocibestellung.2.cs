@@ -10,7 +10,7 @@ PBLong ll_nbm = PBLong.DefaultValue;
 PBString ls_desxxl = PBString.DefaultValue;
 PBString ls_filter = PBString.DefaultValue;
 
-ls_filter = ( new PBString("tblid = ") + PBSystemFunctions.String(al_tblid) + new PBString(" AND bel = '") + as_bel + new PBString("' AND pos = ") + PBSystemFunctions.String(al_pos) + new PBString(" AND typ = ") + PBSystemFunctions.String(al_typ) + new PBString(" AND category = ") + PBSystemFunctions.String(al_category) );
+ls_filter = ( new PBString("tblid = ") + PBSystemFunctions.String(al_tblid) + new PBString(" AND bel = '") + of_quotesqlliteral( as_bel ) + new PBString("' AND pos = ") + PBSystemFunctions.String(al_pos) + new PBString(" AND typ = ") + PBSystemFunctions.String(al_typ) + new PBString(" AND category = ") + PBSystemFunctions.String(al_category) );
 
 ll_nbm = ids_s2022pic.of_findwithdb( ls_filter );
 if( (ll_nbm > 0) )
