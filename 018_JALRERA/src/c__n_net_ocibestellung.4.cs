@@ -110,9 +110,9 @@ internal partial class c__n_net_ocibestellung : c__n_sys
 		
 		lstr_artnum = astr_posdata.s_price;
 		lstr_artnum = c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_globalreplace(lstr_artnum, ".", ",");
-		// Unit price is price divided by price unit, rounded to 4 places, then times the rate.
+		// Unit price is price divided by price unit (0 counts as 1), rounded to 4 places, then times the rate.
 		// Example: "12.50" per "10" gives 1.25; at rate 1 that is 1.25.
-		ldbl_stgpreis = (PBDouble) PBSystemFunctions.Round((PBDecimal)(PBSystemFunctions.Double(lstr_artnum) / (PBDouble) PBSystemFunctions.Long(astr_posdata.s_priceunit)),4) * ldbl_einzelpreis;
+		ldbl_stgpreis = (PBDouble) PBSystemFunctions.Round((PBDecimal)(PBSystemFunctions.Double(lstr_artnum) / (PBDouble) (PBSystemFunctions.Long(astr_posdata.s_priceunit) == 0 ? (PBLong) 1 : PBSystemFunctions.Long(astr_posdata.s_priceunit))),4) * ldbl_einzelpreis;
 		
 		if (astr_posdata.l_lagstat == c__mwi_lagerstatus.dsa_20) {
 			// A clone is passed, so of_pos_checkkon cannot change astr_posdata for the steps
