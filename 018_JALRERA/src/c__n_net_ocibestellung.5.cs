@@ -321,7 +321,7 @@ internal partial class c__n_net_ocibestellung : c__n_sys {
         if (!c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_isempty(ls_rtf)) {
 
             ln_textsrv.of_gettextbyid(as_arcid, ref ls_rtf_new);
-            ls_rtf_new = of_add2rtf(ls_rtf, ls_rtf_new);
+            ls_rtf_new = of_add2rtf(ls_rtf_new, ls_rtf);
             ll_rc = ln_textsrv.of_settextforid(ref as_arcid, ls_rtf_new);
         }
 
