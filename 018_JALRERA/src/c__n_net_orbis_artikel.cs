@@ -398,7 +398,7 @@ internal partial class c__n_net_orbis_artikel : c__n_net_orbis {
                         // A PZN that is not numeric is never sent.
                         if ((PBBoolean)PBSystemFunctions.IsNumber((PBString)ls_sql)) {
                             ls_sql = (PBString)lns_StringSrv.of_globalreplace((PBString)ls_sql, (PBString)new PBString("-"), (PBString)new PBString(""));
-                            lns_StringSrv.of_right((PBString)ls_sql, (PBLong)new PBInt(8), (PBString)new PBString("0"), (PBString)new PBString(" "));
+                            ls_sql = (PBString)lns_StringSrv.of_right((PBString)ls_sql, (PBLong)new PBInt(8), (PBString)new PBString("0"), (PBString)new PBString(" "));
                             // With pznprio = 1 every barcode type must also pass the decoder's
                             // conformance check. Otherwise it is sent as stored.
                             if ((PBBoolean)(lb_pznavailable)) {
@@ -499,11 +499,11 @@ internal partial class c__n_net_orbis_artikel : c__n_net_orbis {
                         loop_item = (System.Xml.XmlNode)node_items[(int)ll_row];
                         node_item = loop_item.SelectSingleNode((string)new PBString("Key"));
                         if ((PBBoolean)PBSystemFunctions.IsValid((object)node_item)) {
-                            ls_key = (PBString)PBSystemFunctions.Trim((PBString)node_item.FirstChild.Value);
+                            ls_key = (PBString)PBSystemFunctions.Trim((PBString)node_item.InnerText);
                             ls_value = new PBString("");
                             node_item = loop_item.SelectSingleNode((string)new PBString("Value"));
                             if ((PBBoolean)PBSystemFunctions.IsValid((object)node_item)) {
-                                ls_value = (PBString)PBSystemFunctions.Trim((PBString)node_item.FirstChild.Value);
+                                ls_value = (PBString)PBSystemFunctions.Trim((PBString)node_item.InnerText);
                             }
                             // Keys are compared without regard to case, and values are trimmed. If
                             // a key appears twice, the later ID node overwrites the earlier one.
@@ -635,6 +635,12 @@ internal partial class c__n_net_orbis_artikel : c__n_net_orbis {
         // The row is looked up before the error check, but it is only read inside the blocks
         // guarded by ll_transaction.
         ll_row_art = (PBLong)lds_artikel.of_getartikel((PBLong)al_art, (PBLong)al_mze);
+        if ((PBBoolean)(ll_transaction != c__const.error)) {
+            if ((PBBoolean)(ll_row_art <= (PBLong)new PBInt(0))) {
+                ll_transaction = c__const.error;
+                ls_response = (PBString)c__f_txt.f_txt((PBString)new PBString("Kein gültiger Artikel!"));
+            }
+        }
         if ((PBBoolean)(ll_transaction != c__const.error)) {
             ll_kfzfmt = (PBLong)lds_artmelderkfz.of_getkfz((PBLong)of_getsrvid(), (PBLong)c__mwc_fmttyp.artikelsortiment_15, (PBLong)of_getfmtid());
             if ((PBBoolean)(ll_kfzfmt <= (PBLong)new PBInt(0))) {
