@@ -47,13 +47,13 @@ internal class c__n_net_orbis_lieferant : c__n_net_orbis
 					lx_row = lx_rows[(int)ll_i];
 					lx_node = lx_row.SelectSingleNode("Key");
 					if (PBSystemFunctions.IsValid(lx_node)) {
-						// FirstChild is read directly, so a Key element with no text child fails
-						// here with a null reference.
-						ls_key = PBSystemFunctions.Trim(lx_node.FirstChild.Value);
+						// A Key or Value element with no text child is read as an empty
+						// string.
+						ls_key = PBSystemFunctions.Trim(lx_node.FirstChild == null ? "" : lx_node.FirstChild.Value);
 						ls_value = new PBString("");
 						lx_node = lx_row.SelectSingleNode("Value");
 						if (PBSystemFunctions.IsValid(lx_node)) {
-							ls_value = PBSystemFunctions.Trim(lx_node.FirstChild.Value);
+							ls_value = PBSystemFunctions.Trim(lx_node.FirstChild == null ? "" : lx_node.FirstChild.Value);
 						}
 						// The key is compared case-insensitively. If several IDs carry the key,
 						// the last one wins.
@@ -192,7 +192,7 @@ internal class c__n_net_orbis_lieferant : c__n_net_orbis
 	                	lds_base = (c__ds_mwi_base)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, new PBString("ds_mwi_base"), new PBString("d_mwi_s8050var"), new PBString("")));
 
 	                	ls_where = new PBString("defkennz = ") + PBSystemFunctions.String(c__mwi_sspdefkennz.var_lief_mapping__18) + 
-	                        " AND dtint1 = " + PBSystemFunctions.String(lds_s1200lie.GetItemString(ll_i, "LIE"));
+	                        " AND dtint1 = " + PBSystemFunctions.String(lds_s1200lie.GetItemNumber(ll_i, "LIE"));
 
 	                	ll_cnt = lds_base.of_retrievewhere(ls_where);
 	                	// No mapping row for this supplier yet, so one is inserted. Its sno is one
