@@ -51,7 +51,7 @@ if( lxmln_root.Name == new PBString("Request")) {
 				
 				lxmln_value  = lxmln_item.SelectSingleNode(new PBString("Key"));
 				if(PBSystemFunctions.IsValid(lxmln_value)){
-					ls_value = lxmln_value.FirstChild.Value;
+					ls_value = (lxmln_value.FirstChild != null) ? (PBString)lxmln_value.FirstChild.Value : new PBString("");
 					ads_notify.SetItem(ll_row,new PBString("Key"),ls_value);
 					lxmlac_children = lxmln_value.Attributes;
 					if(PBSystemFunctions.IsValid(lxmlac_children)){
@@ -75,7 +75,7 @@ if( lxmln_root.Name == new PBString("Request")) {
 				}
 				lxmln_value  = lxmln_item.SelectSingleNode(new PBString("Value"));
 				if(PBSystemFunctions.IsValid(lxmln_value)){
-					ls_value = lxmln_value.FirstChild.Value;
+					ls_value = (lxmln_value.FirstChild != null) ? (PBString)lxmln_value.FirstChild.Value : new PBString("");
 					ads_notify.SetItem(ll_row,new PBString("Value"),ls_value);
 				}
 			}
