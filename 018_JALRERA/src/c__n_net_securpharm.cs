@@ -59,9 +59,17 @@ internal partial class c__n_net_securpharm : c__n_net_base
 		// Setting XmlResolver to null stops LoadXml from fetching external DTDs or entities named
 		// in the request.
 		xmldoc.XmlResolver = null;
-		// LoadXml throws on malformed XML. That exception is not caught here, so the XmlDocument
-		// is not destroyed and no error code is returned.
-		xmldoc.LoadXml((string)as_xml);
+		// LoadXml throws on malformed XML. That exception is caught here, the XmlDocument is
+		// destroyed and error is returned.
+		try
+		{
+			xmldoc.LoadXml((string)as_xml);
+		}
+		catch (XmlException)
+		{
+			((IPBSession)Sybase.PowerBuilder.Win.PBSession.CurrentSession).DestroyObject(xmldoc) ;
+			return ok ;
+		}
 		xroot = xmldoc.DocumentElement;
 		value = (PBString)xroot.Name;
 		if( (bool)( value == c__mwi_securpharmxml.node__request ) )
@@ -161,10 +169,9 @@ internal partial class c__n_net_securpharm : c__n_net_base
 			}
 		}
 		// The partner lookup runs even when the request type was not recognised. A lookup failure
-		// then overwrites continue_ with error, but mode is still null at that point, so no error
-		// XML is written to as_xmlout. Only as_error is filled.
+		// sets error only when the request type was recognised, so continue_ is kept otherwise.
 		ll_srvid = this.of_getkommunikationspartner(n_error, as_srvid) ;
-		if ((bool)( ll_srvid == c__const.error ) )
+		if ((bool)( ll_srvid == c__const.error & ll_ok == c__const.ok ) )
 		{
 			ll_ok = c__const.error ;
 		}
