@@ -211,6 +211,7 @@ internal class c__n_net_securpharm_notification : c__n_net_securpharm_base
 
 
 		c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lnv_xmlwrite);
+		c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_s9650spp);
 
 		return ls_return;
 	}	//	public string of_getcachednotifications (long al_offset, long al_mze)
