@@ -52,6 +52,7 @@ internal class c__n_net_securpharm_reftransactionserver : c__n_net_securpharm_ba
 					an_error.of_adderrmsg_2_345252223 (  c__n_net_errorsecurpharm.consterror_spprefnotfound  , new Sybase.PowerBuilder.PBBoundedStringArray( new Sybase.PowerBuilder.PBArray.ArrayBounds( new int[]{ 1, 3 } , false) , new Sybase.PowerBuilder.PBString[]{ lds_xml.GetItemString ( (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt( 1 ) , (Sybase.PowerBuilder.PBString)"PPN" ), lds_xml.GetItemString ( (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt( 1 ) , (Sybase.PowerBuilder.PBString)"LotNumber" ), lds_xml.GetItemString ( (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt( 1 ) , (Sybase.PowerBuilder.PBString)"SerialNumber" ) } ) ) ;
 				}
 			}
+			c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_s9650spp);
 		}
 		c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_xml);
 		return ll_rtn;
