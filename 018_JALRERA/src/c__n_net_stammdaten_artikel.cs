@@ -345,7 +345,7 @@ internal class c__n_net_stammdaten_artikel : c__n_net_stammdaten_base {
                 // message.
                 if ((bool)(PBSystemFunctions.IsNumber(ls_string))) {
                     ls_string = c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_globalreplace(ls_string,@"-",@"");
-                    lnv_string.of_right( ls_string,8,@"0"," " );
+                    ls_string = lnv_string.of_right( ls_string,8,@"0"," " );
                     an_xmlwriter.of_writeelementstring("PZN",ls_string);
                 }
             }
