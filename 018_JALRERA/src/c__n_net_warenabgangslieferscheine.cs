@@ -296,8 +296,11 @@ internal class c__n_net_warenabgangslieferscheine : c__n_net_base_import
 
                     if (PBSystemFunctions.IsValid(xelementbystageidnew))
                     {
-                        ls_value = PBSystemFunctions.Trim((PBString) (xelementbystageidnew.FirstChild.Value));
-                        lds.SetItem(ll_return, new PBString("ABBRHAU"), ls_value);
+                        if (PBSystemFunctions.IsValid(xelementbystageidnew.FirstChild))
+                        {
+                            ls_value = PBSystemFunctions.Trim((PBString) (xelementbystageidnew.FirstChild.Value));
+                            lds.SetItem(ll_return, new PBString("ABBRHAU"), ls_value);
+                        }
                     }
 
                     xelementbystageidnew = xelementchildnew.SelectSingleNode((string) new PBString("Nummer_Lieferadresse"));
