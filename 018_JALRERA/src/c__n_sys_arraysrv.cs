@@ -268,6 +268,7 @@ class c__n_sys_arraysrv: c__n_sys_basesrv
 		PBLong ll_rows = PBClassHelper.DefaultValue<PBLong>();
 		PBArray lstr_result = new PBUnboundedStringArray();
 		PBArray lstr_compare = new PBUnboundedStringArray();
+		PBArray lstr_escaped = new PBUnboundedStringArray();
 		PBString ls_filter = PBClassHelper.DefaultValue<PBString>();
 		PBString ls_names = PBClassHelper.DefaultValue<PBString>();
 		PBDataStore lds_sys = null;
@@ -287,7 +288,11 @@ class c__n_sys_arraysrv: c__n_sys_basesrv
 		// the next line, this gives string not = 'a' and string not = 'b', which keeps the source
 		// rows not found in the compare list. The result keeps the source order, including
 		// duplicates.
-		this.of_arraytostring_3_345252223_31881964709(lnv_string, (PBUnboundedStringArray)as_compare.ToUnbounded(typeof(PBString)),  new PBString("' and string not = '"), ref ls_names);
+		for(ll_counter = new PBInt(1); (PBBoolean)(ll_counter <= PBSystemFunctions.UpperBound(as_compare)); ll_counter++)
+		{
+			lstr_escaped[lstr_escaped.Extend((int)(ll_counter))] = lnv_string.of_globalreplace(lnv_string.of_globalreplace((PBString)as_compare[(int)(ll_counter)],  new PBString("~"),  new PBString("~~")),  new PBString("'"),  new PBString("~'"));
+		}
+		this.of_arraytostring_3_345252223_31881964709(lnv_string, lstr_escaped,  new PBString("' and string not = '"), ref ls_names);
 		ls_filter =  new PBString("string not = '") + ls_names +  new PBString("'");
 		lds_sys.SetFilter(ls_filter);
 		lds_sys.Filter();
@@ -490,7 +495,7 @@ class c__n_sys_arraysrv: c__n_sys_basesrv
 					lds_sys.DeleteRow(ll_found);
 				}
 			}
-			while(PBSystemFunctions.PBBool(ll_found != new PBInt(0)));
+			while(PBSystemFunctions.PBBool(ll_found > new PBInt(0)));
 			// If every row was deleted, the array is set to an empty one. This avoids reading an
 			// empty row range.
 			if(PBSystemFunctions.PBBool(lds_sys.RowCount() == new PBInt(0)))
