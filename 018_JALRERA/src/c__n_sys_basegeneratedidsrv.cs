@@ -441,6 +441,7 @@ using System.Windows.Forms;
 		if(ll_return == c__const.ok & al_increment > new PBInt(1)) {
 			if(!(itr_trans.of_execute(new PBString("ALTER SEQUENCE ") + ls_sequencename + new PBString(" INCREMENT BY ") + PBSystemFunctions.String((PBAny)(al_increment))))) {
 				ll_return = c__const.error;
+				is_lastsequence = PBString.DefaultValue;
 			}
 		}
 		if(ll_return == c__const.ok) {
