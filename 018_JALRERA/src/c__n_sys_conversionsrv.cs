@@ -855,6 +855,7 @@ internal class c__n_sys_conversionsrv : c__n_cst_conversion
                 // Time is built from the hour sum, with no wrap at 24 in this branch.
                 at_time = Sybase.PowerBuilder.PBSystemFunctions.Time((Sybase.PowerBuilder.PBInt)((Sybase.PowerBuilder.PBLong)li_hh + (Sybase.PowerBuilder.PBLong)li_hours), li_mm, new Sybase.PowerBuilder.PBInt(0));
                 lb_result = new Sybase.PowerBuilder.PBBoolean(true);
+                return lb_result;
             }
             ll_commapos = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0);
             // The first separator sign that occurs in the text decides the split.
