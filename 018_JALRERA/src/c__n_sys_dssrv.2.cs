@@ -77,7 +77,7 @@ internal partial class c__n_sys_dssrv : c__n_sys_basedssrv
             ls_coltypeprefix = Sybase.PowerBuilder.PBSystemFunctions.Left(ls_coltype, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(5));
             if (ls_coltypeprefix == new Sybase.PowerBuilder.PBString("char(") || ls_coltypeprefix == new Sybase.PowerBuilder.PBString("char"))
             {
-                ls_value = ads_base.GetItemString(al_row, ls_col);
+                ls_value = ads_base.GetItemString(al_row, ls_col, ae_buffer, new Sybase.PowerBuilder.PBBoolean(false));
             }
             else if (ls_coltypeprefix == new Sybase.PowerBuilder.PBString("decim") || ls_coltypeprefix == new Sybase.PowerBuilder.PBString("numbe") || ls_coltypeprefix == new Sybase.PowerBuilder.PBString("doubl") || ls_coltypeprefix == new Sybase.PowerBuilder.PBString("real") || ls_coltypeprefix == new Sybase.PowerBuilder.PBString("long") || ls_coltypeprefix == new Sybase.PowerBuilder.PBString("ulong"))
             {
