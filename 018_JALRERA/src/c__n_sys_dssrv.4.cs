@@ -56,6 +56,7 @@ internal partial class c__n_sys_dssrv : c__n_sys_basedssrv
 			// match whatever length or precision they declare. Exact names such as "date" or
 			// "time" are shorter than five characters and are compared as they are.
 			ls_typeprefix = PBSystemFunctions.Left(ls_coltype, new PBInt(5));
+			ls_value = PBString.DefaultValue;
 			if ((ls_typeprefix == new PBString("char(") || ls_typeprefix == new PBString("char")))
 			{
 				ls_value = ads_base.GetItemString(al_row, (PBString)as_cols[ll_col], ae_buffer, false);
