@@ -60,14 +60,14 @@ internal partial class c__n_sys_dssrv : c__n_sys_basedssrv {
                 // comparison is to pass at least one name.
                 if ((bool)c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv().of_isempty(ls_include)) {
                     lb_compare = new Sybase.PowerBuilder.PBBoolean(true);
-                } else if ((bool)(Sybase.PowerBuilder.PBSystemFunctions.Pos(ls_include, new Sybase.PowerBuilder.PBString(":") + ls_colorig + new Sybase.PowerBuilder.PBString(":")) > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
+                } else if ((bool)(Sybase.PowerBuilder.PBSystemFunctions.Pos(ls_include, new Sybase.PowerBuilder.PBString(":") + Sybase.PowerBuilder.PBSystemFunctions.Lower(ls_colorig) + new Sybase.PowerBuilder.PBString(":")) > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
                     lb_compare = new Sybase.PowerBuilder.PBBoolean(true);
                 } else {
                     lb_compare = new Sybase.PowerBuilder.PBBoolean(false);
                 }
                 // The null-is-zero setting is looked up for every column on its own, separately
                 // from the include list, and is passed through to of_arecolumnsequal.
-                lb_nulliszero = Sybase.PowerBuilder.PBSystemFunctions.Pos(ls_nulliszero, new Sybase.PowerBuilder.PBString(":") + ls_colorig + new Sybase.PowerBuilder.PBString(":")) > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0);
+                lb_nulliszero = Sybase.PowerBuilder.PBSystemFunctions.Pos(ls_nulliszero, new Sybase.PowerBuilder.PBString(":") + Sybase.PowerBuilder.PBSystemFunctions.Lower(ls_colorig) + new Sybase.PowerBuilder.PBString(":")) > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0);
                 if ((bool)lb_compare) {
                     lb_colequal = of_arecolumnsequal(ads_orig, ads_ref, ls_colorig, ls_colref, lb_nulliszero, ref ls_colinfo);
                     if ((bool)!lb_colequal) {
