@@ -107,7 +107,7 @@ class c__n_sys_parametermgr : c__n_sys_basemgr
             this.ids_meta.of_settransobject(this.itr);
         }
         // Prüfen, ob die Datenbank auf Stage ist
-        if ( this.ib_dbonstage )
+        if ( !this.ib_dbonstage )
         {
             il_tblcount = this.of_parsetoarray_3_345252223_3_877135576(c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv(), this.is_checktable, new PBString(@";"), ref lsa_tables);
             ib_boolean = new PBBoolean(true);
@@ -427,11 +427,11 @@ class c__n_sys_parametermgr : c__n_sys_basemgr
                 }
             }
         }
-        // Clearing the previous-scope markers forces the next of_retrievedataallcol to read from
+        // Resetting the previous-scope markers to "-" forces the next of_retrievedataallcol to read from
         // the database again instead of reusing the buffer from before the delete.
-        this.is_prvapp = new PBString(@"");
-        this.is_prvclient = new PBString(@"");
-        this.is_prvuser = new PBString(@"");
+        this.is_prvapp = new PBString(@"-");
+        this.is_prvclient = new PBString(@"-");
+        this.is_prvuser = new PBString(@"-");
         return ((li_rc));
     }
 
