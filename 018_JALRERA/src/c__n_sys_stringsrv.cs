@@ -356,7 +356,7 @@ internal class c__n_sys_stringsrv : c__n_cst_string
 			// line, even when it is longer than the block length.
 			if ((PBLong)li_pos <= (PBLong)new PBInt(1))
 			{
-				li_pos = (PBInt)PBSystemFunctions.Len(as_originalstring);
+				li_pos = (PBInt)(PBSystemFunctions.Len(as_originalstring) + (PBLong)new PBInt(1));
 			}
 			ls_temp = PBSystemFunctions.Left(as_originalstring, (PBLong)li_pos - (PBLong)new PBInt(1));
 			li_pos_nl = (PBInt)PBSystemFunctions.Pos(ls_temp, ls_nl);
@@ -677,9 +677,18 @@ internal class c__n_sys_stringsrv : c__n_cst_string
 			poskomma = PBSystemFunctions.Pos(ls_classic, new PBString(","), poskomma + (PBLong)new PBInt(1));
 			poslbracket = PBSystemFunctions.Pos(ls_classic, new PBString("("), posrbracket + (PBLong)new PBInt(1));
 			posrbracket = of_findrightbracket(ls_classic, poslbracket);
+			while ((bool)(poslbracket > (PBLong)new PBInt(0) & posrbracket > (PBLong)new PBInt(0) & posrbracket < poskomma))
+			{
+				poslbracket = PBSystemFunctions.Pos(ls_classic, new PBString("("), posrbracket + (PBLong)new PBInt(1));
+				posrbracket = of_findrightbracket(ls_classic, poslbracket);
+			}
 			// When the comma lies inside a bracket pair, the search goes on past that pair. For
 			// example, in "f(a,b),c" the comma at 4 is skipped and 7 is returned.
 			leftbracketlocated = poslbracket < poskomma & poskomma < posrbracket;
+			if ((bool)leftbracketlocated)
+			{
+				poskomma = posrbracket;
+			}
 		}
 		while ((bool)leftbracketlocated);
 		return poskomma;
