@@ -230,7 +230,9 @@ protected PBLong il_curpair ;
 
   // Column 1 holds the key. Find returns 0 when there is no match and a negative number on error;
   // callers treat anything not greater than 0 as "key absent".
-  ll_return = this.ids_dict.Find("#1 = '" + as_key + "'", 1, this.ids_dict.RowCount() );
+  PBString ls_key = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv().of_globalreplace(as_key, "~", "~~");
+  ls_key = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv().of_globalreplace(ls_key, "'", "~'");
+  ll_return = this.ids_dict.Find("#1 = '" + ls_key + "'", 1, this.ids_dict.RowCount() );
 
   return ll_return;
   
