@@ -69,10 +69,16 @@ internal partial class c__n_sys_transactionmgr : c__n_sys_basemgr {
 
                 if ((bool)lb_return) {
                     // Replaces only the first "%%". For LogID "ab%%cd", ll_min is 3: Left(...,2)
-                    // "ab" + user + Mid(...,5) "cd". LogID and LogPass are both rebuilt here, even
-                    // if only one of them held a placeholder.
-                    ls_logid = PBSystemFunctions.Left(atr_trans.LogID, ll_min - 1) + ls_user + PBSystemFunctions.Mid(atr_trans.LogID, ll_min + PBSystemFunctions.Len(ls_placeholder));
-                    ls_logpass = PBSystemFunctions.Left(atr_trans.LogPass, ll_max - 1) + ls_pass + PBSystemFunctions.Mid(atr_trans.LogPass, ll_max + PBSystemFunctions.Len(ls_placeholder));
+                    // "ab" + user + Mid(...,5) "cd". Only a field that held a placeholder is
+                    // rebuilt; the other keeps its value.
+                    ls_logid = atr_trans.LogID;
+                    ls_logpass = atr_trans.LogPass;
+                    if ((bool)(ll_min > 0)) {
+                        ls_logid = PBSystemFunctions.Left(atr_trans.LogID, ll_min - 1) + ls_user + PBSystemFunctions.Mid(atr_trans.LogID, ll_min + PBSystemFunctions.Len(ls_placeholder));
+                    }
+                    if ((bool)(ll_max > 0)) {
+                        ls_logpass = PBSystemFunctions.Left(atr_trans.LogPass, ll_max - 1) + ls_pass + PBSystemFunctions.Mid(atr_trans.LogPass, ll_max + PBSystemFunctions.Len(ls_placeholder));
+                    }
                     atr_trans.LogID = ls_logid;
                     atr_trans.LogPass = ls_logpass;
                 }
