@@ -25,6 +25,9 @@ internal class c__n_sys_transoracle : c__n_sys
 		Sybase.PowerBuilder.PBString ls_sqlsel = Sybase.PowerBuilder.PBString.DefaultValue;
 		Sybase.PowerBuilder.PBString ls_columns = Sybase.PowerBuilder.PBString.DefaultValue;
 		Sybase.PowerBuilder.PBString ls_rownum = Sybase.PowerBuilder.PBString.DefaultValue;
+		Sybase.PowerBuilder.PBLong li_depth = Sybase.PowerBuilder.PBLong.DefaultValue;
+		Sybase.PowerBuilder.PBLong li_pos = Sybase.PowerBuilder.PBLong.DefaultValue;
+		Sybase.PowerBuilder.PBString ls_char = Sybase.PowerBuilder.PBString.DefaultValue;
 		Sybase.PowerBuilder.PBArray lstr_columns = new Sybase.PowerBuilder.PBUnboundedStringArray();
 		Sybase.PowerBuilder.PBArray lstr_sql = new Sybase.PowerBuilder.PBUnboundedArray(typeof(c__n_cst_sqlattrib));
 
@@ -65,19 +68,36 @@ internal class c__n_sys_transoracle : c__n_sys
 			}
 			 
 
-			// Numeric literals and quoted expressions get a positional alias, e.g. the third
+			// Top-level numeric literals and unaliased quoted expressions get a positional alias, e.g. the third
 			// column "1" becomes "1 AS col0003", which gives each unnamed column a distinct name
 			// in the outer SELECT *.
 			li_count=new Sybase.PowerBuilder.PBInt(1) ;
+			li_depth=new Sybase.PowerBuilder.PBInt(0) ;
 			while(li_count <= Sybase.PowerBuilder.PBSystemFunctions.UpperBound(lstr_columns))
 			{
-				if(Sybase.PowerBuilder.PBSystemFunctions.IsNumber((Sybase.PowerBuilder.PBString)lstr_columns[li_count]))
+				li_pos=new Sybase.PowerBuilder.PBInt(1) ;
+				while(li_pos <= Sybase.PowerBuilder.PBSystemFunctions.Len((Sybase.PowerBuilder.PBString)lstr_columns[li_count]))
+				{
+					ls_char=Sybase.PowerBuilder.PBSystemFunctions.Mid((Sybase.PowerBuilder.PBString)lstr_columns[li_count], li_pos, new Sybase.PowerBuilder.PBInt(1)) ;
+					if(ls_char == "(")
+					{
+						li_depth+=new Sybase.PowerBuilder.PBInt(1) ;
+					}
+					else
+					if(ls_char == ")")
+					{
+						li_depth-=new Sybase.PowerBuilder.PBInt(1) ;
+					}
+					li_pos+=new Sybase.PowerBuilder.PBInt(1) ;
+				}
+
+				if(li_depth == new Sybase.PowerBuilder.PBInt(0) & Sybase.PowerBuilder.PBSystemFunctions.IsNumber((Sybase.PowerBuilder.PBString)lstr_columns[li_count]))
 				{
 					lstr_columns[lstr_columns.Extend((int)li_count)]=(Sybase.PowerBuilder.PBString) lstr_columns[lstr_columns.Extend((int)li_count)]+ new Sybase.PowerBuilder.PBString(" AS col000")+Sybase.PowerBuilder.PBSystemFunctions.String(li_count);
 
 				}
 				else
-				if(Sybase.PowerBuilder.PBSystemFunctions.Pos((Sybase.PowerBuilder.PBString)lstr_columns[li_count],"'") > new Sybase.PowerBuilder.PBInt(0))
+				if(li_depth == new Sybase.PowerBuilder.PBInt(0) & Sybase.PowerBuilder.PBSystemFunctions.Pos((Sybase.PowerBuilder.PBString)lstr_columns[li_count],"'") > new Sybase.PowerBuilder.PBInt(0) & Sybase.PowerBuilder.PBSystemFunctions.Pos("')", Sybase.PowerBuilder.PBSystemFunctions.Right((Sybase.PowerBuilder.PBString)lstr_columns[li_count], new Sybase.PowerBuilder.PBInt(1))) > new Sybase.PowerBuilder.PBInt(0))
 				{
 					lstr_columns[lstr_columns.Extend((int)li_count)]=(Sybase.PowerBuilder.PBString) lstr_columns[lstr_columns.Extend((int)li_count)]+ new Sybase.PowerBuilder.PBString(" AS col000")+Sybase.PowerBuilder.PBSystemFunctions.String(li_count);
 
