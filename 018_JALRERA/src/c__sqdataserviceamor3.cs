@@ -1141,14 +1141,15 @@ internal partial class c__sqdataserviceamor3 : PBApplication
 	/// </summary>
 	public static void RestoreOldSession()
 	{
-		// If no session was saved, the current session is left as it is. The application name and
-		// extension flag are still restored below.
+		// If no session was saved, the current session is left as it is. The main assembly,
+		// application name and extension flag are still restored below.
 		if (_oldSession != null)
 		{
 			PBSession.CurrentSession = _oldSession;
 		}
 		// These are the values saved on the first InitAssembly pass. InitSession does not refresh
 		// them.
+		PBSessionBase.MainAssembly = _oldAssembly;
 		PBApplication.ApplicationName = _oldAppName;
 		PBSessionBase.HasPBExtensions = _oldHasExt;
 	}
