@@ -272,7 +272,7 @@ class c__n_net_ixlano_artikel : c__n_net_stammdaten_artikel {
         // left-padded eight-character form is requested from the string service.
         if (PBSystemFunctions.IsNumber(ls_txt)) {
           ls_txt = c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_globalreplace(ls_txt, new PBString("-"), new PBString(""));
-          lnvo_str.of_right(ls_txt, (PBLong)8, new PBString("0"), new PBString(" "));
+          ls_txt = lnvo_str.of_right(ls_txt, (PBLong)8, new PBString("0"), new PBString(" "));
           an_xmlwriter.of_writeelementstring(new PBString("PZN"), ls_txt);
         }
       }
