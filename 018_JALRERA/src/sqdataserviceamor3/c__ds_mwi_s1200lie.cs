@@ -52,7 +52,7 @@ namespace sqdataserviceamor3
 				ls_liefnr =  ((c__n_cst_sqlattrib)lan_sqlattrib[1]).s_where;
 				if(!(bool)c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv().of_isempty(((c__n_cst_sqlattrib)lan_sqlattrib[1]).s_where))
 				{
-					((c__n_cst_sqlattrib)lan_sqlattrib[lan_sqlattrib.Extend((int)1)]).s_where +=  new PBString("AND LIENR = ") +  new PBString("'") + ls_liefnr_sql +  new PBString("'");
+					((c__n_cst_sqlattrib)lan_sqlattrib[lan_sqlattrib.Extend((int)1)]).s_where +=  new PBString(" AND LIENR = ") +  new PBString("'") + ls_liefnr_sql +  new PBString("'");
 				}
 				else
 				{
@@ -210,6 +210,7 @@ namespace sqdataserviceamor3
 					((c__n_cst_sqlattrib)lan_sqlattrib[lan_sqlattrib.Extend((int)1)]).s_where +=  ls_where_add;
 					this.of_assemble_1_2113381388_1_ds_426656963(this, lan_sqlattrib.ToUnbounded(typeof(c__n_cst_sqlattrib)));
 					ll_submze = this.of_retrieveandcommit(new PBString("Lieferant lesen"));
+					of_resetbeforeretrieve( new PBBoolean(true));
 					((c__n_cst_sqlattrib)lan_sqlattrib[lan_sqlattrib.Extend((int)1)]).s_where =  ls_where;
 					this.of_assemble_1_2113381388_1_ds_426656963(this, lan_sqlattrib.ToUnbounded(typeof(c__n_cst_sqlattrib)));
 					// A row for the exact client is preferred; sub-client rows are searched only
