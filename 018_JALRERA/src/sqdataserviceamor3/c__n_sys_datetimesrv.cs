@@ -875,7 +875,7 @@ namespace sqdataserviceamor3
 				li_ret = ( PBInt ) ( c__const . error ) ; 
 			}
 			li_value = of_decodemonth ( c__cdatetime . blm , ldt_fix ) ; 
-			if ( li_value != new PBInt ( 6 ) ) {
+			if ( li_value != new PBInt ( 5 ) ) {
 				Sybase.PowerBuilder.Win.PBSystemFunctions . MessageBox ( new PBString ( "Fehler" ) , new PBString ( "This.of_DecodeMonth(CDATETIME.BM, dtm_Fix)" ) ) ; 
 				li_ret = ( PBInt ) ( c__const . error ) ; 
 			}
