@@ -1192,14 +1192,14 @@ namespace sqdataserviceamor3
 			else
 			{
 				// wildcards search
-				if ((bool)ab_exactstart)
+				if (!(bool)ab_exactstart)
 				{
-					// The flag names are used inverted here. Because of the earlier stripping, for
+					// Because of the earlier stripping, for
 					// example "%abc" with both flags true becomes LIKE '%ABC'. Only the sides
-					// still flagged exact get a wildcard added.
+					// not flagged exact get a wildcard added.
 					as_value = new PBString("%") + as_value;
 				}
-				if ((bool)ab_exactend)
+				if (!(bool)ab_exactend)
 				{
 					as_value = as_value + new PBString("%");
 				}
