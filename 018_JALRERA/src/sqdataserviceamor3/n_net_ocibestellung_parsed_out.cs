@@ -28,7 +28,7 @@
             astr_gendata.l_hau = ((PBLong)(ids_s24xxkopf.GetItemNumber(new PBInt(1), "HAU")));
             astr_gendata.l_afs = ((PBLong)(ids_s24xxkopf.GetItemNumber(new PBInt(1), "AFS")));
             // Lookup runs only when AFS is set and KDN is empty. With both set, or AFS empty, the
-            // result is @const.error even though the header HAU above is kept. The single &
+            // header HAU above is kept and the result stays @const.ok. The single &
             // evaluates both calls; there is no short-circuit.
             if ((!c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv().of_isempty(astr_gendata.l_afs) & c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getconversionsrv().of_isempty(astr_gendata.l_knd))) {
                 lds_s6602aft = ((ds_mwi_s6602aft)(PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "ds_mwi_s6602aft", new PBString("")))));
@@ -46,7 +46,7 @@
                 c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_s6602aft);
             }
             else {
-                li_rc = @const.error;
+                li_rc = @const.ok;
             }
             // Taken from the header in every case, including the error paths, so callers numbering
             // new items get a start value even when HAU failed.
