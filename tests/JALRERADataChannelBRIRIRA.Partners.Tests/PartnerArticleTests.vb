@@ -22,7 +22,7 @@ Public Class PartnerArticleTests
                                  "DELETE FROM s1207lrm WHERE lie = 1801", "DELETE FROM s8205kfz WHERE srvid = 1801",
                                  "DELETE FROM s6140sta WHERE sta = 1801", "DELETE FROM s8041uni WHERE prf = 1801",
                                  "DELETE FROM x8028tad WHERE tax = '1801'", "DELETE FROM s2007abw WHERE mze = 1801",
-                                 "DELETE FROM s6025aun WHERE art = 1801", "DELETE FROM s6026alu WHERE art = 1801",
+                                 "DELETE FROM s6025aun WHERE art IN (1801, 1802)", "DELETE FROM s6026alu WHERE art = 1801",
                                  "DELETE FROM s6027bar WHERE art = 1801", "DELETE FROM s6110her WHERE her = 1801",
                                  "DELETE FROM s6115ahr WHERE art = 1801",
                                  "INSERT INTO s6700mze (mze, mat, bez) VALUES (1801, 'P18', 'Partnerhaus')",
@@ -32,10 +32,10 @@ Public Class PartnerArticleTests
                                  "INSERT INTO s1005arm (art, mze, lie, sta, uniabg, lagfakabg) VALUES (1801, 1801, 1801, 1801, '1801', 1), (1802, 1801, NULL, NULL, NULL, NULL)",
                                  "INSERT INTO s6140sta (sta, lagstat) VALUES (1801, 10)",
                                  "INSERT INTO s8205kfz (srvid, fmttyp, fmtid) VALUES (1801, 15, 16), (1801, 15, 148), (1801, 15, 146), (1801, 15, 153), (1801, 15, 154)",
-                                 "INSERT INTO s8041uni (prf, uni, uniext) VALUES (1801, '1801', 'ST')",
+                                 "INSERT INTO s8041uni (prf, uni, uniext) VALUES (1801, '1801', 'ST'), (1801, 'ST''K', 'Stueck')",
                                  "INSERT INTO x8028tad (tax, datf, datt, taxset) VALUES ('1801', '2000-01-01', '2100-01-01', 19)",
                                  "INSERT INTO s2007abw (art, mze, gdp) VALUES (1801, 1801, 10)",
-                                 "INSERT INTO s6025aun (art, sno, uni, lagfak, beweg) VALUES (1801, 1, '1801', 1, 3)",
+                                 "INSERT INTO s6025aun (art, sno, uni, lagfak, beweg) VALUES (1801, 1, '1801', 1, 3), (1802, 1, 'ST''K', 1, 3)",
                                  "INSERT INTO s6026alu (art, lie, sno, uni, lagfak, lieartnum, pzn, hst) VALUES (1801, 1801, 1, '1801', 1, 'LA-1', '01234567', 1)",
                                  "INSERT INTO s6027bar (art, lie, sno, typ, barcode, uni, lagfak) VALUES (1801, 1801, 1, 1, '01234567', '1801', 1)",
                                  "INSERT INTO s6110her (her, hidesxl) VALUES (1801, 'Hersteller AG')", "INSERT INTO s6115ahr (art, her) VALUES (1801, 1801)",
@@ -124,6 +124,16 @@ Public Class PartnerArticleTests
 
         artikel.of_parseartikel(Request("Artikel_ORBIS", "Lieferstelle", "P18", "externe_Artikelnummer", "A-9999"), mze, art)
         Assert.Contains("Kein gültiger Artikel!", artikel.of_responseartikel(mze, art))
+    End Sub
+
+    <Fact>
+    Public Sub OrbisArticleTranslatesAUnitHoldingAQuote()
+        Dim artikel As New c__n_net_orbis_artikel()
+        Dim mze As PBLong = 0, art As PBLong = 0
+        artikel.of_parseartikel(Request("Artikel_ORBIS", "Lieferstelle", "P18", "interne_Artikelnummer", "1802"), mze, art)
+        artikel.of_readschnittstellenprofil(mze, "orbis18", "geheim18")
+        Dim answer = XElement.Parse(artikel.of_responseartikel(mze, art))
+        Assert.Equal("Stueck", answer.Descendants("Gebinde").Single().Element("Schluessel_Einheit").Value)
     End Sub
 
     <Fact>
