@@ -73,6 +73,16 @@ Public Class MasterDataTests
         Assert.Equal("160", f.Ask(CommunicationDataType.ORBIS, "Bestandsdaten", "Lieferstelle", "T15", "Artikel", "1517")...<Bestand>.Value)
     End Sub
 
+    ''' <summary>A stock factor of 0, or ABG with no LAGFAKABG on the article, counts as 1.</summary>
+    <Fact>
+    Public Sub StockWithFactorZeroOrUnsetCountsAsOne()
+        AddOnFixture.Execute("DELETE FROM s1000art WHERE art = 1517", "DELETE FROM s1005arm WHERE art = 1517", "DELETE FROM s2000bes WHERE art = 1517",
+                             "INSERT INTO s1000art (art, artbez) VALUES (1517, 'Paracetamol')", "INSERT INTO s1005arm (art, mze) VALUES (1517, 1515)",
+                             "INSERT INTO s2000bes (bes, mze, art, lag, bla, mng) VALUES (151701, 1515, 1517, 1, 2, 200), (151702, 1515, 1517, 1, 3, 40), (151703, 1515, 1517, 1, 33, 20), (151704, 1515, 1517, 1, 11, -60), (151705, 1515, 1517, 1, 31, 100)")
+        Assert.Equal("160", f.Ask(CommunicationDataType.ORBIS, "Bestandsdaten", "Lieferstelle", "T15", "Artikel", "1517", "FaktorAeGe", "0")...<Bestand>.Value)
+        Assert.Equal("160", f.Ask(CommunicationDataType.ORBIS, "Bestandsdaten", "Lieferstelle", "T15", "Artikel", "1517", "FaktorAeGe", "ABG")...<Bestand>.Value)
+    End Sub
+
     ''' <summary>An assortment of the client for the partner: its articles and every unit of its houses.</summary>
     <Fact>
     Public Sub AssortmentWithArticlesAndUnits()
