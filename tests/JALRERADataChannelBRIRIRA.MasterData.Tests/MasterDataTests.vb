@@ -100,6 +100,19 @@ Public Class MasterDataTests
         Assert.Equal("Artikelsortiment unbekannt", f.Ask(CommunicationDataType.ORBIS, "ArtikelSortiment", "Kommunikationspartner", "P15", "Lieferstelle", "T15", "Artikelsortiment", "Nix")...<ReturnMessage>.Value)
     End Sub
 
+    ''' <summary>A group assortment: a suggestion for a whole house (without unit) does not hide the next one for a unit of another house.</summary>
+    <Fact>
+    Public Sub GroupAssortmentSuggestionAfterAHouseWideOne()
+        AddOnFixture.Execute("DELETE FROM s9190asm WHERE asm = 1524", "DELETE FROM s9195aha WHERE asm = 1524",
+                             "DELETE FROM s6600afs WHERE afs = 1524", "DELETE FROM s6601afm WHERE afs = 1524", "DELETE FROM s6602aft WHERE afs = 1524",
+                             "INSERT INTO s9190asm (asm, mze, asmdes, datf, datt, loe, gruppe, musesmkennz) VALUES (1524, 1515, 'Vorschlag T15', '2020-01-01', '2099-12-31', 0, 1, 1)",
+                             "INSERT INTO s6600afs (afs, mze, hau, des, anfmaw, loe, sperre, datf, datt) VALUES (1524, 1515, 1524, 'St. 24', 152401, 0, 0, '2020-01-01', '2099-12-31')",
+                             "INSERT INTO s6601afm (afs, mze, sperre, museakt, musesrvid) VALUES (1524, 1515, 0, 2, 1515)", "INSERT INTO s6602aft VALUES (1524, 1524, 1, '2020-01-01', '2099-12-31')",
+                             "INSERT INTO s9195aha VALUES (1524, 1517, 1599, NULL, 5), (1524, 1517, 1524, 1524, 7)")
+        Dim s = f.Ask(CommunicationDataType.ORBIS, "ArtikelSortiment", "Kommunikationspartner", "P15", "Lieferstelle", "T15", "Artikelsortiment", "Vorschlag T15")
+        Assert.Equal({"152401"}, s...<Zuordnung_Artikel>.<Nummer_Lieferadresse>.Select(Function(n) n.Value))
+    End Sub
+
     ''' <summary>Patients with their cases, found by case number or by name, in a house given by its number.</summary>
     <Fact>
     Public Sub PatientByCaseOrName()
