@@ -36,7 +36,7 @@ Public Class PartnerArticleTests
                                  "INSERT INTO x8028tad (tax, datf, datt, taxset) VALUES ('1801', '2000-01-01', '2100-01-01', 19)",
                                  "INSERT INTO s2007abw (art, mze, gdp) VALUES (1801, 1801, 10)",
                                  "INSERT INTO s6025aun (art, sno, uni, lagfak, beweg) VALUES (1801, 1, '1801', 1, 3), (1802, 1, 'ST''K', 1, 3)",
-                                 "INSERT INTO s6026alu (art, lie, sno, uni, lagfak, lieartnum, pzn, hst) VALUES (1801, 1801, 1, '1801', 1, 'LA-1', '01234567', 1)",
+                                 "INSERT INTO s6026alu (art, lie, sno, uni, lagfak, lieartnum, pzn, hst) VALUES (1801, 1801, 1, '1801', 1, 'LA-1', '1234567', 1)",
                                  "INSERT INTO s6027bar (art, lie, sno, typ, barcode, uni, lagfak) VALUES (1801, 1801, 1, 1, '01234567', '1801', 1)",
                                  "INSERT INTO s6110her (her, hidesxl) VALUES (1801, 'Hersteller AG')", "INSERT INTO s6115ahr (art, her) VALUES (1801, 1801)",
                                  "INSERT INTO s1200lie (lie, lienr, des, desxl, str1, plz1, ort1, cur, loe) VALUES (1801, 'L1801', 'Medbedarf', 'Medbedarf GmbH', 'Weg 1', '12345', 'Stadt', 'EUR', 0)",
