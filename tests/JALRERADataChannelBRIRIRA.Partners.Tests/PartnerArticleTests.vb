@@ -159,6 +159,16 @@ Public Class PartnerArticleTests
     End Sub
 
     <Fact>
+    Public Sub IxlanoArticlePadsASevenDigitSupplierPznToEightDigits()
+        Dim handler As New c__n_net_ixlano_artikel()
+        Dim lieferstelle As PBString = "", artnum As PBString = ""
+        handler.of_parseartikel(Request("Artikel_external", "Lieferstelle", "P18", "externe_Artikelnummer", "A-1801"), lieferstelle, artnum)
+        Dim mze = handler.of_getmandant(lieferstelle)
+        handler.of_readschnittstellenprofil(mze)
+        Assert.Equal("01234567", XElement.Parse(handler.of_responseartikel(mze, artnum)).Descendants("PZN").Single().Value)
+    End Sub
+
+    <Fact>
     Public Sub ExternalAssortmentsAnswerTheLicenceRefusalAndBehindItTheClientsRows()
         Dim sortiment = Request("ArtikelSortiment_external", "Lieferstelle", "P18")
         Assert.Contains("Lizenz 'ASANUSART'", data.of_asanusartikelsort(sortiment))
