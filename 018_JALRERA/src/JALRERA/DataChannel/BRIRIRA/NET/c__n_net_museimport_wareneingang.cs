@@ -98,15 +98,15 @@ namespace JALRERA.DataChannel.BRIRIRA.NET
 							ll_row = ads_notify.InsertRow(new PBInt(0));
 							lxml_id = lxml_list[(int) ll_x];
 							lxml_node = lxml_id.SelectSingleNode("Key");
-							if ( PBSystemFunctions.IsValid(lxml_node ))
+							if ( PBSystemFunctions.IsValid(lxml_node ) && PBSystemFunctions.IsValid(lxml_node.FirstChild))
 							{
-								// FirstChild is read without a check, so a Key or Value element
-								// with no child node throws here instead of being skipped.
+								// A Key or Value element with no child node is skipped and leaves
+								// that column unset.
 								ls_data = (PBString)lxml_node.FirstChild.Value;
 								ads_notify.SetItem(ll_row, "Key", ls_data);
 							}
 							lxml_node = lxml_id.SelectSingleNode("Value");
-							if ( PBSystemFunctions.IsValid(lxml_node ))
+							if ( PBSystemFunctions.IsValid(lxml_node ) && PBSystemFunctions.IsValid(lxml_node.FirstChild))
 							{
 								ls_data = (PBString)lxml_node.FirstChild.Value;
 								ads_notify.SetItem(ll_row, "Value", ls_data);
