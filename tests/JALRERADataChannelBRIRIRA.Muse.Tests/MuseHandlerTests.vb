@@ -110,6 +110,10 @@ Public Class MuseHandlerTests
       Dim answer = CStr(CType(out(1), PBString))
       Assert.Contains("<Bestellnummer>" & bes & "</Bestellnummer>", answer)
       Assert.Contains("<Menge>4.0000</Menge>", answer)
+      Assert.Contains("<Anlagebenutzer>anna</Anlagebenutzer>", answer)
+      ' a delivery address filter keeps the lines of its station (anfmaw 17)
+      Assert.Equal(1, Handle(c__n_net_muse.constmode_exportoffenebestellung, Request("OffeneBestellungen", "FALSE", "Lieferstelle", "M1701", "Bestellnummer", bes, "Lieferadresse", "17"), out, err))
+      Assert.Contains("<Bestellnummer>" & bes & "</Bestellnummer>", CStr(CType(out(1), PBString)))
       Assert.Equal(-1, Handle(c__n_net_muse.constmode_exportoffenebestellung, Request("OffeneBestellungen", "FALSE", "Lieferstelle", "NOCLIENT"), out, err))
       Assert.Contains("NOCLIENT", err)
     End SyncLock
