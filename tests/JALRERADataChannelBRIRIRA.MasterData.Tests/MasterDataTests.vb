@@ -64,6 +64,19 @@ Public Class MasterDataTests
         Assert.Equal("Artikel nicht gefunden", f.Ask(CommunicationDataType.ORBIS, "Artikel", "Lieferstelle", "T15", "Artikel", "1516")...<ReturnMessage>.Value)
     End Sub
 
+    ''' <summary>A MUSEG3 partner gets the G3 format: the ingredient by its key, an article without medication unit type answered too.</summary>
+    <Fact>
+    Public Sub ArticleInTheG3Format()
+        AddOnFixture.Execute("DELETE FROM s1000art WHERE art = 1524", "DELETE FROM s1005arm WHERE art = 1524", "DELETE FROM s6095agn WHERE art = 1524",
+                             "INSERT INTO s1000art (art, artnum, artbez, artcod, uni) VALUES (1524, 'A1524', 'Paracetamol 500 mg', 'PCM 500', 'STK')",
+                             "INSERT INTO s1005arm (art, mze) VALUES (1524, 1515)",
+                             "INSERT INTO s6090gen (gen, mat, des) VALUES (1524, 'PCM', 'Paracetamol') ON CONFLICT DO NOTHING",
+                             "INSERT INTO s6095agn VALUES (1524, 1524, 500, 'mg', 'WST')")
+        Dim a = f.Ask(CommunicationDataType.MUSEG3, "Artikel", "Lieferstelle", "T15", "Artikel", "1524")
+        Assert.Equal("Paracetamol 500 mg", a...<Artikelbezeichnung>.Value)
+        Assert.Equal("1524", a...<Wirkstoff>.<Key>.Value)
+    End Sub
+
     ''' <summary>The stock of an article: invoiced and delivered postings less those being picked; orders do not count.</summary>
     <Fact>
     Public Sub StockOfAnArticle()
