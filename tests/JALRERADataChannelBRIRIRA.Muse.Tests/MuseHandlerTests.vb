@@ -91,6 +91,8 @@ Public Class MuseHandlerTests
         Assert.Equal(20, CInt(Sql("SELECT status FROM s8840zok WHERE paket = ?", paket)))
         Assert.Equal(-1, Handle(c__n_net_muse.constmode_importwareneingang, Request("WareneingangChecked", "TRUE", "Paketnummer", CStr(paket)), out, err))
         Assert.Contains("verbuchen", err)
+        ' an empty Value element is read as no value (not booking), not as a fault
+        Assert.Equal(1, Handle(c__n_net_muse.constmode_importwareneingang, Request("WareneingangChecked", "TRUE", "Paketnummer", CStr(paket), "verbuchen", ""), out, err))
     End SyncLock
   End Sub
   <Fact>
@@ -129,6 +131,8 @@ Public Class MuseHandlerTests
       Assert.Equal(1, Handle(c__n_net_muse.constmode_notifyediwareneingang, Request("EDIWareneingang", "TRUE", "Lieferstelle", "M1701"), out, err))
       Assert.Contains("<Notify>false</Notify>", CStr(CType(out(1), PBString)))
       Assert.Equal(1, Handle(c__n_net_muse.constmode_notifyediwareneingang, Request("EDIWareneingang", "TRUE", "Lieferstelle", "NOCLIENT"), out, err))
+      Assert.Equal(0, out.GetSize())
+      Assert.Equal(1, Handle(c__n_net_muse.constmode_notifyediwareneingang, Request("EDIWareneingang", "TRUE", "Lieferstelle", ""), out, err))
       Assert.Equal(0, out.GetSize())
       Dim answer = "<Response><Type>EDIWareneingang</Type><Return>1</Return><Data><Beleg><Lieferstelle>{0}</Lieferstelle><LieferantSchluessel>1701</LieferantSchluessel>" &
                    "<LieferscheinID>" & ls & "</LieferscheinID><Belegdatum>2026-12-01</Belegdatum><Position><Nr>1</Nr><interne_Artikelnummer>17001</interne_Artikelnummer>" &
