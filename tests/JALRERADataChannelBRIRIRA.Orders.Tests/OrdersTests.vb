@@ -180,7 +180,7 @@ Public Class OrdersTests
                       "INSERT INTO s6602aft VALUES (1602, 16, 1, '2000-01-01', '2999-12-31'); INSERT INTO s1000art (art, artnum) VALUES (1601, 'T16A'); INSERT INTO s1005arm (art, mze) VALUES (1601, 1601)")
         Using run As New OrdersRun(Archive)
             File.WriteAllText(Path.Combine(run.MuseFolder, "Umbuchung_T16U1.xml"),
-                <Response><Return>1</Return><Data><Umbuchung><interne_Artikelnummer>1601</interne_Artikelnummer><Menge>5</Menge><Hausnummer>H16</Hausnummer>
+                <Response><Return>1</Return><Data><Umbuchung><interne_Artikelnummer>1601</interne_Artikelnummer><Chargennummer></Chargennummer><Menge>5</Menge><Hausnummer>H16</Hausnummer>
                     <Nummer_Lieferadresse_Quelle>4711</Nummer_Lieferadresse_Quelle><Nummer_Lieferadresse_Ziel>4712</Nummer_Lieferadresse_Ziel>
                     <DokumentationsID_Quelle>T16Q1</DokumentationsID_Quelle><Unterzeichnungszeitpunkt_Ziel>2026-12-14T11:00:00</Unterzeichnungszeitpunkt_Ziel>
                 </Umbuchung></Data></Response>.ToString())
