@@ -3,7 +3,7 @@ using Sybase.PowerBuilder;
 
 /// <summary>
 /// The datetime and decimal forms of of_retrievearray (the long and string forms are in
-/// c__n_sys_dssrv.5.cs and Sybase.PowerBuilder.PBGrouped.cs), called through
+/// c__n_sys_dssrv.RetrieveArrayLongAndString.cs and Sybase.PowerBuilder.PBGrouped.cs), called through
 /// of_retrievearray_6_709211765_61696271445 and of_retrievearraydecimal_6_10311805004801.
 /// </summary>
 internal partial class c__n_sys_dssrv

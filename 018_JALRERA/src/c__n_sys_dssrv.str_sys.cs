@@ -2,7 +2,7 @@ using Sybase.PowerBuilder;
 
 /// <summary>
 /// The one-value structures that c__n_sys_dssrv.of_arecolumnsequal (n_sys_dssrv.cs) reads the
-/// column data of two datastores into, made like c__str_sys_date (c__n_sys_dssrv.6.cs).
+/// column data of two datastores into, made like c__str_sys_date (c__n_sys_dssrv.AreEqualAndConstructor.cs).
 /// </summary>
 internal partial class c__n_sys_dssrv
 {
