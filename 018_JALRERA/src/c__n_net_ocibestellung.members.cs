@@ -2,7 +2,7 @@ using Sybase.PowerBuilder;
 
 /// <summary>
 /// The instance variables, constants and call forwarders of c__n_net_ocibestellung that its
-/// other parts (c__n_net_ocibestellung.cs ... .5.cs and the parts in Bririra/net and
+/// other parts (c__n_net_ocibestellung.cs, .ParseAndBuild.cs, .FillPositionData.cs, .InsertPosition.cs, .PriceCheckAndTexts.cs and the parts in Bririra/net and
 /// sqdataserviceamor3) use but none of them declares.
 /// </summary>
 internal partial class c__n_net_ocibestellung
