@@ -75,6 +75,7 @@ internal partial class c__n_sys_dssrv : c__n_sys_basedssrv
             // Only the first five characters of colType are compared. "char(" covers char(n), and
             // "datet" covers datetime, so "date" matches only an exact date type.
             ls_coltypeprefix = Sybase.PowerBuilder.PBSystemFunctions.Left(ls_coltype, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(5));
+            ls_value = Sybase.PowerBuilder.PBString.DefaultValue;
             if (ls_coltypeprefix == new Sybase.PowerBuilder.PBString("char(") || ls_coltypeprefix == new Sybase.PowerBuilder.PBString("char"))
             {
                 ls_value = ads_base.GetItemString(al_row, ls_col, ae_buffer, new Sybase.PowerBuilder.PBBoolean(false));
