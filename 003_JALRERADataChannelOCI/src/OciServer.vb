@@ -141,7 +141,6 @@ Public Class OciServer
             If GetParams(request.QueryString, headParams, posMap) Then
 
 
-                Dim a = System.Reflection.Assembly.GetAssembly(Me.GetType)
                 Dim sFile As String = Path.Combine(Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().CodeBase).AbsolutePath), "oci_ok.html")
                 Dim bShowAnswer = File.Exists(sFile)
 
@@ -263,7 +262,6 @@ Public Class OciServer
                 ' The length counts UTF-8 bytes, not characters, for example "ü" counts as 2. It
                 ' must be set before the request stream is opened.
                 .ContentLength = bytes.Length
-                Dim nItimeout As Long = .Timeout
             End With
 
             With request
