@@ -129,7 +129,7 @@ Public Class OciServer
 
     Private Sub OnProcessRequest(request As HttpRequest, ByRef response As String, ByRef contentType As String)
         Try
-            Dim mp As New DataNode()
+            Dim pageModel As New DataNode()
             Dim httpParams = System.Web.HttpUtility.ParseQueryString(request.QueryString)
             Dim headParams As New Dictionary(Of String, String)
             Dim posMap As New Dictionary(Of Int32, Dictionary(Of String, String))
@@ -162,7 +162,7 @@ Public Class OciServer
                 ' {0} receives the header IDs and {1} the positions. The template holds no other
                 ' braces, and the values go in as format arguments, so braces in the data cannot
                 ' break String.Format.
-                Dim s = <Request>
+                Dim requestTemplate = <Request>
                             <User>
                                 <login>ociuser</login>
                                 <password>PASSWORD</password>
@@ -175,11 +175,11 @@ Public Class OciServer
   </Data>
                         </Request>.ToString
 
-                Dim headerData As New Text.StringBuilder()
+                Dim positionsXml As New Text.StringBuilder()
 
                 Log.InfoFormat("{0}={1}", httpParams.AllKeys(0), httpParams(0))
-                mp("ORDERID") = httpParams(0)
-                Dim posList = mp.NewList("Positions")
+                pageModel("ORDERID") = httpParams(0)
+                Dim posList = pageModel.NewList("Positions")
 
                 Dim sHead As String = ""
                 ' Every key that is not an item field lands here, so the order id key is also sent
@@ -195,8 +195,8 @@ Public Class OciServer
                 Next
 
                 For Each pos In posMap.Keys
-                    headerData.AppendLine("    <Position>")
-                    Dim posNode = mp.NewListElement(posList)
+                    positionsXml.AppendLine("    <Position>")
+                    Dim posNode = pageModel.NewListElement(posList)
 
                     For Each fld In posMap(pos).Keys
                         Dim value As String = EncodeForXml(posMap(pos)(fld))
@@ -204,24 +204,24 @@ Public Class OciServer
                         ' encoded to stay valid XML element names.
                         Dim elementName As String = System.Xml.XmlConvert.EncodeLocalName(fld)
                         Dim fldxml = $"      <{elementName}>{value}</{elementName}>"
-                        headerData.AppendLine(fldxml)
+                        positionsXml.AppendLine(fldxml)
                         Log.InfoFormat("{0}={1}", fld, value)
                         ' The template model receives the XML-escaped value, not the raw one.
                         posNode(fld) = value
                     Next
-                    headerData.AppendLine("    </Position>")
+                    positionsXml.AppendLine("    </Position>")
                 Next
 
                 ' Set after the loop so the count covers every position.
-                mp("Positions.Count") = posList.Count
+                pageModel("Positions.Count") = posList.Count
 
 
-                Dim doc = String.Format(s, sHead, headerData.ToString)
+                Dim doc = String.Format(requestTemplate, sHead, positionsXml.ToString)
                 Log.Info(doc)
                 If bShowAnswer Then
                     ' The page is rendered before forwarding. The browser's answer does not depend
                     ' on whether the order server accepted the request.
-                    response = New Stubble.Core.Builders.StubbleBuilder().Build().Render(File.ReadAllText(sFile), mp)
+                    response = New Stubble.Core.Builders.StubbleBuilder().Build().Render(File.ReadAllText(sFile), pageModel)
                 End If
 
                 Dim sResponse As String = ""
