@@ -1393,8 +1393,8 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
         ' here, and its positions are not saved.
         SyncLock syncobj
             Try
-                Me.m_nvwals = New n_net_warenabgangslieferscheine()
-                Me.m_nvwals.of_setkommunikationspartner(sKompartner)
+                Me.m_warenabgangslieferscheine = New n_net_warenabgangslieferscheine()
+                Me.m_warenabgangslieferscheine.of_setkommunikationspartner(sKompartner)
                 Return True
             Catch ex As Exception
                 Return False
@@ -1402,7 +1402,7 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
         End SyncLock
     End Function
 
-    Private m_nvwals As n_net_warenabgangslieferscheine
+    Private m_warenabgangslieferscheine As n_net_warenabgangslieferscheine
 
     ''' <summary>
     ''' Without a preceding Begin nothing is added and the result is False. nVerbrauchID is
@@ -1411,12 +1411,12 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
     Public Function PutWarenabgangslieferschein(sLieferstelle As String, sXmlPosition As String, ByRef nVerbrauchID As Integer) As Boolean
         SyncLock syncobj
             Try
-                If Not Me.m_nvwals Is Nothing Then
+                If Not Me.m_warenabgangslieferscheine Is Nothing Then
                     ' The backend expects a whole document, so the fragment is wrapped. For
                     ' example, "<X/>" becomes the XML declaration, a CRLF, then
                     ' "<Response><Data><X/></Data></Response>".
                     sXmlPosition = "<?xml version=""1.0"" encoding=""utf-8""?>" & vbCrLf & "<Response><Data>" & sXmlPosition & "</Data></Response>"
-                    Me.m_nvwals.of_addposition(sXmlPosition, sLieferstelle, nVerbrauchID)
+                    Me.m_warenabgangslieferscheine.of_addposition(sXmlPosition, sLieferstelle, nVerbrauchID)
                     Return True
                 End If
             Catch ex As Exception
@@ -1433,11 +1433,11 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
     Public Function EndWarenabgangslieferschein() As Boolean
         SyncLock syncobj
             Try
-                If Not Me.m_nvwals Is Nothing Then
-                    If Me.m_nvwals.of_validate() <> -1 Then
-                        Me.m_nvwals.of_save()
-                        Me.m_nvwals.Dispose()
-                        Me.m_nvwals = Nothing
+                If Not Me.m_warenabgangslieferscheine Is Nothing Then
+                    If Me.m_warenabgangslieferscheine.of_validate() <> -1 Then
+                        Me.m_warenabgangslieferscheine.of_save()
+                        Me.m_warenabgangslieferscheine.Dispose()
+                        Me.m_warenabgangslieferscheine = Nothing
                         Return True
                     End If
                 End If
