@@ -579,27 +579,26 @@ Public Class ZENTENOR3AppDomainWrapper
 
                 ' Each inventory needs at least one Positionen element. Without one, nav(0)
                 ' throws, and that inventory is logged and skipped.
-                For Each a As XmlNode In nav(0).ChildNodes
+                For Each posNode As XmlNode In nav(0).ChildNodes
                     Dim kostpos As New n_net_kostenstelleninventur_parm()
-                    Dim anfmitglied As String = XmlHelper.GetValue(a.Item("interne_Artikelnummer"), "")
-                    Dim Laeng As Double = XmlHelper.GetValueInt(a.Item("Menge"), 0)
-                    Dim arztid As String = XmlHelper.GetValue(a.Item("Bemerkungstext"), "")
-                    Dim zaehler As String = XmlHelper.GetValue(a.Item("Zaehler"), "")
-                    Dim freitext As String = XmlHelper.GetValue(a.Item("Freitext"), "")
-                    Dim stlnr As String = XmlHelper.GetValue(a.Item("Nummer"), "")
+                    Dim interneArtikelnummer As String = XmlHelper.GetValue(posNode.Item("interne_Artikelnummer"), "")
+                    Dim menge As Double = XmlHelper.GetValueInt(posNode.Item("Menge"), 0)
+                    Dim bemerkungstext As String = XmlHelper.GetValue(posNode.Item("Bemerkungstext"), "")
+                    Dim zaehler As String = XmlHelper.GetValue(posNode.Item("Zaehler"), "")
+                    Dim freitext As String = XmlHelper.GetValue(posNode.Item("Freitext"), "")
+                    Dim nummer As String = XmlHelper.GetValue(posNode.Item("Nummer"), "")
                     ' Convert.ToInt32 on a Decimal rounds half to even: 2.5 gives 2 and 3.5
                     ' gives 4. Values outside the Int32 range throw.
-                    Dim lagfak As Integer = Convert.ToInt32(XmlHelper.GetValueDecimal(a.Item("Faktor_Grundeinheit")))
-                    Dim uni As String = XmlHelper.GetValue(a.Item("Schluessel_Einheit"), "")
-                    Dim stlnrInt As Integer = 0
+                    Dim lagfak As Integer = Convert.ToInt32(XmlHelper.GetValueDecimal(posNode.Item("Faktor_Grundeinheit")))
+                    Dim uni As String = XmlHelper.GetValue(posNode.Item("Schluessel_Einheit"), "")
+                    Dim posnummer As Integer = 0
                     ' An empty Nummer gives position 0. A non-numeric one throws
                     ' FormatException, which the general catch logs. That inventory is then
                     ' skipped and rc keeps its previous value.
-                    If stlnr <> "" Then
-                        stlnrInt = Integer.Parse(stlnr)
+                    If nummer <> "" Then
+                        posnummer = Integer.Parse(nummer)
                     End If
                     'positionsnummer
-                    'arztid -> Bemerkungstext
                     'freitext -> Freitext
 
                     kostpos.of_setlieferstelle(lieferstelle)
@@ -608,13 +607,13 @@ Public Class ZENTENOR3AppDomainWrapper
 
                     kostpos.of_setbelegnummer(belegnummer)
                     kostpos.of_setbelnrext(externebelegnummer)
-                    kostpos.of_setposnummer(stlnrInt)
+                    kostpos.of_setposnummer(posnummer)
 
-                    kostpos.of_setinterneartikelnummer(anfmitglied)
+                    kostpos.of_setinterneartikelnummer(interneArtikelnummer)
                     kostpos.of_setfreitext(freitext)
 
-                    kostpos.of_setmenge(Laeng) '->Menge
-                    kostpos.of_setbemerkungstext(arztid)
+                    kostpos.of_setmenge(menge)
+                    kostpos.of_setbemerkungstext(bemerkungstext)
                     kostpos.of_setlagfak(lagfak)
                     kostpos.of_setuni(uni)
                     kostpos.of_setzaehler(zaehler)
