@@ -1272,10 +1272,9 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
         Dim rc As Integer
         SyncLock syncobj
             Try
-                Dim sSend As String = xmlIn
                 ' The full XML is written to the log before the call.
                 Log.ExecuteInfo(String.Format("BeforeExecute:sXml={0}", xmlIn), "", "")
-                rc = Me.ZENTENOR3NET.of_execute(CInt(partnerID), kommpartner, sSend, xmlResultArr, nResultCount, sError, sProtokolXml)
+                rc = Me.ZENTENOR3NET.of_execute(CInt(partnerID), kommpartner, xmlIn, xmlResultArr, nResultCount, sError, sProtokolXml)
                 ' An exception after of_execute has returned is logged, and the rc already
                 ' received is still returned.
                 If xmlResultArr.Count = 1 Then
@@ -1308,11 +1307,8 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
         Dim sRes As String
         SyncLock syncobj
             Try
-                Dim sSend As String
-
-                sSend = xmlIn
                 Log.ExecuteInfo(String.Format("BeforeExecute:XmlIn={0}", xmlIn), "", "")
-                rc = Me.ZENTENOR3NET.of_execute(CInt(partnerID), kommpartner, sSend, xmlOut, sRes)
+                rc = Me.ZENTENOR3NET.of_execute(CInt(partnerID), kommpartner, xmlIn, xmlOut, sRes)
                 Log.ExecuteInfo(String.Format("AfterExecute:rc={0}, xmlOut={1}, xmlError={2}",
                                                 rc, xmlOut, sRes), "", "")
             Catch ex As Exception
