@@ -1021,13 +1021,13 @@ Public Class ZENTENOR3AppDomainWrapper
             Try
                 ' Empty or non-numeric ids give 0. CLng rounds half to even, so "2.5" gives 2.
                 ' A value outside the Int32 range makes CInt throw, and the result is Nothing.
-                Dim lsmasg As Long = 0
+                Dim nArtSortId As Long = 0
                 If sArtSortId <> "" Then
                     If IsNumeric(sArtSortId) Then
-                        lsmasg = CLng(sArtSortId)
+                        nArtSortId = CLng(sArtSortId)
                     End If
                 End If
-                Return Me.ZENTENOR3NET.of_getartikelsortiment(Kommpartner, mandant, asmdes, CInt(lsmasg))
+                Return Me.ZENTENOR3NET.of_getartikelsortiment(Kommpartner, mandant, asmdes, CInt(nArtSortId))
             Catch ex As Exception
                 PBErrorHandling(ex)
                 Return Nothing
