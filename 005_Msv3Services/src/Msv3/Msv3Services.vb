@@ -186,9 +186,9 @@ Public Class Msv3Services
 		Dim https As New HttpsTransportBindingElement()
 		' WCF requires MaxBufferSize to equal MaxReceivedMessageSize in buffered transfer mode, so
 		' both are raised to Int32.MaxValue together.
-		https.MaxReceivedMessageSize = 2147483647
+		https.MaxReceivedMessageSize = Int32.MaxValue
 		https.MaxBufferSize = Int32.MaxValue
-		https.MaxBufferPoolSize = 2147483647
+		https.MaxBufferPoolSize = Int32.MaxValue
 		https.AuthenticationScheme = System.Net.AuthenticationSchemes.Basic
 
 		' Message encoding
