@@ -27,19 +27,19 @@ Public Class RequestControl
 
     Public Property Request() As String
         Get
-            Dim txtBoxC As TextBox = CurrentRequestTextBox()
+            Dim requestTextBox As TextBox = CurrentRequestTextBox()
 
-            If Not txtBoxC Is Nothing Then
-                Return txtBoxC.Text
+            If Not requestTextBox Is Nothing Then
+                Return requestTextBox.Text
             Else
                 Return ""
             End If
         End Get
         Set(ByVal value As String)
-            Dim txtBoxC As TextBox = CurrentRequestTextBox()
+            Dim requestTextBox As TextBox = CurrentRequestTextBox()
 
-            If Not txtBoxC Is Nothing Then
-                txtBoxC.Text = value
+            If Not requestTextBox Is Nothing Then
+                requestTextBox.Text = value
             End If
         End Set
     End Property
