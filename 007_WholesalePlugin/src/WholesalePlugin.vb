@@ -64,7 +64,7 @@ Public Class WholesalePlugin
 
     Public Sub DoStartWolesaleProxy()
         Try
-            System.Net.ServicePointManager.SecurityProtocol = CType(3072, System.Net.SecurityProtocolType)
+            System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
 
             If m_wp Is Nothing Then
                 m_wp = New WholesaleProxy
