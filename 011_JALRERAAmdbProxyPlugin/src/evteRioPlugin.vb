@@ -220,7 +220,7 @@ Public Class evteRioPlugin
         ' This is process-wide and replaces, rather than adds to, the enabled protocols, so
         ' every outgoing HTTPS connection in the host is limited to TLS 1.2. It is set in Init
         ' so it is in force before the background start opens any connection.
-        Net.ServicePointManager.SecurityProtocol = DirectCast(Net.SecurityProtocolType.Tls12, Net.SecurityProtocolType)
+        Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
         Common.Log.Info("SecurityProtocol: " & Me.GetType().FullName & ":" & Net.ServicePointManager.SecurityProtocol.ToString() & " in use")
     End Sub
 
