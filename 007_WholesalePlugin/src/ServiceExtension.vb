@@ -141,7 +141,7 @@ Public Module ServiceExtension
 
         binding = CreateBinding(sOnSiteProxyServerAddress, nOnSiteProxyServerPort)
 
-        port = New WebServiceBestandsabfrageApothekePortClient(CType(binding, Channels.Binding), New EndpointAddress(endpointUrl))
+        port = New WebServiceBestandsabfrageApothekePortClient(binding, New EndpointAddress(endpointUrl))
 
         Dim address = New EndpointAddress(endpointUrl)
         port.Endpoint.Address = address
@@ -170,7 +170,7 @@ Public Module ServiceExtension
 
         binding = CreateBinding(sOnSiteProxyServerAddress, nOnSiteProxyServerPort)
 
-        port = New WebServiceBestellungApothekePortClient(CType(binding, Channels.Binding), New EndpointAddress(endpointUrl))
+        port = New WebServiceBestellungApothekePortClient(binding, New EndpointAddress(endpointUrl))
 
         Dim address = New EndpointAddress(endpointUrl)
         port.Endpoint.Address = address
