@@ -957,7 +957,6 @@ Public Class WholesaleHandler
         ' unknown name throws here and aborts the whole order.
         auftrag.Auftragsart = [Enum].Parse(GetType(Msv3.Services.Bestellen.Auftragsart), bestellPos.Elements("Auftragsart").Value.ToUpper())
 
-        ' auszuführende Logic aus Ticket SRV-929
         auftrag.Auftragskennung = Xmltools.ToXDocument(doc).Elements("Request").Elements("OrderIDPrefix").Value
 
         old_guid = current_guid
@@ -1027,7 +1026,6 @@ Public Class WholesaleHandler
         auftrag.AuftragsSupportID = bestSuppId
         auftrag.Auftragsart = [Enum].Parse(GetType(Msv3.Services.V2Bestellen.Auftragsart), bestellPos.Elements("Auftragsart").Value.ToUpper())
 
-        ' auszuführende Logic aus Ticket SRV-929
         auftrag.Auftragskennung = Xmltools.ToXDocument(doc).Elements("Request").Elements("OrderIDPrefix").Value
 
         old_guid = current_guid
