@@ -208,8 +208,8 @@ Public Class SolraroHandler
 
             For Each l In document2.<Request>.<Details>.<Position>
                 Dim PharmaCentralNumber As String = l.Element("DrugCode").Value
-                Dim MenuItemNumber As String = l.Element("Quantity").Value
-                querypositions.Add(New Position() With {.DrugCode = PharmaCentralNumber, .Quantity = Decimal.Parse(MenuItemNumber, Globalization.CultureInfo.InvariantCulture)})
+                Dim QuantityText As String = l.Element("Quantity").Value
+                querypositions.Add(New Position() With {.DrugCode = PharmaCentralNumber, .Quantity = Decimal.Parse(QuantityText, Globalization.CultureInfo.InvariantCulture)})
             Next
         Catch ex As Exception
             Return Xmltools.ResultErrorXml("Bestandsabfrage", "SOLRARO", ex.Message)
@@ -295,7 +295,7 @@ Public Class SolraroHandler
         Dim posXml_Request As XElement = Nothing
         Try
             Dim PharmaCentralNumber = artikelPos.pzn.ToString("D8")
-            Dim MenuItemNumber = artikelPos.wunschMenge
+            Dim Quantity = artikelPos.wunschMenge
             Dim DefectId = artikelPos.defektGrundId
             Dim DefectIdStr = ""
             If DefectId IsNot Nothing Then
@@ -306,7 +306,7 @@ Public Class SolraroHandler
 
             posXml_Request = <Position>
                                      <DrugCode><%= PharmaCentralNumber %></DrugCode>
-                                     <Quantity><%= MenuItemNumber %></Quantity>
+                                     <Quantity><%= Quantity %></Quantity>
                                      <FaultID><%= DefectIdStr %></FaultID>
                                      <Fault><%= DefectText %></Fault>
                                  </Position>
@@ -346,8 +346,8 @@ Public Class SolraroHandler
 
             For Each l In document2.<Request>.<Details>.<Position>
                 Dim PharmaCentralNumber As String = l.Element("DrugCode").Value
-                Dim MenuItemNumber As String = l.Element("Quantity").Value
-                querypositions.Add(New Position() With {.DrugCode = PharmaCentralNumber, .Quantity = Decimal.Parse(MenuItemNumber, Globalization.CultureInfo.InvariantCulture)})
+                Dim QuantityText As String = l.Element("Quantity").Value
+                querypositions.Add(New Position() With {.DrugCode = PharmaCentralNumber, .Quantity = Decimal.Parse(QuantityText, Globalization.CultureInfo.InvariantCulture)})
             Next
         Catch ex As Exception
             Return Xmltools.ResultErrorXml("Bestellung", "SOLRARO", ex.Message)
@@ -437,7 +437,7 @@ Public Class SolraroHandler
         Dim posXml_Request As XElement = Nothing
         Try
             Dim PharmaCentralNumber = artikelPos.pzn.ToString("D8")
-            Dim MenuItemNumber = artikelPos.wunschMenge
+            Dim Quantity = artikelPos.wunschMenge
             Dim DefectId = artikelPos.defektGrundId
             Dim DefectIdStr = ""
             If DefectId IsNot Nothing Then
@@ -447,7 +447,7 @@ Public Class SolraroHandler
 
             posXml_Request = <Position>
                                      <DrugCode><%= PharmaCentralNumber %></DrugCode>
-                                     <Quantity><%= MenuItemNumber %></Quantity>
+                                     <Quantity><%= Quantity %></Quantity>
                                      <FaultID><%= DefectIdStr %></FaultID>
                                      <Fault><%= DefectText %></Fault>
                                  </Position>
