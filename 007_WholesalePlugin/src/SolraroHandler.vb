@@ -167,15 +167,15 @@ Public Class SolraroHandler
     Public Shared Sub SetConfigurationDetails(node As XmlNode)
 
 
-        Dim retval As String
+        Dim systemId As String
         SyncLock (m_sIniFile)
             Dim ini As IniFile = New IniFile(m_sIniFile)
             Dim nh As NodeHelper = New NodeHelper(node)
 
             'Save GLOBAL
             Dim header = New NodeHelper(nh, "Header")
-            retval = header.String("SystemID")
-            ini.WriteString("Header", "SystemID", retval)
+            systemId = header.String("SystemID")
+            ini.WriteString("Header", "SystemID", systemId)
 
             'Save Einzelsetups
             Dim setup = nh.Nodes("Details/Setup")
@@ -227,17 +227,17 @@ Public Class SolraroHandler
             Dim query = New List(Of BestandsabfrageApothekeArtikelRequest)
             queries.Add(query)
             Dim nCount As Integer = 0
-            For Each querylist In querypositions
+            For Each queryPosition In querypositions
                 If nCount = 50 Then
                     query = New List(Of BestandsabfrageApothekeArtikelRequest)
                     queries.Add(query)
                     nCount = 0
                 End If
 
-                Dim fd = New BestandsabfrageApothekeArtikelRequest()
-                fd.pzn = CLng(querylist.DrugCode)
-                fd.wunschMenge = Convert.ToInt32(querylist.Quantity)
-                query.Add(fd)
+                Dim artikelRequest = New BestandsabfrageApothekeArtikelRequest()
+                artikelRequest.pzn = CLng(queryPosition.DrugCode)
+                artikelRequest.wunschMenge = Convert.ToInt32(queryPosition.Quantity)
+                query.Add(artikelRequest)
                 nCount += 1
             Next
 
@@ -365,17 +365,17 @@ Public Class SolraroHandler
             Dim query = New List(Of BestellungApothekeArtikelRequest)
             queries.Add(query)
             Dim nCount As Integer = 0
-            For Each querylist In querypositions
+            For Each queryPosition In querypositions
                 If nCount = 50 Then
                     query = New List(Of BestellungApothekeArtikelRequest)
                     queries.Add(query)
                     nCount = 0
                 End If
 
-                Dim fd = New BestellungApothekeArtikelRequest()
-                fd.pzn = CLng(querylist.DrugCode)
-                fd.wunschMenge = Convert.ToInt32(querylist.Quantity)
-                query.Add(fd)
+                Dim artikelRequest = New BestellungApothekeArtikelRequest()
+                artikelRequest.pzn = CLng(queryPosition.DrugCode)
+                artikelRequest.wunschMenge = Convert.ToInt32(queryPosition.Quantity)
+                query.Add(artikelRequest)
                 nCount += 1
             Next
 
