@@ -95,7 +95,7 @@ Public Class WholesaleProxy
     ''' <param name="qs"></param>
     ''' <returns>Nachricht als XML</returns>
     Public Function ProcessRequest(qs) As String
-        Dim verbindungstestPfort As Integer() = {RequestType.GetConfiguration, RequestType.SetConfiguration, RequestType.Ping}
+        Dim ohneVerbindungstest As Integer() = {RequestType.GetConfiguration, RequestType.SetConfiguration, RequestType.Ping}
         Dim nRequestType As WholesaleProxy.RequestType
         Dim doc As XmlDocument = New XmlDocument
         doc.XmlResolver = Nothing
@@ -110,7 +110,7 @@ Public Class WholesaleProxy
             nRequestType = GetRequestType(doc)
             Log.Info(String.Format("Eingehender Request vom Typ '{0}' ausgeführt.", nRequestType.ToString))
 
-            If Not verbindungstestPfort.Contains(nRequestType) Then
+            If Not ohneVerbindungstest.Contains(nRequestType) Then
                 If (GetPartnerType(doc) = "msv3") Then
                     Log.Info(String.Format("Es wird ein vorangestellter Verbindungstest für den Requesttyp '{0}' ausgeführt.", nRequestType.ToString))
                     PingPartner(doc, nRequestType)
@@ -242,8 +242,8 @@ Public Class WholesaleProxy
                 Dim sAnswerXml As String = ""
                 Dim nh As New NodeHelper(doc, "Request")
                 Dim srv As String = nh.String("Srv")
-                Dim doIt As WholesaleHandler = New WholesaleHandler(srv)
-                If doIt.VerbindungTesten(sAnswerXml) Then
+                Dim handler As WholesaleHandler = New WholesaleHandler(srv)
+                If handler.VerbindungTesten(sAnswerXml) Then
                     Return ResultOkXml(String.Format(resOkXml, srv.ToString, sAnswerXml))
                 Else
                     If (reqType <> RequestType.Ping) Then
@@ -328,8 +328,8 @@ Public Class WholesaleProxy
                 sResult = SolraroHandler.DoBestandsabfrage(doc)
             Case "msv3"
                 Dim srv As String = WholesaleHandler.GetSrvId(doc)
-                Dim doIt As WholesaleHandler = New WholesaleHandler(srv)
-                sResult = doIt.VerfuegbarkeitAnfragen(doc)
+                Dim handler As WholesaleHandler = New WholesaleHandler(srv)
+                sResult = handler.VerfuegbarkeitAnfragen(doc)
             Case Else
                 sResult = ResultErrorXml(XmlText("ErrorDetail", String.Format("Unknown PartnerType :'{0}'", sType)))
 
@@ -345,8 +345,8 @@ Public Class WholesaleProxy
                 sResult = SolraroHandler.DoBestellung(doc)
             Case "msv3"
                 Dim srv As String = WholesaleHandler.GetSrvId(doc)
-                Dim doIt As WholesaleHandler = New WholesaleHandler(srv)
-                sResult = doIt.DoBestellung(doc)
+                Dim handler As WholesaleHandler = New WholesaleHandler(srv)
+                sResult = handler.DoBestellung(doc)
             Case Else
 
         End Select
@@ -365,20 +365,20 @@ Public Class WholesaleProxy
 
     Private Function Vertragsdaten(doc As XmlDocument) As String
         Dim srv As String = WholesaleHandler.GetSrvId(doc)
-        Dim doIt As WholesaleHandler = New WholesaleHandler(srv)
-        Return doIt.GetVertragsdaten(doc)
+        Dim handler As WholesaleHandler = New WholesaleHandler(srv)
+        Return handler.GetVertragsdaten(doc)
     End Function
 
     Private Function Lieferavis(doc As XmlDocument) As String
         Dim srv As String = WholesaleHandler.GetSrvId(doc)
-        Dim doIt As WholesaleHandler = New WholesaleHandler(srv)
-        Return doIt.GetLieferavis(doc)
+        Dim handler As WholesaleHandler = New WholesaleHandler(srv)
+        Return handler.GetLieferavis(doc)
     End Function
 
     Private Function Lieferavis_bestaetigen(doc As XmlDocument) As String
         Dim srv As String = WholesaleHandler.GetSrvId(doc)
-        Dim doIt As WholesaleHandler = New WholesaleHandler(srv)
-        Return doIt.GetLieferavis_bestaetigen(doc)
+        Dim handler As WholesaleHandler = New WholesaleHandler(srv)
+        Return handler.GetLieferavis_bestaetigen(doc)
     End Function
 
 End Class
