@@ -1420,15 +1420,15 @@ Public Class WholesaleHandler
     Dim manuelleAbfrage As Boolean = True
     Dim resultStr As String
 
-    Dim VertragsLieferant As New XDocument(New XDeclaration("1.0", "UTF-8", "no"))
-    VertragsLieferant.Add(<Response>
+    Dim xResponse As New XDocument(New XDeclaration("1.0", "UTF-8", "no"))
+    xResponse.Add(<Response>
                               <Type>Vertragsdaten</Type>
                               <PartnerType>MSV3</PartnerType>
                               <Srv><%= GetSrvId(doc).ToString() %></Srv>
                               <Status>{0}</Status>
                               {1}
                             </Response>)
-    Dim antwortStr As String = VertragsLieferant.ToString
+    Dim antwortStr As String = xResponse.ToString
     Dim dataStr As String = <Data>{0}</Data>.ToString
 
     Try
@@ -1528,15 +1528,15 @@ Public Class WholesaleHandler
   ''' </summary>
   Friend Function GetLieferavis(doc As System.Xml.XmlDocument) As String
 
-    Dim VertragsLieferant As New XDocument(New XDeclaration("1.0", "UTF-8", "no"))
-    VertragsLieferant.Add(<Response>
+    Dim xResponse As New XDocument(New XDeclaration("1.0", "UTF-8", "no"))
+    xResponse.Add(<Response>
                               <Type>Lieferavis</Type>
                               <PartnerType>MSV3</PartnerType>
                               <Srv><%= GetSrvId(doc).ToString() %></Srv>
                               <Status>{0}</Status>
                               {1}
                             </Response>)
-    Dim antwortStr As String = VertragsLieferant.ToString
+    Dim antwortStr As String = xResponse.ToString
     Dim dataStr As String = <Data>{0}</Data>.ToString
 
     ' es kommen GETLAvisN eigentlich nur -d.h. falsche Aufrufe
@@ -1734,15 +1734,15 @@ Public Class WholesaleHandler
 
     Dim client As Msv3.Services.V2Lieferavis.Msv3LieferavisClient = Msv3.Msv3Services.CreateLieferavisClient(m_url, m_user, m_pwd, m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, m_sOnSiteProxyServerPwd, False)
 
-    Dim VertragsLieferant As New XDocument(New XDeclaration("1.0", "UTF-8", "no"))
-    VertragsLieferant.Add(<Response>
+    Dim xResponse As New XDocument(New XDeclaration("1.0", "UTF-8", "no"))
+    xResponse.Add(<Response>
                               <Type>Lieferavis_bestaetigen</Type>
                               <PartnerType>MSV3</PartnerType>
                               <Srv><%= GetSrvId(doc).ToString() %></Srv>
                               <Status>{0}</Status>
                               {1}
                             </Response>)
-    Dim antwortStr As String = VertragsLieferant.ToString
+    Dim antwortStr As String = xResponse.ToString
     Dim dataStr As String = <Data>{0}</Data>.ToString
 
     ' All Lieferavis_LSNr elements are collected. Without any, an empty array is sent.
