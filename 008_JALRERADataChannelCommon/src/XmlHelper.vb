@@ -917,22 +917,22 @@ Public Class XmlHelper
     Public Shared Function IsSqNotifyOrRequest(xmldoc As XmlDocument) As Boolean
         If xmldoc IsNot Nothing Then
             Dim docElement As XmlNode = xmldoc.SelectSingleNode("Request")
-            Dim xNotify As XmlNode = xmldoc.SelectSingleNode("Request/Type")
-            If xNotify IsNot Nothing AndAlso xNotify.InnerText.ToString = "OciOrder" Then
+            Dim xType As XmlNode = xmldoc.SelectSingleNode("Request/Type")
+            If xType IsNot Nothing AndAlso xType.InnerText.ToString = "OciOrder" Then
                 Return False
             End If
-            If docElement IsNot Nothing AndAlso xNotify IsNot Nothing Then
+            If docElement IsNot Nothing AndAlso xType IsNot Nothing Then
                 Return True
             Else
                 Dim nsmgr As New XmlNamespaceManager(xmldoc.NameTable)
                 nsmgr.AddNamespace("x", "http://www.obbetor.de")
                 docElement = xmldoc.SelectSingleNode("Request")
-                xNotify = xmldoc.SelectSingleNode("Request/Type")
-                If xNotify Is Nothing Then
-                    xNotify = xmldoc.SelectSingleNode("//x:Request/x:Type", nsmgr)
+                xType = xmldoc.SelectSingleNode("Request/Type")
+                If xType Is Nothing Then
+                    xType = xmldoc.SelectSingleNode("//x:Request/x:Type", nsmgr)
                 End If
 
-                If xNotify IsNot Nothing Then
+                If xType IsNot Nothing Then
                     Return True
                 End If
             End If
