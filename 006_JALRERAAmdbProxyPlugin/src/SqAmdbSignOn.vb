@@ -102,18 +102,18 @@ Module SqAmdSignOn
             End Try
         End If
         Try
-            Dim ss As New SignOn
-            ss.RemoteUrl = serviceUrl
-            ss.ThumbPrint = certThumbprint
-            ss.OnSiteProxyServerAddress = OnSiteProxyServerAddress
+            Dim signOnClient As New SignOn
+            signOnClient.RemoteUrl = serviceUrl
+            signOnClient.ThumbPrint = certThumbprint
+            signOnClient.OnSiteProxyServerAddress = OnSiteProxyServerAddress
             ' An empty port leaves the SignOn default in place. A non-numeric port makes CInt
             ' throw, which lands in the Catch below.
             If OnSiteProxyServerPort <> "" Then
-                ss.OnSiteProxyServerPort = CInt(OnSiteProxyServerPort)
+                signOnClient.OnSiteProxyServerPort = CInt(OnSiteProxyServerPort)
             End If
-            ss.OnSiteProxyServerUser = OnSiteProxyServerUser
-            ss.OnSiteProxyServerPwd = OnSiteProxyServerPwd
-            Dim link As String = ss.DoSignOn(companyIdHash, companyPwd, appidHash, login)
+            signOnClient.OnSiteProxyServerUser = OnSiteProxyServerUser
+            signOnClient.OnSiteProxyServerPwd = OnSiteProxyServerPwd
+            Dim link As String = signOnClient.DoSignOn(companyIdHash, companyPwd, appidHash, login)
             Console.WriteLine(link)
             ' Only links starting with "https" are opened. Anything else is just printed.
             If link <> "" AndAlso link.StartsWith("https") Then
