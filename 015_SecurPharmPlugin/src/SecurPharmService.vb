@@ -190,43 +190,43 @@ Public Class SecurPharmService
                 Dim json_response As JObject = JObject.Parse(response.Content)
                 Dim json_value As JToken
 
-                json_value = CType(json_response, JToken).SelectToken("access_token")
+                json_value = json_response.SelectToken("access_token")
                 If Not IsNothing(json_value) Then
                     Token.AccesToken = json_value.Value(Of String)
 
                 End If
 
-                json_value = CType(json_response, JToken).SelectToken("expires_in")
+                json_value = json_response.SelectToken("expires_in")
                 If Not IsNothing(json_value) Then
                     Token.ExpiresIn = json_value.Value(Of Integer)
 
                 End If
 
-                json_value = CType(json_response, JToken).SelectToken("refresh_token")
+                json_value = json_response.SelectToken("refresh_token")
                 If Not IsNothing(json_value) Then
                     Token.RefreshToken = json_value.Value(Of String)
 
                 End If
 
-                json_value = CType(json_response, JToken).SelectToken("refresh_expires_in")
+                json_value = json_response.SelectToken("refresh_expires_in")
                 If Not IsNothing(json_value) Then
                     Token.RefreshExpiresIn = json_value.Value(Of Integer)
 
                 End If
 
-                json_value = CType(json_response, JToken).SelectToken("token_type")
+                json_value = json_response.SelectToken("token_type")
                 If Not IsNothing(json_value) Then
                     Token.TokenType = json_value.Value(Of String)
 
                 End If
 
-                json_value = CType(json_response, JToken).SelectToken("not-before-policy")
+                json_value = json_response.SelectToken("not-before-policy")
                 If Not IsNothing(json_value) Then
                     Token.NotBeforePolicy = json_value.Value(Of Integer)
 
                 End If
 
-                json_value = CType(json_response, JToken).SelectToken("session_state")
+                json_value = json_response.SelectToken("session_state")
                 If Not IsNothing(json_value) Then
                     Token.SessionState = json_value.Value(Of String)
 
@@ -325,7 +325,7 @@ Public Class SecurPharmService
                     Dim json_response As JObject = JObject.Parse(response.Content)
                     Dim json_value As JToken
 
-                    json_value = CType(json_response, JToken).SelectToken("dat")
+                    json_value = json_response.SelectToken("dat")
                     If Not IsNothing(json_value) Then
                         handlingMsg.ActualDate_String = json_value.Value(Of String)
                     End If
@@ -506,74 +506,74 @@ Public Class SecurPharmService
         Dim json_value As JToken
         Dim json_token As JToken
 
-        json_token = CType(json_response, JToken).SelectToken("res")
+        json_token = json_response.SelectToken("res")
         If Not IsNothing(json_token) Then
-            json_value = CType(json_token, JToken).SelectToken("cod")
+            json_value = json_token.SelectToken("cod")
             If Not IsNothing(json_value) Then
                 response.CodeRueckmeldung = json_value.Value(Of String)
             End If
-            json_value = CType(json_token, JToken).SelectToken("mes")
+            json_value = json_token.SelectToken("mes")
             If Not IsNothing(json_value) Then
                 response.BeschreibungRueckmeldung = json_value.Value(Of String)
             End If
-            json_value = CType(json_token, JToken).SelectToken("hid")
+            json_value = json_token.SelectToken("hid")
             If Not IsNothing(json_value) Then
                 response.IdHandlungsanweisung = json_value.Value(Of String)
             End If
         End If
 
-        json_token = CType(json_response, JToken).SelectToken("tx")
+        json_token = json_response.SelectToken("tx")
         If Not IsNothing(json_token) Then
-            json_value = CType(json_token, JToken).SelectToken("ctx")
+            json_value = json_token.SelectToken("ctx")
             If Not IsNothing(json_value) Then
                 response.ClientTransaktionscode_String = json_value.Value(Of String)
             End If
-            json_value = CType(json_token, JToken).SelectToken("stx")
+            json_value = json_token.SelectToken("stx")
             If Not IsNothing(json_value) Then
                 response.ServerTransaktionscode_String = json_value.Value(Of String)
             End If
         End If
 
-        json_token = CType(json_response, JToken).SelectToken("prod")
+        json_token = json_response.SelectToken("prod")
         If Not IsNothing(json_token) Then
-            json_value = CType(json_token, JToken).SelectToken("pc")
+            json_value = json_token.SelectToken("pc")
             If Not IsNothing(json_value) Then
                 response.Produktcode = json_value.Value(Of String)
             End If
-            json_value = CType(json_token, JToken).SelectToken("lot")
+            json_value = json_token.SelectToken("lot")
             If Not IsNothing(json_value) Then
                 response.Chargennummer = json_value.Value(Of String)
             End If
-            json_value = CType(json_token, JToken).SelectToken("exp")
+            json_value = json_token.SelectToken("exp")
             If Not IsNothing(json_value) Then
                 response.VerfallsdatumHersteller_String = json_value.Value(Of String)
             End If
-            json_value = CType(json_token, JToken).SelectToken("expMVS")
+            json_value = json_token.SelectToken("expMVS")
             If Not IsNothing(json_value) Then
                 response.VerfallsdatumNMVS_String = json_value.Value(Of String)
             End If
-            json_value = CType(json_token, JToken).SelectToken("nhrn")
+            json_value = json_token.SelectToken("nhrn")
             If Not IsNothing(json_value) Then
                 response.Pzn_String = json_value.Value(Of String)
             End If
         End If
 
-        json_token = CType(json_response, JToken).SelectToken("pack")
+        json_token = json_response.SelectToken("pack")
         If Not IsNothing(json_token) Then
-            json_value = CType(json_token, JToken).SelectToken("sn")
+            json_value = json_token.SelectToken("sn")
             If Not IsNothing(json_value) Then
                 response.Seriennummer = json_value.Value(Of String)
             End If
-            json_value = CType(json_token, JToken).SelectToken("state")
+            json_value = json_token.SelectToken("state")
             If Not IsNothing(json_value) Then
                 response.Status = json_value.Value(Of String)
             End If
             ' The cast throws if "reasons" is not a JSON array.
-            Dim json_array As JArray = CType(json_token, JToken).SelectToken("reasons")
+            Dim json_array As JArray = json_token.SelectToken("reasons")
             If Not IsNothing(json_array) Then
                 Dim tmp As New List(Of String)
                 For i As Integer = 0 To json_array.Count - 1
-                    tmp.Add(CType(json_array.ElementAt(i), JToken).Value(Of String)())
+                    tmp.Add(json_array.ElementAt(i).Value(Of String)())
                 Next
                 response.AufzaehlungGrund = tmp
             End If
