@@ -154,13 +154,13 @@ Public Class SecurPharmService
         ' ServicePointManager.SecurityProtocol is process-wide. It is set before every Execute, so
         ' every connection in the process uses TLS 1.2 only.
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-        Dim messanger As New Stopwatch()
-        messanger.Start()
+        Dim callTimer As New Stopwatch()
+        callTimer.Start()
         Dim response As IRestResponse = client.Execute(request)
-        messanger.Stop()
+        callTimer.Stop()
         ' The content is not logged because it holds the certificate bytes. CallRestMethod logs
         ' the content in full.
-        Log.LogSecurPharmFromToNGDA($"Method:{Method.GET.ToString()}{vbCrLf}Url:{logUrl}{vbCrLf}Response HTTP Statuscode:{response.StatusCode}{vbCrLf}Response JSON-Content:(nicht protokolliert){vbCrLf}Response ErrorMessage:{response.ErrorMessage}{vbCrLf}Response ErrorException:{response.ErrorException}{vbCrLf}Dauer:{messanger.Elapsed.ToString()}{vbCrLf}", "", "")
+        Log.LogSecurPharmFromToNGDA($"Method:{Method.GET.ToString()}{vbCrLf}Url:{logUrl}{vbCrLf}Response HTTP Statuscode:{response.StatusCode}{vbCrLf}Response JSON-Content:(nicht protokolliert){vbCrLf}Response ErrorMessage:{response.ErrorMessage}{vbCrLf}Response ErrorException:{response.ErrorException}{vbCrLf}Dauer:{callTimer.Elapsed.ToString()}{vbCrLf}", "", "")
         If response.StatusCode = HttpStatusCode.OK Then
             config.CertificateBase64 = Convert.ToBase64String(response.RawBytes)
         ElseIf CInt(response.StatusCode) = 0 Then
@@ -269,11 +269,11 @@ Public Class SecurPharmService
         Dim um As HttpWebRequest = HttpWebRequest.Create(url)
         um.UserAgent = "Obbetor"
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-        Dim messanger As New Stopwatch()
-        messanger.Start()
+        Dim callTimer As New Stopwatch()
+        callTimer.Start()
         Dim response As IRestResponse = client.Execute(request)
-        messanger.Stop()
-        Log.LogSecurPharmFromToNGDA($"Method:{Method.POST.ToString()}{vbCrLf}Url:{url}{vbCrLf}Response HTTP Statuscode:{response.StatusCode}{vbCrLf}Response JSON-Content:(nicht protokolliert){vbCrLf}Response ErrorMessage:{response.ErrorMessage}{vbCrLf}Response ErrorException:{response.ErrorException}{vbCrLf}Dauer:{messanger.Elapsed.ToString()}{vbCrLf}", "", "")
+        callTimer.Stop()
+        Log.LogSecurPharmFromToNGDA($"Method:{Method.POST.ToString()}{vbCrLf}Url:{url}{vbCrLf}Response HTTP Statuscode:{response.StatusCode}{vbCrLf}Response JSON-Content:(nicht protokolliert){vbCrLf}Response ErrorMessage:{response.ErrorMessage}{vbCrLf}Response ErrorException:{response.ErrorException}{vbCrLf}Dauer:{callTimer.Elapsed.ToString()}{vbCrLf}", "", "")
         Return response
     End Function
 
@@ -346,15 +346,15 @@ Public Class SecurPharmService
                     handlingMsg.HttpStatusCode = response.StatusCode
                     If handlingMsg.HttpStatusCode = HttpStatusCode.OK Then
                         ' Response:      status code != 200?( Token.XmlId= 2; sonst Response verarbeiten
-                        Dim jsonz As JToken
+                        Dim handlingToken As JToken
                         ' JArray.Parse throws if the body is not a JSON array, and the catch turns
                         ' that into status 3.
                         Dim json_response As JArray = JArray.Parse(response.Content)
                         If Not IsNothing(json_response) Then
                             For i As Integer = 0 To json_response.Count - 1
-                                jsonz = json_response.ElementAt(i)
+                                handlingToken = json_response.ElementAt(i)
 
-                                handlingMsg.AddHandlingMessage(jsonz)
+                                handlingMsg.AddHandlingMessage(handlingToken)
                             Next
                         End If
                     Else
@@ -456,11 +456,11 @@ Public Class SecurPharmService
         Dim um As HttpWebRequest = HttpWebRequest.Create(url)
         um.UserAgent = "Obbetor"
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-        Dim messanger As New Stopwatch()
-        messanger.Start()
+        Dim callTimer As New Stopwatch()
+        callTimer.Start()
         Dim response As IRestResponse = client.Execute(request)
-        messanger.Stop()
-        Log.LogSecurPharmFromToNGDA($"Method:{method.ToString()}{vbCrLf}Url:{url}{vbCrLf}Response HTTP Statuscode:{response.StatusCode}{vbCrLf}Response JSON-Content:{response.Content}{vbCrLf}Response ErrorMessage:{response.ErrorMessage}{vbCrLf}Response ErrorException:{response.ErrorException}{vbCrLf}Dauer:{messanger.Elapsed.ToString()}{vbCrLf}", "", "")
+        callTimer.Stop()
+        Log.LogSecurPharmFromToNGDA($"Method:{method.ToString()}{vbCrLf}Url:{url}{vbCrLf}Response HTTP Statuscode:{response.StatusCode}{vbCrLf}Response JSON-Content:{response.Content}{vbCrLf}Response ErrorMessage:{response.ErrorMessage}{vbCrLf}Response ErrorException:{response.ErrorException}{vbCrLf}Dauer:{callTimer.Elapsed.ToString()}{vbCrLf}", "", "")
         Return response
     End Function
 
