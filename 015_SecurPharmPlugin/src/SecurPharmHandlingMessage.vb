@@ -92,12 +92,12 @@ Public Class SecurPharmHandlingMessage
     ''' </summary>
     Public Sub AddHandlingMessage(jsonToken As JToken)
         Dim message As New HandlingMessage()
-        Dim jonstoken1 As JToken = jsonToken.SelectToken("hid", False)
-        If Not IsNothing(jonstoken1) Then message.Hid = jonstoken1.Value(Of String)
-        jonstoken1 = jsonToken.SelectToken("act", False)
-        If Not IsNothing(jonstoken1) Then message.Act = jonstoken1.Value(Of String)
-        jonstoken1 = jsonToken.SelectToken("text", False)
-        If Not IsNothing(jonstoken1) Then message.Text = jonstoken1.Value(Of String)
+        Dim field As JToken = jsonToken.SelectToken("hid", False)
+        If Not IsNothing(field) Then message.Hid = field.Value(Of String)
+        field = jsonToken.SelectToken("act", False)
+        If Not IsNothing(field) Then message.Act = field.Value(Of String)
+        field = jsonToken.SelectToken("text", False)
+        If Not IsNothing(field) Then message.Text = field.Value(Of String)
         m_HandlingsMessageList.Add(message)
     End Sub
 
