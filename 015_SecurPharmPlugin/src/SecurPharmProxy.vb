@@ -291,13 +291,13 @@ Public Class SecurPharmProxy
                     Dim xDocResponse As New XDocument(New XDeclaration("1.0", "UTF-8", Nothing))
                     xDocResponse.Add(New XElement(XName.Get("Response"), New XElement("Successful", "{0}")))
 
-                    Dim logic As Boolean = PingSecurePharm(alltests)
+                    Dim pingSuccessful As Boolean = PingSecurePharm(alltests)
 
-                    For Each itext In alltests
-                        xDocResponse.Elements(XName.Get("Response")).First().Add(itext)
+                    For Each pingTest In alltests
+                        xDocResponse.Elements(XName.Get("Response")).First().Add(pingTest)
                     Next
 
-                    If logic Then
+                    If pingSuccessful Then
                         xmlResponse = String.Format(xDocResponse.ToString, "true")
                     Else
                         xmlResponse = String.Format(xDocResponse.ToString, "false")
@@ -521,9 +521,9 @@ Public Class SecurPharmProxy
 
     Private Function PingSecurePharm(ByRef alltests As List(Of XElement)) As Boolean
 
-        Dim logic As Boolean = True
-        Dim logicSearch As Boolean = True
-        Dim logicCertificateValid As Boolean = True
+        Dim authServerReached As Boolean = True
+        Dim verificationServerReached As Boolean = True
+        Dim certificatesValid As Boolean = True
 
         Log.LogSecurPharm("Ping: Service erreicht.")
 
@@ -544,7 +544,7 @@ Public Class SecurPharmProxy
 
         For Each config As SecurPharmConfig In m_configList
 
-            Dim itext = New XElement("PingTest",
+            Dim pingTest = New XElement("PingTest",
                                      New XElement("Client", config.Client),
                                      New XElement("ClientNumber", config.ClientId))
 
@@ -559,38 +559,38 @@ Public Class SecurPharmProxy
                 If service.PingAuthServer(resultAuthServer) Then
                     Log.LogSecurPharm("Ping: Authentifizierungserver erreicht.")
                 Else
-                    logic = False
+                    authServerReached = False
                 End If
 
                 If service.PingVerificationServer(resultVerificationServer) Then
                     Log.LogSecurPharm("Ping: Verifizierungsserver erreicht.")
                 Else
-                    logicSearch = False
+                    verificationServerReached = False
                 End If
 
             Else
-                logicCertificateValid = False
+                certificatesValid = False
             End If
 
-            itext.Add(New XElement("Successful", logic AndAlso logicSearch AndAlso String.IsNullOrEmpty(config.CertificateErrorMsg)))
-            itext.Add(New XElement("CertificateValid", String.IsNullOrEmpty(config.CertificateErrorMsg)))
+            pingTest.Add(New XElement("Successful", authServerReached AndAlso verificationServerReached AndAlso String.IsNullOrEmpty(config.CertificateErrorMsg)))
+            pingTest.Add(New XElement("CertificateValid", String.IsNullOrEmpty(config.CertificateErrorMsg)))
             Try
-                itext.Add(XElement.Parse(resultAuthServer))
+                pingTest.Add(XElement.Parse(resultAuthServer))
             Catch ex As Exception
                 Log.Error(ex)
             End Try
 
             Try
-                itext.Add(XElement.Parse(resultVerificationServer))
+                pingTest.Add(XElement.Parse(resultVerificationServer))
             Catch ex As Exception
                 Log.Error(ex)
             End Try
 
-            alltests.Add(itext)
+            alltests.Add(pingTest)
 
         Next
 
-        Return logicSearch And logic And logicCertificateValid ' Falls einer der Tests falsch ist
+        Return verificationServerReached And authServerReached And certificatesValid ' Falls einer der Tests falsch ist
 
     End Function
 
