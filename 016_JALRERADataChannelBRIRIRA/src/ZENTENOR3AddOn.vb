@@ -640,8 +640,8 @@ Public Class ZENTENOR3AddOn
       If (kpartner <> "" And bChanged = True) Then
         XmlHelper.SetIdValue(xmldoc, "Kommunikationspartner", kpartner)
       End If
-      Dim xsrs As Boolean = XmlHelper.IsSqNotifyOrRequest(xmldoc)
-      If (xsrs = False) Then
+      Dim isNotifyOrRequest As Boolean = XmlHelper.IsSqNotifyOrRequest(xmldoc)
+      If (isNotifyOrRequest = False) Then
         '10.06.2013: Request vorerst auch an Extensions schicken. 
         Log.InfoFormat("Speichere Nachricht in ZENTENOR-MessageQueue: {0}", xmldoc.InnerXml)
         retVal = WriteToMessageQueue("sqExtension", xmldoc)
