@@ -628,7 +628,7 @@ Public Class ZENTENOR3AddOn
       Dim xsdFilename As String = GetXSDFileName(request, partner)
       Log.TraceInfo(guid, String.Format("XSD für Prüfung:'{0}' ", xsdFilename))
 
-      ' 10374:Vorerst wird das DTD-Element mit der GUID in der Message nicht validiert, da aufgrund der Validierung der Speicher sehr vollläuft.
+      ' Vorerst wird das DTD-Element mit der GUID in der Message nicht validiert, da aufgrund der Validierung der Speicher sehr vollläuft.
       If (XmlHelper.HasGUID(xmldoc)) Then
         XmlHelper.RemoveGUID(xmldoc)
         valid = XmlHelper.IsValidXML(xmldoc, xsdFilename, strError)
@@ -1255,7 +1255,7 @@ Public Class ZENTENOR3AddOn
       srv = XmlHelper.GetNotAllParamsFilledResponse
     Else
 
-      '11692: Neuen Workflow für Zentenor-Anforderung für Orbis liefert Response sofort und nicht erst nach Behandlung
+      'Neuen Workflow für Zentenor-Anforderung für Orbis liefert Response sofort und nicht erst nach Behandlung
       Dim sWhere As String = String.Format("msg like '%<Type>Anforderung</Type>%' AND msg like '%<Key>AnforderID</Key><Value>{0}</Value>%'", AnfId.ToString)
       Dim found As Boolean
       If BRIRIRA.LoadAmqWhere(sWhere) > 0 Then
