@@ -280,10 +280,10 @@ Public Class Process
         binding.MaxReceivedMessageSize = 104857600
         ' The WebHttpBinding is wrapped in a CustomBinding so its message encoding element can be
         ' reached and given the RawMapper.
-        Dim custonBinding As New CustomBinding(binding)
-        Dim webMessage As WebMessageEncodingBindingElement = custonBinding.Elements.Find(Of WebMessageEncodingBindingElement)
+        Dim customBinding As New CustomBinding(binding)
+        Dim webMessage As WebMessageEncodingBindingElement = customBinding.Elements.Find(Of WebMessageEncodingBindingElement)
         webMessage.ContentTypeMapper = New RawMapper()
-        Return custonBinding
+        Return customBinding
     End Function
 
     ''' <summary>
@@ -461,8 +461,8 @@ Public Class Process
     End Function
 
     Sub InitLoggingDetails()
-        Dim ltxtimpldesc As List(Of String) = XmlHelper.GetXmlTypeDefList
-        For Each desc As String In ltxtimpldesc
+        Dim typeDefNames As List(Of String) = XmlHelper.GetXmlTypeDefList
+        For Each desc As String In typeDefNames
             ' Get Log-Config from App.Config
             Dim dataEnable As Boolean = Settings.[Boolean]("sqDataChannel-Logging-Filter:Data", "Log_Data_" & desc, True)
             Dim infoEnable As Boolean = Settings.[Boolean]("sqDataChannel-Logging-Filter:Info", "Log_Info_" & desc, True)
