@@ -353,7 +353,7 @@ Public Class Host
             ' from NewAddOn under this lock, which works because SyncLock is reentrant on the same
             ' thread.
             SyncLock (GetType(Host))
-                Dim ist As ISQDataChannelAddOn = Nothing
+                Dim selectedAddOn As ISQDataChannelAddOn = Nothing
 
                 Dim i As Integer = 0
 
@@ -361,7 +361,7 @@ Public Class Host
                     For Each o In m_AddOns
                         If (Not o Is Nothing) Then
                             If (o.IsFree = True) Then
-                                ist = o
+                                selectedAddOn = o
 
                                 ' A free add-on is reused only when CheckAddonOutOfDate(1800)
                                 ' returns True. Otherwise it is removed, disposed and replaced by
@@ -370,15 +370,15 @@ Public Class Host
                                     Exit For
 
                                 Else
-                                    ist.IsFree = False
+                                    selectedAddOn.IsFree = False
                                     ' Leaving the loop right after Remove is required; advancing a
                                     ' List enumerator after the list changed throws
                                     ' InvalidOperationException.
                                     m_AddOns.Remove(o)
 
-                                    ist.Dispose()
+                                    selectedAddOn.Dispose()
 
-                                    ist = Nothing
+                                    selectedAddOn = Nothing
                                     o = Nothing
 
                                     JALRERA.Common.Log.Debug("Host: " + Me.Name + " - AddOn expired: Destroyed", "", "")
@@ -392,18 +392,18 @@ Public Class Host
 
                 ' The pool has no upper size: every call that finds no free reusable add-on adds
                 ' one.
-                If ist Is Nothing Then
+                If selectedAddOn Is Nothing Then
                     JALRERA.Common.Log.Debug("Host: " + Me.Name + " - Creating new Addon", "", "")
-                    ist = NewAddOn()
+                    selectedAddOn = NewAddOn()
 
-                    If (Not ist Is Nothing) Then m_AddOns.Add(ist)
+                    If (Not selectedAddOn Is Nothing) Then m_AddOns.Add(selectedAddOn)
                 End If
 
                 ' Marked busy before leaving the lock, so no other caller can take the same
                 ' instance.
-                If (Not ist Is Nothing) Then ist.IsFree = False
+                If (Not selectedAddOn Is Nothing) Then selectedAddOn.IsFree = False
 
-                Return ist
+                Return selectedAddOn
             End SyncLock
         End Get
     End Property
@@ -435,8 +435,8 @@ Public Class Host
             For Each addOnType As Type In list
 
                 If (addOnType.IsClass) Then
-                    Dim objNterfaces() As Type = addOnType.GetInterfaces
-                    For Each i As Type In objNterfaces
+                    Dim interfaces() As Type = addOnType.GetInterfaces
+                    For Each i As Type In interfaces
                         ' The first class implementing ISQDataChannelAddOn wins; later matching
                         ' types are ignored.
                         If (i Is GetType(ISQDataChannelAddOn)) Then
@@ -611,14 +611,14 @@ Public Class Host
     End Function
 
     Public Sub StartHost()
-        Dim aXX As ISQDataChannelAddOn
+        Dim pooledAddOn As ISQDataChannelAddOn
 
         ' Fetching an add-on before starting the threads loads the assembly and runs InitDB at
         ' start, so failures are logged before the first poll.
-        aXX = Me.AddOn
-        ReleaseAddon(aXX)
-        aXX = Me.AddOn
-        ReleaseAddon(aXX)
+        pooledAddOn = Me.AddOn
+        ReleaseAddon(pooledAddOn)
+        pooledAddOn = Me.AddOn
+        ReleaseAddon(pooledAddOn)
         Me.StartMessageQueueThread()
         Me.StartBackgroundWorker()
     End Sub
