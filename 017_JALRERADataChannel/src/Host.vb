@@ -441,7 +441,7 @@ Public Class Host
                         ' types are ignored.
                         If (i Is GetType(ISQDataChannelAddOn)) Then
                             addOnToInit = CType(Activator.CreateInstance(addOnType), ISQDataChannelAddOn)
-                            addOnToInit.Host = CType(Me, ISqDataChannelHost)
+                            addOnToInit.Host = Me
                             ' Kept busy during initialisation, then released below so the AddOn
                             ' property can hand it out.
                             addOnToInit.IsFree = False

@@ -19,7 +19,7 @@ Public Class MuseWebServiceHost
 
         Try
             m_host = host
-            addOn = CType(host.AddOn(), ISQDataChannelAddOn)
+            addOn = host.AddOn()
             If Not addOn Is Nothing Then
                 ' Workers are collected only when GlobalInit returns True; each is initialised
                 ' with the host before registration so the host's Start, Pause and Stop calls
