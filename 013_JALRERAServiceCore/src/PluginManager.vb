@@ -97,10 +97,10 @@ Public Class PluginManager
                 Dim nClasses As Integer = Settings.Integer("Plugins", "Plugin" & i & "ClassCount", 0)
                 For j As Integer = 1 To nClasses
                     Dim pluginClass = Settings.String("Plugins", "Plugin" & i & ":Class" & j, "")
-                    Dim AppDomain = "AD" & Guid.NewGuid().ToString()
+                    Dim appDomainName = "AD" & Guid.NewGuid().ToString()
 
                     Log.InfoFormat("Plugin({0}):{1}:{2}", i, pluginClass, plugin)
-                    LoadPlugin(plugin, AppDomain, pluginClass)
+                    LoadPlugin(plugin, appDomainName, pluginClass)
                 Next
             Next
 
