@@ -137,7 +137,7 @@ Public Class Process
                         If method IsNot Nothing Then
                             ' The method is called without arguments, and its return value is not
                             ' used.
-                            Dim result As Object = method.Invoke(extensionObject, Nothing)
+                            method.Invoke(extensionObject, Nothing)
                         Else
                             Log.WarnFormat("  Method '{0} not found!'", extensionClass.CallFunction)
                         End If
