@@ -146,8 +146,8 @@ Public Class RowaProxy
                 Dim xeRowaPack As XElement = Me.InputGetOneInputPack(article.Id, pack)
                 xdRequest.Elements("Request")(0).Add(xeRowaPack)
                 Dim response As String = ""
-                Dim satusDescription As String = ""
-                SendToZentenorService(xdRequest.ToString, response, satusDescription)
+                Dim statusDescription As String = ""
+                SendToZentenorService(xdRequest.ToString, response, statusDescription)
                 If RequestOK(msgType, response) = RET_NOK Then
                     Dim strPathAndNameTmpFile As String = ""
                     If NotifyToFile(msgType, xdRequest.ToString, strPathAndNameTmpFile) Then
@@ -328,7 +328,7 @@ Public Class RowaProxy
 
         Dim response As String = ""
         Dim strPathAndNameTmpFile As String = ""
-        Dim satusDescription As String = ""
+        Dim statusDescription As String = ""
 
         For Each p As CareFusion.Lib.StorageSystem.Output.IDispensedPack In op.Packs
             strTemplate.Elements("Request").First().Add(Me.GetOneOutputPack(p))
@@ -338,7 +338,7 @@ Public Class RowaProxy
 
         XmlHelper.ChangeUserValue(xdRequest, Settings.String("Rowa-Plugin", "ZENTENOR Service: User", ""), Settings.String("Rowa-Plugin", "ZENTENOR Service: Pwd", ""))
 
-        SendToZentenorService(XmlHelper.ToXDocument(xdRequest).ToString, response, satusDescription)
+        SendToZentenorService(XmlHelper.ToXDocument(xdRequest).ToString, response, statusDescription)
         If RequestOK(msgType, response) = RET_NOK AndAlso NotifyToFile(msgType, XmlHelper.ToXDocument(xdRequest).ToString, strPathAndNameTmpFile) Then
             Log.ErrorFormat("RowaProxy: {0} wurde zwischengespeichert: {1}", msgType, strPathAndNameTmpFile)
         End If
@@ -391,12 +391,12 @@ Public Class RowaProxy
                 ))
 
         Dim response As String = ""
-        Dim satusDescription As String = ""
+        Dim statusDescription As String = ""
         Dim xdRequest = XmlHelper.ToXmlDocument(XDocument.Parse(strRequest.ToString))
 
         XmlHelper.ChangeUserValue(xdRequest, Settings.String("Rowa-Plugin", "ZENTENOR Service: User", ""), Settings.String("Rowa-Plugin", "ZENTENOR Service: Pwd", ""))
 
-        SendToZentenorService(XmlHelper.ToXDocument(xdRequest).ToString, response, satusDescription)
+        SendToZentenorService(XmlHelper.ToXDocument(xdRequest).ToString, response, statusDescription)
 
         If RequestOK(strType, response) = RET_OK Then
             Try
@@ -547,18 +547,18 @@ Public Class RowaProxy
         End If
     End Sub
 
-    Private Function NotifyToFile(ByVal msgType As String, ByVal v As String, ByRef pathAndName As String) As Boolean
+    Private Function NotifyToFile(ByVal msgType As String, ByVal content As String, ByRef pathAndName As String) As Boolean
         Dim strFilename As String = System.DateTime.Now.ToString("yyyyMMdd_HHmmss_") & msgType & ".rowa"
 
         pathAndName = Me.m_tmpPath & "\" & strFilename
         ' speichern im Request-Datei-Verzeichnis
         Try
             Dim swriter As New StreamWriter(pathAndName)
-            swriter.Write(v)
+            swriter.Write(content)
             swriter.Close()
             Return True
         Catch ex As Exception
-            Log.ErrorFormat("RowaProxy: {0} konnte weder zwischengespeichert ({2}), noch an das ZENTENOR-Service übertragen werden: {1}", msgType, MaskPassword(v), ex.Message)
+            Log.ErrorFormat("RowaProxy: {0} konnte weder zwischengespeichert ({2}), noch an das ZENTENOR-Service übertragen werden: {1}", msgType, MaskPassword(content), ex.Message)
             Return False
         End Try
     End Function
@@ -627,7 +627,7 @@ Public Class RowaProxy
     End Function
 
     Public Function ProcessRequest(ByVal qs As Object) As String
-        Dim strError As String = XmlResultErrorXml("Unknown Request")
+        Dim responseXml As String = XmlResultErrorXml("Unknown Request")
 
         Re_ConnectRowa()
 
@@ -641,14 +641,14 @@ Public Class RowaProxy
         Try
             Select Case Me.GetRequestType(xDoc)
                 Case RequestType.RowaState
-                    strError = Me.GetRowaState
+                    responseXml = Me.GetRowaState
                 Case RequestType.OutputRequest
-                    strError = Me.OutputRequest(xDoc)
+                    responseXml = Me.OutputRequest(xDoc)
                 Case RequestType.StockInfo
-                    strError = Me.ProcessStockInfo(xDoc)
+                    responseXml = Me.ProcessStockInfo(xDoc)
             End Select
-            Log.ExtendedInfo(strError.ToString)
-            Return strError
+            Log.ExtendedInfo(responseXml.ToString)
+            Return responseXml
         Catch ex As Exception
             Dim m As String = ex.Message
             Log.Error("Exp in ProcessRequest: " + m.ToString)
