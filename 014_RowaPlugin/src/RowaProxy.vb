@@ -463,8 +463,7 @@ Public Class RowaProxy
                          New XElement("VoucherNumber", voucherNumber)
             )
         )
-        Dim ci As List(Of CareFusion.Lib.StorageSystem.Stock.IArticle) = New List(Of CareFusion.Lib.StorageSystem.Stock.IArticle)
-        ci = Me.StockInfoGetStockInfoFromRowa(XmlHelper.ToXDocument(doc).Root.Elements("Article").Select(Function(a) a.Value()))
+        Dim ci As List(Of CareFusion.Lib.StorageSystem.Stock.IArticle) = Me.StockInfoGetStockInfoFromRowa(XmlHelper.ToXDocument(doc).Root.Elements("Article").Select(Function(a) a.Value()))
 
         For Each article As CareFusion.Lib.StorageSystem.Stock.IArticle In ci
             For Each p As CareFusion.Lib.StorageSystem.Stock.IPack In article.Packs
@@ -490,8 +489,7 @@ Public Class RowaProxy
     End Function
 
     Private Function StockInfoGetStockInfoFromRowa(ByVal artsRequested As IEnumerable(Of String)) As List(Of CareFusion.Lib.StorageSystem.Stock.IArticle)
-        Dim col As List(Of CareFusion.Lib.StorageSystem.Stock.IArticle) = New List(Of CareFusion.Lib.StorageSystem.Stock.IArticle)
-        col = Me.Rowa.GetStock(True, False)
+        Dim col As List(Of CareFusion.Lib.StorageSystem.Stock.IArticle) = Me.Rowa.GetStock(True, False)
         Dim ret As IEnumerable(Of IArticle)
         If artsRequested.Count > 0 Then
             ret = col.Where(Function(li) artsRequested.Contains(li.Id)).OrderBy(Function(li) li.Id).Select(Function(li) li)
