@@ -318,17 +318,17 @@ Public Class EntryList
     ''' <param name="val">Default value for entry (optional)</param>
     ''' <returns>The new entry</returns>
     Public Overloads Function Add(entryName As String, Optional val As String = Nothing) As Entry
-        Dim _getIt = Me.Find(entryName)
-        If _getIt Is Nothing Then
-            Dim _e As New Entry(entryName)
+        Dim existing = Me.Find(entryName)
+        If existing Is Nothing Then
+            Dim newEntry As New Entry(entryName)
             If val IsNot Nothing Then
-                _e.Value = val
+                newEntry.Value = val
             End If
-            MyBase.Add(_e)
-            Return _e
+            MyBase.Add(newEntry)
+            Return newEntry
         End If
 
-        Return _getIt
+        Return existing
     End Function
 
     Public Function Find(ByVal entryName As String) As Entry
