@@ -405,12 +405,12 @@ Namespace HTTPProxyServer
     Dim webReq As HttpWebRequest
     Dim webResponse As HttpWebResponse = Nothing
 
-    Dim shtml As String = CStr(m_remoteSite)
-    If Not (shtml.EndsWith("/")) Then
-     shtml = shtml & "/"
+    Dim siteUrl As String = CStr(m_remoteSite)
+    If Not (siteUrl.EndsWith("/")) Then
+     siteUrl = siteUrl & "/"
     End If
 
-    remoteUri = shtml & splitBuffer(1).Substring(1)
+    remoteUri = siteUrl & splitBuffer(1).Substring(1)
 
     webReq = DirectCast(WebRequest.Create(remoteUri), HttpWebRequest)
     webReq.Method = method
@@ -456,21 +456,21 @@ Namespace HTTPProxyServer
      cachedResponse = ProxyCache.GetData(webReq)
     ElseIf method.ToUpper() = "POST" Then
 
-     Dim contentlen_t As Integer = CInt(GetBufferSize(contentLen))
-     Dim buffer As Char() = New [Char](contentlen_t - 1) {}
+     Dim bufferLength As Integer = CInt(GetBufferSize(contentLen))
+     Dim buffer As Char() = New [Char](bufferLength - 1) {}
      Dim totalBytesRead As Integer = 0
      Dim bytesRead As Integer
 
      Dim swWebReq As StreamWriter = New StreamWriter(DirectCast(AttemptWebRequest(webReq, WebReqAction.GetRequestStream), Stream))
-     Dim nbytesRead As Integer = contentlen_t
+     Dim bytesToRead As Integer = bufferLength
 
      Threading.Thread.Sleep(3)
-     Do While (totalBytesRead < contentLen AndAlso (InlineAssignHelper(bytesRead, sr.Read(buffer, 0, nbytesRead))) > 0)
+     Do While (totalBytesRead < contentLen AndAlso (InlineAssignHelper(bytesRead, sr.Read(buffer, 0, bytesToRead))) > 0)
       totalBytesRead += bytesRead
 
       ' Write the data out to the remote server. 
       swWebReq.Write(buffer, 0, bytesRead)
-      nbytesRead = Math.Min(contentlen_t, contentLen - totalBytesRead)
+      bytesToRead = Math.Min(bufferLength, contentLen - totalBytesRead)
       If Server.ActivateLogging Then
        Log.InfoFormat("PostData: {0}", New [String](buffer))
       End If
@@ -588,9 +588,9 @@ Namespace HTTPProxyServer
         clientStreamWriter.Write(responseBuffer, 0, bytesRead)
 
         If Server.DumpResponseData Then
-         Dim [String] As String = Encoding.UTF8.GetString(responseBuffer, 0, bytesRead)
-         Console.Write([String])
-         Log.InfoFormat("ResponseData: {0}", [String])
+         Dim responseText As String = Encoding.UTF8.GetString(responseBuffer, 0, bytesRead)
+         Console.Write(responseText)
+         Log.InfoFormat("ResponseData: {0}", responseText)
         End If
         Threading.Thread.Sleep(3)
        Loop
@@ -633,9 +633,9 @@ Namespace HTTPProxyServer
       If cachedResponse.ResponseBytes IsNot Nothing Then
        clientStreamWriter.Write(cachedResponse.ResponseBytes, 0, cachedResponse.ResponseBytes.Length)
        If Server.DumpResponseData Then
-        Dim [String] As String = Encoding.UTF8.GetString(cachedResponse.ResponseBytes)
-        Console.Write([String])
-        Log.InfoFormat("ResponseData: {0}", [String])
+        Dim responseText As String = Encoding.UTF8.GetString(cachedResponse.ResponseBytes)
+        Console.Write(responseText)
+        Log.InfoFormat("ResponseData: {0}", responseText)
        End If
       End If
       swClient.Close()
