@@ -827,23 +827,23 @@ Namespace HTTPProxyServer
     If String.IsNullOrEmpty(sLine) Then
      Return contentLen
     End If
-    Dim sBuffer As String() = sLine.Split(colonSpaceSplit, 2, StringSplitOptions.None)
+    Dim headerParts As String() = sLine.Split(colonSpaceSplit, 2, StringSplitOptions.None)
 
-    Select Case sBuffer(0).ToLower()
+    Select Case headerParts(0).ToLower()
      Case "host"
 
       Exit Select
      Case "user-agent"
-      webReq.UserAgent = sBuffer(1)
+      webReq.UserAgent = headerParts(1)
       Exit Select
      Case "accept"
-      webReq.Accept = sBuffer(1)
+      webReq.Accept = headerParts(1)
       Exit Select
      Case "referer"
-      webReq.Referer = sBuffer(1)
+      webReq.Referer = headerParts(1)
       Exit Select
      Case "cookie"
-      webReq.Headers("Cookie") = sBuffer(1)
+      webReq.Headers("Cookie") = headerParts(1)
       Exit Select
      Case "proxy-connection"
      Case "connection"
@@ -856,16 +856,16 @@ Namespace HTTPProxyServer
       ' fire on large pages (YAHOO).  Catch 22.  Can't cache it if we truely proxy it.
       ' Serving directly to the client for now,  until there is a smarter wait to handle
       ' this.
-      Integer.TryParse(sBuffer(1), contentLen)
+      Integer.TryParse(headerParts(1), contentLen)
       Exit Select
      Case "content-type"
-      webReq.ContentType = sBuffer(1)
+      webReq.ContentType = headerParts(1)
       Exit Select
      Case "if-modified-since"
 
-      Dim sENvariables As String() = sBuffer(1).Trim().Split(semiSplit)
+      Dim valueParts As String() = headerParts(1).Trim().Split(semiSplit)
 
-      Dim sDate As String = sENvariables(0)
+      Dim sDate As String = valueParts(0)
 
       Dim dtModified As DateTime
       If Not DateTime.TryParse(sDate, dtModified) Then
@@ -877,9 +877,9 @@ Namespace HTTPProxyServer
 
       ' Insert into Headers collection.
       Try
-       webReq.Headers.Add(sBuffer(0), sBuffer(1))
+       webReq.Headers.Add(headerParts(0), headerParts(1))
       Catch ex As Exception
-       Log.[Error]([String].Format("Could not add header {0}.  Exception message:{1}", sBuffer(0), ex.Message))
+       Log.[Error]([String].Format("Could not add header {0}.  Exception message:{1}", headerParts(0), ex.Message))
       End Try
       Exit Select
     End Select
