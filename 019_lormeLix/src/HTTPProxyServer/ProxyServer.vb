@@ -419,7 +419,7 @@ Namespace HTTPProxyServer
      webReq.ClientCertificates.Add(m_certificate)
     End If
 
-    Dim contentLen As Integer = ReadRequestHeaders(sr, DirectCast(webReq, HttpWebRequest))
+    Dim contentLen As Integer = ReadRequestHeaders(sr, webReq)
 
     ' Set Proxy
     webReq.Proxy = Nothing
