@@ -10,7 +10,6 @@ Module Main
 
     <STAThread>
     Sub RunProxyTest()
-        Dim webenv As String = ""
         Dim HttpProxyPort As String = ""
         Dim RemotePort As String = ""
         Dim RemoteSite As String = ""
