@@ -35,30 +35,30 @@ Module Main
         Try
             ' A missing parameter file is first written with the defaults, then read like any other.
             If Not System.IO.File.Exists(paramfile) Then
-                Dim s As String
-                Dim t As New XElement("sqAmdProxyTest")
+                Dim paramXml As String
+                Dim root As New XElement("sqAmdProxyTest")
                 ' XElement.ToString emits no XML declaration, so it is prepended here.
-                s = "<?xml version=""1.0"" encoding=""utf-8"" ?>" + vbCrLf
-                t.Add(New XElement("HttpProxyPort", "8081"))
-                t.Add(New XElement("RemotePort", "443"))
-                t.Add(New XElement("RemoteSite", "https://webapo-pilot.example/"))
+                paramXml = "<?xml version=""1.0"" encoding=""utf-8"" ?>" + vbCrLf
+                root.Add(New XElement("HttpProxyPort", "8081"))
+                root.Add(New XElement("RemotePort", "443"))
+                root.Add(New XElement("RemoteSite", "https://webapo-pilot.example/"))
 
-                t.Add(New XElement("DumpHeaders", "True"))
-                t.Add(New XElement("DumpPostData", "True"))
-                t.Add(New XElement("DumpResponseData", "False"))
-                t.Add(New XElement("ForceCaching", "False"))
+                root.Add(New XElement("DumpHeaders", "True"))
+                root.Add(New XElement("DumpPostData", "True"))
+                root.Add(New XElement("DumpResponseData", "False"))
+                root.Add(New XElement("ForceCaching", "False"))
 
-                t.Add(New XElement("CertFile", ""))
+                root.Add(New XElement("CertFile", ""))
 
-                t.Add(New XElement("OnSiteProxyServerAddress", ""))
-                t.Add(New XElement("OnSiteProxyServerPort", ""))
-                t.Add(New XElement("OnSiteProxyServerUser", ""))
-                t.Add(New XElement("OnSiteProxyServerPwd", ""))
+                root.Add(New XElement("OnSiteProxyServerAddress", ""))
+                root.Add(New XElement("OnSiteProxyServerPort", ""))
+                root.Add(New XElement("OnSiteProxyServerUser", ""))
+                root.Add(New XElement("OnSiteProxyServerPwd", ""))
 
 
-                s += t.ToString
+                paramXml += root.ToString
                 ' False means an existing file is overwritten, not appended to.
-                My.Computer.FileSystem.WriteAllText(paramfile, s, False)
+                My.Computer.FileSystem.WriteAllText(paramfile, paramXml, False)
             End If
             If System.IO.File.Exists(paramfile) Then
                 Dim doc As New XmlDocument
