@@ -110,7 +110,7 @@ Public Class SettingsPropertyAdapter
         If m_myPropColl Is Nothing Then
             m_myPropColl = TypeDescriptor.GetProperties(m_obj, attributes)
 
-            Dim l As New List(Of SettingsPD)
+            Dim descriptors As New List(Of SettingsPD)
             For Each c As Category In Settings.m_sqSettings.Categories
                 Select Case c.Name
                     Case "Plugins", "Global", "sqService"
@@ -137,22 +137,22 @@ Public Class SettingsPropertyAdapter
                     ' version, or a not-installed note, instead of the stored description.
                     If c.Name = "BRIRIRA-Service" Then ' Sonderfall @ MUSE
 
-                        Dim s = e.Description
+                        Dim description = e.Description
                         If e.Name = "Version" Then
                             If PluginManager.IsZENTENOR3ServiceActive Then
-                                s = e.Value
+                                description = e.Value
                             Else
-                                s = c.Name & " ist nicht installiert."
+                                description = c.Name & " ist nicht installiert."
                             End If
                         End If
-                        alAttributes.Add(New DescriptionAttribute(s))
+                        alAttributes.Add(New DescriptionAttribute(description))
                     Else
                         alAttributes.Add(New DescriptionAttribute(e.Description))
                     End If
 
                     ' Entries are edited as strings unless marked yes/no; only that hint
                     ' switches the grid to a Boolean editor.
-                    Dim t As Type = GetType(String)
+                    Dim propertyType As Type = GetType(String)
 
                     If e.m_Hint = Interfaces.ConfigHint.ConfigHintFolder Then
                         alAttributes.Add(New EditorAttribute(GetType(MyFolderNameEditor), GetType(UITypeEditor)))
@@ -160,7 +160,7 @@ Public Class SettingsPropertyAdapter
                         alAttributes.Add(New EditorAttribute(GetType(FileNameEditor), GetType(UITypeEditor)))
                     ElseIf e.m_Hint = Interfaces.ConfigHint.ConfigHintYesNo Then
                         alAttributes.Add(New TypeConverterAttribute(GetType(JALRERA.Common.YesNoTypeConverter)))
-                        t = GetType(Boolean)
+                        propertyType = GetType(Boolean)
                     End If
 
                     ' Version is read-only in every category, not only in the add-on ones.
@@ -170,13 +170,13 @@ Public Class SettingsPropertyAdapter
                     ' An entry whose descriptor cannot be built is logged and left out, so one
                     ' bad entry does not hide the rest.
                     Try
-                        l.Add(New SettingsPD(m_obj, c.Name, e.Name, e.Value, t, alAttributes.ToArray()))
+                        descriptors.Add(New SettingsPD(m_obj, c.Name, e.Name, e.Value, propertyType, alAttributes.ToArray()))
                     Catch ex As Exception
                         JALRERA.Common.Log.ErrorFormat("Error defining Property {0}/{1}", c.Name, e.ToString)
                     End Try
                 Next
             Next
-            m_myPropColl = New PropertyDescriptorCollection(l.ToArray())
+            m_myPropColl = New PropertyDescriptorCollection(descriptors.ToArray())
         End If
         Return m_myPropColl
     End Function
