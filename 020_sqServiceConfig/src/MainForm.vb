@@ -387,8 +387,8 @@ Public Class MainForm
             ' Invoke blocks this pool thread until the UI thread has run the update. Exceptions
             ' are swallowed, for example when the form is being torn down.
             If Me.Visible Then
-                Dim sh As New EventHandler(AddressOf DoUpdateServiceState)
-                Me.Invoke(sh)
+                Dim updateHandler As New EventHandler(AddressOf DoUpdateServiceState)
+                Me.Invoke(updateHandler)
             End If
         Catch ex As Exception
 
