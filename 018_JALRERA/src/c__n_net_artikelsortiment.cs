@@ -158,9 +158,9 @@ internal class c__n_net_artikelsortiment : c__n_sys
             lnv_clientmgr.of_setactiveclient(lnv_clientmgr.of_getclientmatchcode(ll_mze));
         }
 
-        // The partner's name is placed between quotes, with tildes and single quotes escaped so it
+        // The partner's name is placed between quotes, with quotes escaped so it
         // stays inside the literal of the find expression.
-        ll_row3 = lnv_dddwmgr.of_gets8200srv().of_find((new PBString("DES = '")) + (of_escapefind(as_kommpartner)) + (new PBString("'")));
+        ll_row3 = lnv_dddwmgr.of_gets8200srv().of_find((new PBString("DES = '")) + (c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_prepareforfind(as_kommpartner)) + (new PBString("'")));
         if (ll_row3 > new PBInt(0))
         {
             ll_srvid = (PBLong)(lnv_dddwmgr.of_gets8200srv().GetItemNumber(ll_row3, new PBString("SRVID")));
@@ -422,22 +422,6 @@ internal class c__n_net_artikelsortiment : c__n_sys
         }
 
         return new PBString(ls_value.Replace("'", "''"));
-    }
-
-    private PBString of_escapefind ( PBString as_value )
-    {
-        if (object.ReferenceEquals(as_value, null))
-        {
-            return as_value;
-        }
-
-        string ls_value = as_value.ToString();
-        if (ls_value == null)
-        {
-            return as_value;
-        }
-
-        return new PBString(ls_value.Replace("~", "~~").Replace("'", "~'"));
     }
 
     /// <summary>
