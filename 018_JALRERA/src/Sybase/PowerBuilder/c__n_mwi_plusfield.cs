@@ -41,7 +41,6 @@ namespace Sybase.PowerBuilder
             PBBoolean lb_progress = PBBoolean.DefaultValue;
             PBBoolean lb_lieferantchar = PBBoolean.DefaultValue;
             PBArray lb_dwobjects = new PBUnboundedBooleanArray();
-            PBBoolean lb_lekloaded = PBBoolean.DefaultValue;
             PBBoolean lb_lek = PBBoolean.DefaultValue;
             PBDouble ld_progressunit = PBDouble.DefaultValue;
             PBDouble ld_lagfak = PBDouble.DefaultValue;
@@ -205,9 +204,6 @@ namespace Sybase.PowerBuilder
                         // newest purchase. The "last purchase" rule depends on this order.
                         lds_s1305lek.SetSort(new PBString("DATLEK D"));
                         lds_s1305lek.Sort();
-                        // Records that S1305LEK is already loaded for these articles and client,
-                        // so the LEK block further down does not retrieve it again.
-                        lb_lekloaded = new PBBoolean(true);
                         for (ll_idx = (PBLong)(1); (bool)(ll_idx <= ll_count); ll_idx += (PBLong)(1))
                         {
                             ls_art = PBSystemFunctions.String((PBAny)(PBLong)la_art[ll_idx]);
@@ -435,7 +431,6 @@ namespace Sybase.PowerBuilder
                         of_retrievearray_5_1746598010_345412925(ln_dssrv, (PBUnboundedLongArray)la_art.ToUnbounded(typeof(PBLong)), new PBString("S1305LEK.ART"), new PBString("MZE = ") + PBSystemFunctions.String((PBAny)ll_fetchmandant), new PBString(""), lds_s1305lek);
                         lds_s1305lek.SetSort(new PBString("ART A, LIE A, UNI A, SNO A"));
                         lds_s1305lek.Sort();
-                        lb_lekloaded = new PBBoolean(true);
                         lb_lek = new PBBoolean(true);
                     }
                     if ((bool)(PBBoolean)lb_dwobjects[(PBLong)(3)])
