@@ -109,6 +109,8 @@ Public Class MainService
 
         Catch excp As Exception
             Log.[Error]("DoStartService Exception")
+            Log.[Error](excp)
+            Me.Stop()
         End Try
 
     End Sub
