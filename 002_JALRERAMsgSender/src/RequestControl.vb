@@ -59,9 +59,8 @@ Public Class RequestControl
     End Sub
 
     Public Sub ClearRequest()
-        ' Clears only the designer's first request tab, not the selected tab or tabs added by
-        ' NewRequestPage.
-        m_tbRequest.Text = ""
+        ' Clears the selected request tab, including tabs added by NewRequestPage.
+        Request = ""
     End Sub
 
     Private Sub SetBrowserResponse(ByVal sXmlData As String)
