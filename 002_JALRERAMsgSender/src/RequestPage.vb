@@ -28,11 +28,17 @@ Public Class RequestPage
                     m_cbUrls.Items.Add("http://localhost:8001/ZENTENOR3Service/Message")
                 End If
                 ' The fallback above keeps the list non-empty, so index 0 exists. If any config
-                ' read throws, the fallback and this selection are both skipped and the error is
-                ' swallowed.
+                ' read throws, the handler below adds the fallback, selects the first entry and
+                ' reports the error.
                 m_cbUrls.SelectedIndex = 0
             End With
         Catch ex As Exception
+            If m_cbUrls.Items.Count = 0 Then
+                m_cbUrls.Items.Add("http://localhost:8000/MUSEService/Message")
+                m_cbUrls.Items.Add("http://localhost:8001/ZENTENOR3Service/Message")
+            End If
+            m_cbUrls.SelectedIndex = 0
+            MessageBox.Show("Fehler beim Lesen der Port-Konfiguration!" & vbCrLf & vbCrLf & ex.Message, "JALRERA.MsgSender")
         End Try
     End Sub
 
