@@ -141,7 +141,7 @@ Public Class OciServer
             If GetParams(request.QueryString, headParams, posMap) Then
 
 
-                Dim sFile As String = Path.Combine(Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().CodeBase).AbsolutePath), "oci_ok.html")
+                Dim sFile As String = Path.Combine(Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().CodeBase).LocalPath), "oci_ok.html")
                 Dim bShowAnswer = File.Exists(sFile)
 
                 ' The plain OK page is set before the early returns, so requests without an order
