@@ -210,6 +210,8 @@ Public Class Msv3Services
 			https.UseDefaultWebProxy = false
 			https.BypassProxyOnLocal = true
 			https.ProxyAddress = New Uri(String.Format("http://{0}:{1}", sProxyAdress, nProxyPort))
+			' The proxy login is taken from the Windows credential, which this scheme sends.
+			https.ProxyAuthenticationScheme = System.Net.AuthenticationSchemes.Ntlm
 		End If
 		' The transport is added only after its proxy settings, which keeps it the last element.
 		binding.Elements.Add(https)
