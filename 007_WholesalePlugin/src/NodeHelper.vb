@@ -23,6 +23,7 @@ Public Class NodeHelper
 
     node = n.node
     ' With no match, this keeps n's node instead of becoming Nothing.
+    If node Is Nothing Then Exit Sub
     Dim nodes As XmlNodeList = node.SelectNodes(path)
     If nodes.Count > 0 Then
       node = nodes(0)
