@@ -89,7 +89,7 @@ Public Module ServiceExtension
         Dim oBinding As New BasicHttpBinding
 
         'Settings
-        oBinding.SendTimeout = TimeSpan.FromMinutes(1)
+        oBinding.SendTimeout = TimeSpan.FromMinutes(10)
         oBinding.OpenTimeout = TimeSpan.FromMinutes(1)
         oBinding.CloseTimeout = TimeSpan.FromMinutes(1)
         ' Ten minutes allows slow replies to larger orders. A reply that takes longer faults the
@@ -125,7 +125,7 @@ Public Module ServiceExtension
         'Sicherheitseinstellungen
         oBinding.Security.Mode = BasicHttpSecurityMode.Transport
         oBinding.Security.Transport.ClientCredentialType = HttpClientCredentialType.None
-        oBinding.Security.Transport.ProxyCredentialType = HttpProxyCredentialType.None
+        oBinding.Security.Transport.ProxyCredentialType = HttpProxyCredentialType.Windows
         oBinding.Security.Transport.Realm = ""
         oBinding.Security.Message.ClientCredentialType = BasicHttpMessageCredentialType.UserName
         oBinding.Security.Message.AlgorithmSuite = SecurityAlgorithmSuite.Default
