@@ -137,8 +137,8 @@ Public Class WholesaleHandler
       Else
         Throw New System.IO.FileNotFoundException($"Die Datei {m_ConfigFile} existiert nicht.")
       End If
+      Return m_xpartners
     End SyncLock
-    Return m_xpartners
   End Function
 
 
@@ -207,6 +207,20 @@ Public Class WholesaleHandler
     srvId = doc1.String("Srv")
     Return srvId
   End Function
+
+
+  ''' <summary>
+  ''' Closes a service client, or aborts it when closing fails. Closing a closed client does
+  ''' nothing.
+  ''' </summary>
+  Private Shared Sub CloseClient(client As ICommunicationObject)
+    If client Is Nothing Then Return
+    Try
+      client.Close()
+    Catch ex As Exception
+      client.Abort()
+    End Try
+  End Sub
 
 
   ''' <summary>
@@ -288,9 +302,10 @@ Public Class WholesaleHandler
     proxyOK = GetAvailablePartnerVersions(sVersMsg)
     sMsg += sVersMsg
 
+    Dim client As Object = Nothing
     Try
-      ' The client is closed only on success.
-      Dim client = Msv3.Msv3Services.CreateVerbindungTestenServiceClient(m_msv3version, m_url, m_user, m_pwd, m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, m_sOnSiteProxyServerPwd)
+      ' The client is closed on success; otherwise it is closed or aborted in Finally.
+      client = Msv3.Msv3Services.CreateVerbindungTestenServiceClient(m_msv3version, m_url, m_user, m_pwd, m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, m_sOnSiteProxyServerPwd)
 
       client.verbindungTesten("BRIRIRA")
 
@@ -304,21 +319,23 @@ Public Class WholesaleHandler
       ' URL and user names are included in clear.
       proxyData = String.Format(proxyData, vbNewLine, m_url, m_user, "*****", m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, "*****")
       If IsNothing(ex.InnerException) Then
-        sMsg += String.Format(AntwortClientTest, "Error", "<Message>" & ex.Message & "ProDATA: " & proxyData & "</Message>")
+        sMsg += String.Format(AntwortClientTest, "Error", "<Message>" & System.Security.SecurityElement.Escape(ex.Message & "ProDATA: " & proxyData) & "</Message>")
       Else
-        sMsg += String.Format(AntwortClientTest, "Error", "<Message>" & ex.Message & "ProDATA: " & proxyData & " InnerException: " & ex.InnerException.Message & "</Message>")
+        sMsg += String.Format(AntwortClientTest, "Error", "<Message>" & System.Security.SecurityElement.Escape(ex.Message & "ProDATA: " & proxyData & " InnerException: " & ex.InnerException.Message) & "</Message>")
       End If
       connectionOK = False
     Catch ex As Exception
       Dim ExData = "m_url:{1}{0} m_user:{2}{0} m_pwd:{3}{0} proAdr:{4},{0} proPort:{5},{0} proUsr:{6},{0} proPwd:{7}{0}"
       ExData = String.Format(ExData, vbNewLine, m_url, m_user, "*****", m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, "*****")
       If IsNothing(ex.InnerException) Then
-        sMsg += String.Format(AntwortClientTest, "Error", "<Message>" & ex.Message & "ExDATA: " & ExData & "</Message>")
+        sMsg += String.Format(AntwortClientTest, "Error", "<Message>" & System.Security.SecurityElement.Escape(ex.Message & "ExDATA: " & ExData) & "</Message>")
       Else
-        sMsg += String.Format(AntwortClientTest, "Error", "<Message>" & ex.Message & "ExDATA: " & ExData & " InnerException: " & ex.InnerException.Message & "</Message>")
+        sMsg += String.Format(AntwortClientTest, "Error", "<Message>" & System.Security.SecurityElement.Escape(ex.Message & "ExDATA: " & ExData & " InnerException: " & ex.InnerException.Message) & "</Message>")
       End If
 
       connectionOK = False
+    Finally
+      CloseClient(client)
     End Try
     ' "And" evaluates both sides. Both flags are already set at this point, so there are no
     ' short-circuit effects to consider.
@@ -360,6 +377,8 @@ Public Class WholesaleHandler
         ' The answer object is Nothing here, and CreateVerfuegbarkeitsAntwortBulk reads it only
         ' when the message is empty.
         sResult = CreateVerfuegbarkeitsAntwortBulk(VerfuegbarkeitsantwortBulk, ex.Message)
+      Finally
+        CloseClient(client)
       End Try
 
     Else
@@ -426,6 +445,7 @@ Public Class WholesaleHandler
 
     Dim clientBestellung = Msv3.Msv3Services.CreateBestellenServiceClient(m_msv3version, m_url, m_user, m_pwd, m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, m_sOnSiteProxyServerPwd)
     Dim clientBestellstatus = Msv3.Msv3Services.CreateBestellStatusAbfrageClient(m_msv3version, m_url, m_user, m_pwd, m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, m_sOnSiteProxyServerPwd)
+    Try
 
     antwortStr = <Response>
                      <Type>Bestellung</Type>
@@ -596,6 +616,10 @@ Public Class WholesaleHandler
 
     ' auftrag aufräumen bzw. Antwort schliessen
     clientBestellung.Close()
+    Finally
+      CloseClient(clientBestellung)
+      CloseClient(clientBestellstatus)
+    End Try
 
     ' ErrorMSV3 still carries every Auftrag fragment, including the successful ones.
     If success Then
@@ -633,6 +657,7 @@ Public Class WholesaleHandler
 
     Dim clientBestellung = Msv3.Msv3Services.CreateBestellenServiceClient(m_msv3version, m_url, m_user, m_pwd, m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, m_sOnSiteProxyServerPwd)
     Dim clientBestellstatus = Msv3.Msv3Services.CreateBestellStatusAbfrageClient(m_msv3version, m_url, m_user, m_pwd, m_sOnSiteProxyServerAddress, m_nOnSiteProxyServerPort, m_sOnSiteProxyServerUser, m_sOnSiteProxyServerPwd)
+    Try
 
 
     antwortStr = <Response>
@@ -788,6 +813,10 @@ Public Class WholesaleHandler
 
     ' auftrag aufräumen bzw. Antwort schliessen
     clientBestellung.Close()
+    Finally
+      CloseClient(clientBestellung)
+      CloseClient(clientBestellstatus)
+    End Try
 
     If success Then
       sAntwort = String.Format(antwortStr, "OK", posStr)
@@ -930,7 +959,7 @@ Public Class WholesaleHandler
       Dim current_guid As String
 
       ' The VB axis Value is Nothing only when the element is missing.
-      If bestellPos.Elements("PGBGUID").Value IsNot Nothing Then ' vergeben vom Vertriebsplattform-Kunden
+      If Not String.IsNullOrEmpty(bestellPos.Elements("PGBGUID").Value) Then ' vergeben vom Vertriebsplattform-Kunden
         current_guid = bestellPos.Elements("PGBGUID").Value
       Else
         ' One GUID per call, so all positions without a PGBGUID end up in a single Auftrag.
@@ -1006,7 +1035,7 @@ Public Class WholesaleHandler
       liefervorgabe = 0
       Dim current_guid As String
 
-      If bestellPos.Elements("PGBGUID").Value IsNot Nothing Then ' vergeben vom Vertriebsplattform-Kunden
+      If Not String.IsNullOrEmpty(bestellPos.Elements("PGBGUID").Value) Then ' vergeben vom Vertriebsplattform-Kunden
         current_guid = bestellPos.Elements("PGBGUID").Value
       Else
         current_guid = new_guid
@@ -1276,13 +1305,13 @@ Public Class WholesaleHandler
                      <IsBulk>FALSE</IsBulk>
                    </Response>)
     For Each elem In resultList
-      ' A batch whose answer cannot be converted is dropped from the output without an error
-      ' entry.
+      ' A batch whose answer cannot be converted is reported as an error entry under its GUID.
       Try
         Dim results = CreateEinzelabfrageAntwort(elem)
         xAntwort.Elements("Response").ElementAtOrDefault(0).Add(results)
       Catch ex As Exception
         Dim errMsg = ex.Message
+        exList(elem.Id) = errMsg
       End Try
     Next
 
@@ -1290,7 +1319,7 @@ Public Class WholesaleHandler
     Dim xError As New XElement("Einzelabfrage", <Status>{0}</Status>, <GUID>{1}</GUID>, <ErrorMsg>{2}</ErrorMsg>)
     ' für VD nur wenn error-liste gibt -> Error-element
     For Each item In exList
-      Dim result = XElement.Parse(String.Format(xError.ToString, "Error", item.Key, item.Value))
+      Dim result = XElement.Parse(String.Format(xError.ToString, "Error", System.Security.SecurityElement.Escape(item.Key), System.Security.SecurityElement.Escape(item.Value)))
       xAntwort.Elements("Response").ElementAtOrDefault(0).Add(result)
     Next
 
@@ -1440,8 +1469,10 @@ Public Class WholesaleHandler
       resultStr = String.Format(antwortStr, "OK", dataStr)
 
     Catch ex As Exception
-      dataStr = String.Format(dataStr, CreateExceptionMessage(ex))
+      dataStr = String.Format(dataStr, System.Security.SecurityElement.Escape(CreateExceptionMessage(ex)))
       resultStr = String.Format(antwortStr, "Error", dataStr)
+    Finally
+      CloseClient(client)
     End Try
 
     Return resultStr
@@ -1568,8 +1599,10 @@ Public Class WholesaleHandler
       resultStr = String.Format(antwortStr, "OK", lieferavis)
 
     Catch ex As Exception
-      dataStr = String.Format(dataStr, System.Reflection.MethodBase.GetCurrentMethod().ToString() & CreateExceptionMessage(ex))
+      dataStr = String.Format(dataStr, System.Security.SecurityElement.Escape(System.Reflection.MethodBase.GetCurrentMethod().ToString() & CreateExceptionMessage(ex)))
       resultStr = String.Format(antwortStr, "Error", dataStr)
+    Finally
+      CloseClient(client)
     End Try
 
     Return resultStr
@@ -1650,6 +1683,8 @@ Public Class WholesaleHandler
       Dim errMsg As String = System.Reflection.MethodBase.GetCurrentMethod().ToString() & CreateExceptionMessage(ex)
       xData = <Data><%= errMsg %></Data>
       status = "Error"
+    Finally
+      CloseClient(client)
     End Try
     Dim xDoc As XElement = <Dokument>
                                <Status><%= status %></Status>
@@ -1756,8 +1791,10 @@ Public Class WholesaleHandler
       resultStr = String.Format(antwortStr, "OK", dataStr)
 
     Catch ex As Exception
-      dataStr = String.Format(dataStr, System.Reflection.MethodBase.GetCurrentMethod().ToString() & CreateExceptionMessage(ex))
+      dataStr = String.Format(dataStr, System.Security.SecurityElement.Escape(System.Reflection.MethodBase.GetCurrentMethod().ToString() & CreateExceptionMessage(ex)))
       resultStr = String.Format(antwortStr, "Error", dataStr)
+    Finally
+      CloseClient(client)
     End Try
 
     Return resultStr
