@@ -73,7 +73,7 @@ Public Class WholesalePlugin
                 Log.InfoFormat("sqWholesale-Server listening on port {0}", m_wp.Port)
             End If
         Catch ex As Exception
-
+            Log.Error(ex, "Error starting sqWholesale-Server")
         End Try
     End Sub
 
