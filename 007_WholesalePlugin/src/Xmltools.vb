@@ -244,7 +244,7 @@ Public Class Xmltools
       node = xml.SelectSingleNode("//x:Request/x:Type", nmsMngr)
     End If
 
-    If node IsNot Nothing Then
+    If node IsNot Nothing AndAlso node.FirstChild IsNot Nothing Then
       Return node.FirstChild.Value
     Else
       Return "undefinded"
@@ -427,6 +427,7 @@ Public Class Xmltools
         newIDPartner.AppendChild(newKeyItem)
         newIDPartner.AppendChild(newValueItem)
         parent.AppendChild(newIDPartner)
+        result = True
 
       Catch ex As Exception
         Log.Info(ex.Message)
@@ -501,9 +502,9 @@ Public Class Xmltools
       If request IsNot Nothing Then
         Dim xUser As XmlElement = xml.CreateElement("User")
         Dim xLogin As XmlElement = xml.CreateElement("login")
-        xLogin.InnerXml = login
+        xLogin.InnerText = login
         Dim xPassword As XmlElement = xml.CreateElement("password")
-        xPassword.InnerXml = pwd
+        xPassword.InnerText = pwd
 
         xUser.AppendChild(xLogin)
         xUser.AppendChild(xPassword)
@@ -520,7 +521,7 @@ Public Class Xmltools
         New XElement(XName.Get("Result", ""), "Error"),
         New XElement(XName.Get("Type", ""), sType),
         New XElement(XName.Get("PartnerType", ""), sPartnerType),
-        New XElement(XName.Get("ErrorDetail", ""), XmlEncodeString(sErrorDetail))
+        New XElement(XName.Get("ErrorDetail", ""), sErrorDetail)
       )
     )
     Dim rez As String = defCodePage & errXmlDoc.ToString
