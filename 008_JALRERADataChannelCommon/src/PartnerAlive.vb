@@ -86,8 +86,10 @@ Public Class HttpTools
       request.ContentType = "text/xml; charset=utf-8"
       request.Timeout = 1000 * nTimeoutSek
       request.ContentLength = data.Length
-      request.GetRequestStream().Write(data, 0, data.Length)
-      request.GetRequestStream().Close()
+      Using requeststream = request.GetRequestStream()
+        requeststream.Write(data, 0, data.Length)
+        requeststream.Close()
+      End Using
       ' Get response  
       response = CType(request.GetResponse(), HttpWebResponse)
 
@@ -103,6 +105,9 @@ Public Class HttpTools
       response.Close()
     Catch ex1 As Net.WebException
       nErrCode = ex1.Status
+      If ex1.Response IsNot Nothing Then
+        ex1.Response.Close()
+      End If
     Catch ex2 As Exception
       nErrCode = -99
     End Try
