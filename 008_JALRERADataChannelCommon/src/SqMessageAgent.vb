@@ -77,16 +77,17 @@ Public Class SqMessageAgent
             End Try
           End If
         Catch ex As Exception
+          Log.Error(ex, LogHelpers.CurrentMethodInfo(1))
         End Try
-        ' This bookkeeping also runs when BeforeWork returns False or the work throws, so the same
-        ' request can be added again afterwards.
+      End If
+      ' This bookkeeping also runs when no add-on is available, BeforeWork returns False or the work
+      ' throws, so the same request can be added again afterwards.
+      SyncLock m_DoubleCheck
         m_msgIdMap.Remove(sqm.Id)
-        SyncLock m_DoubleCheck
-          m_DoubleCheck.Remove(sqm.GetMessageIdString)
-        End SyncLock
-        If m_broker IsNot Nothing Then
-          m_broker.ClearMessage(sqm.Id)
-        End If
+        m_DoubleCheck.Remove(sqm.GetMessageIdString)
+      End SyncLock
+      If m_broker IsNot Nothing Then
+        m_broker.ClearMessage(sqm.Id)
       End If
     Catch ex As Exception
       Log.Error(ex, LogHelpers.CurrentMethodInfo(1))
