@@ -240,7 +240,7 @@ Public Class XmlHelper
         Dim l As List(Of String) = New List(Of String)
 
         For Each field As Reflection.FieldInfo In fields
-            l.Add(field.Name)
+            l.Add(CStr(field.GetValue(Nothing)))
         Next
         Return l
     End Function
@@ -276,6 +276,7 @@ Public Class XmlHelper
                 Dim node As XmlElement = xml.CreateElement(nodeKey)
                 node.InnerText = nodeValue
                 parent.AppendChild(node)
+                Return True
             Catch ex As Exception
                 Log.Info(ex.Message)
             End Try
@@ -788,6 +789,7 @@ Public Class XmlHelper
                 xID.AppendChild(xValue)
 
                 xRequest.AppendChild(xID)
+                result = True
 
             Catch ex As Exception
                 Log.Info(ex.Message)
@@ -821,6 +823,7 @@ Public Class XmlHelper
             End If
         Catch ex As Exception
         End Try
+        Return -1
     End Function
 
     ''' <summary>
