@@ -95,6 +95,7 @@ Module MainModule
 
 	Sub LoadAndRun(pm As PluginManager)
 		Do
+			If pm Is Nothing Then pm = New PluginManager()
 			Try
 				pm.Init()
 				pm.LoadPlugins()
