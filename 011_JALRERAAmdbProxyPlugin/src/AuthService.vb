@@ -70,10 +70,10 @@ Public Class AuthService
         param.sCompanyPwd = sCompanyPwd
         param.sAppIdHash = sAppIdHash
         param.sLogin = sLogin
-        ' The sign-on runs on a pool thread while this thread checks every 100 ms. A Nothing or
-        ' empty Result counts as not finished, so only a non-empty answer ends the wait.
+        ' The sign-on runs on a pool thread while this thread checks every 100 ms. The wait ends
+        ' once the sign-on has finished, whether or not it gave an answer.
         Threading.ThreadPool.QueueUserWorkItem(New Threading.WaitCallback(AddressOf DoSignOn), param)
-        While param.Result = ""
+        While Not param.Done
             Threading.Thread.Sleep(100)
         End While
         Return param.Result
@@ -85,6 +85,7 @@ Public Class AuthService
         Public sAppIdHash As String
         Public sLogin As String
         Public Result As String
+        Public Done As Boolean
     End Class
 
     ''' <summary>
@@ -96,7 +97,13 @@ Public Class AuthService
         Dim signOnClient As New SignOn()
         signOnClient.RemoteUrl = AuthService.m_sRemoteUrl
         signOnClient.ThumbPrint = AuthService.m_sThumbPrint
-        param.Result = signOnClient.DoSignOn(param.sCompanyIdHash, param.sCompanyPwd, param.sAppIdHash, param.sLogin)
+        Try
+            param.Result = signOnClient.DoSignOn(param.sCompanyIdHash, param.sCompanyPwd, param.sAppIdHash, param.sLogin)
+        Catch ex As System.Exception
+            Log.Exception(ex)
+        Finally
+            param.Done = True
+        End Try
     End Sub
 
     Public Class AuthServiceHost
