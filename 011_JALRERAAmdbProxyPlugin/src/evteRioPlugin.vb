@@ -37,6 +37,12 @@ Public Class evteRioPlugin
     Private m_authProxy As AuthProxyServer = Nothing
 
     ''' <summary>
+    ''' Guards the background start against a concurrent Stop; Start clears the flag again.
+    ''' </summary>
+    Private ReadOnly m_sync As New Object
+    Private m_stopRequested As Boolean = False
+
+    ''' <summary>
     ''' These category strings group the settings entries in Init and are also the first key of
     ''' every read in DoStartAuthProxy; both uses must stay identical.
     ''' </summary>
@@ -236,6 +242,9 @@ Public Class evteRioPlugin
         'Beim Starten der Proxy-Server NICHT! sofort sind die Proxy-EInträge in der Registry noch 
         '   fehlerhaft (ist eine Sekunde verzögert) und solange bleibt das die IE Oberfläche blockiert !!!
         'Mit ThreadPool.QueueUserWorkItem wird sofort zurückgekehrt und die Genehmigung zum Start des Plugins erteilt.
+        SyncLock m_sync
+            m_stopRequested = False
+        End SyncLock
         Threading.ThreadPool.QueueUserWorkItem(Sub() DoStartAuthProxy(), Nothing)
 
     End Sub
@@ -245,6 +254,8 @@ Public Class evteRioPlugin
     ''' </summary>
     Public Overrides Sub [Stop]()
         ' Exceptions are swallowed so that shutdown always reaches the final Stop calls.
+        SyncLock m_sync
+        m_stopRequested = True
         Try
             Common.Log.InfoFormat("Stopping {0}...", PluginName)
 
@@ -261,6 +272,7 @@ Public Class evteRioPlugin
 
         ' Danach ALLE Proxy stoppen, ggf. wurden einige vorher noch nicht gestartet: Sonst bleibt Proxy aktiv!
         HTTPProxyServer.ProxyServer.Server.Stop()
+        End SyncLock
         ' The base class is stopped only after both servers have been told to stop.
         MyBase.Stop()
     End Sub
@@ -277,7 +289,9 @@ Public Class evteRioPlugin
 
         ' This runs on a thread pool thread, where an unhandled exception would end the whole
         ' host process, so every exception must be caught here.
+        SyncLock m_sync
         Try
+            If m_stopRequested Then Return
             'Beim Starten der Proxy-Server NICHT! sofort sind die Proxy-EInträge in der Registry noch 
             '   fehlerhaft (ist eine Sekunde verzögert) und solange bleibt das die IE Oberfläche blockiert !!!
             'Mit ThreadPool.QueueUserWorkItem wird sofort zurückgekehrt und die Genehmigung zum Start des Plugins erteilt.
@@ -346,6 +360,7 @@ Public Class evteRioPlugin
         Catch ex As Exception
             Common.Log.Exception(ex)
         End Try
+        End SyncLock
     End Sub
 
 #End Region
