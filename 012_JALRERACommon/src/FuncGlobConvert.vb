@@ -25,7 +25,7 @@ Public Module FuncGlobConvert
         If n = 1 Then
             sDel = "1"
         End If
-        Return Mid(sSourceString, nPos + Len(sDel), nPos2 - nPos - 1)
+        Return Mid(sSourceString, nPos + Len(sDel), nPos2 - nPos - Len(sDel))
     End Function
 
     Public Function MP(ByVal sSourceString As String, _
@@ -85,7 +85,7 @@ nzDone:
     '''''''''''''''''''''''''oldVal is null,"" or DBNull replace by NewVal 
     ''20080714 neu, das nz funktioniert nur für null oder DBNull, nicht für ""
     Public Function nnz(ByVal oldVal As Object, ByVal newVal As Object) As Object
-        If nz(oldVal, "") = "" Then
+        If Convert.ToString(nz(oldVal, "")) = "" Then
             nnz = newVal
         Else
             nnz = oldVal
@@ -136,7 +136,7 @@ nzDone:
     ''' <param name="nCnt">how many Tag-Objects</param>
     ''' <remarks>this FN can only handle Tag-Objects, use it carefully for other XML Objects</remarks>
     Public Function XmlStrTag(ByVal pXMLstr As String, ByVal sTagName As String, Optional ByVal nCnt As Integer = 1) As String
-        Return MP(MP(pXMLstr, "<" & sTagName & ">", nCnt, CompareMethod.Text), "</" & sTagName & ">", 1, CompareMethod.Text)
+        Return MP(MP(pXMLstr, "<" & sTagName & ">", nCnt + 1, CompareMethod.Text), "</" & sTagName & ">", 1, CompareMethod.Text)
     End Function
 
 End Module
