@@ -50,10 +50,10 @@ Public Class LDAP
                 m_sServer = MPiece(sDomain, "/", 1)                             ' optional, Server
                 m_sNTDomain = MPiece(sDomain, "/", 3)                           ' optional, NT-Domain
                 sDomain = MPiece(sDomain, "/", 2)
-                ' Because the DN is used as the fallback, the next fallback is reached only when
-                ' the DN piece is empty as well.
-                If String.IsNullOrEmpty(m_sNTDomain) Then m_sNTDomain = sDomain ' optional, NT-Domain
+                ' The short name from the DN is tried first, and the full DN is used only when
+                ' no short name can be read from it.
                 If String.IsNullOrEmpty(m_sNTDomain) Then m_sNTDomain = MP(MP(sDomain, "=", 2), ",", 1)
+                If String.IsNullOrEmpty(m_sNTDomain) Then m_sNTDomain = sDomain ' optional, NT-Domain
             End If
 
             ' Empty arguments keep credentials from an earlier call, and a later Init never clears
@@ -367,13 +367,18 @@ Public Class LDAP
 
     ''' <summary>
     ''' Does not clear oCol. It adds members whose class equals sFilter and recurses into every
-    ''' member group.
+    ''' member group, each group once.
     ''' </summary>
     Public Sub FillCollectionGroup(ByRef oIADsGroup As ActiveDs.IADsGroup, oCol As Dictionary(Of String, Object), sFilter As String)
+        FillCollectionGroup(oIADsGroup, oCol, sFilter, New HashSet(Of String)(StringComparer.OrdinalIgnoreCase))
+    End Sub
+
+    Private Sub FillCollectionGroup(ByVal oIADsGroup As ActiveDs.IADsGroup, oCol As Dictionary(Of String, Object), sFilter As String, oSeen As HashSet(Of String))
         ' GROUP by FILLOCOL
+        If Not oSeen.Add(oIADsGroup.GUID) Then Return
         For Each i As ActiveDs.IADs In oIADsGroup.Members
             If i.Class = sFilter Then oCol(i.GUID) = i
-            If i.Class = "group" Then FillCollectionGroup(CType(i, ActiveDs.IADsGroup), oCol, sFilter)
+            If i.Class = "group" Then FillCollectionGroup(CType(i, ActiveDs.IADsGroup), oCol, sFilter, oSeen)
         Next i
     End Sub
 
