@@ -100,9 +100,9 @@ Public Class Log
                         Select Case context1.ToLower
                             Case "error"
                                 m_LogProxy.Error(obj, "SecurPharm", "")
-                                m_LogProxy.Error(e.GetType.ToString, "", "")
-
                                 If Not IsNothing(e) Then
+                                    m_LogProxy.Error(e.GetType.ToString, "", "")
+
                                     ' SyncLock is reentrant on the same thread, so calling Error
                                     ' while holding the lock does not deadlock.
                                     [Error](e)
@@ -510,7 +510,7 @@ Public Class Log
 		If m_LogOutput IsNot Nothing Then
 			m_LogOutput.Write(sLine)
 			Dim s As String = String.Format("{0}:{1}", ctx1, ctx2)
-			If s = ":" Then
+			If s <> ":" Then
 				m_LogOutput.Write(s & " " & e.Message)
 			Else
 				m_LogOutput.Write(e.Message)
