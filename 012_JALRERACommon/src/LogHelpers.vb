@@ -15,14 +15,14 @@ Public Module LogHelpers
 
 	<MethodImpl(MethodImplOptions.NoInlining)> _
 	Public Function CurrentFile() As String
-		Dim stackTrace As New StackTrace()
+		Dim stackTrace As New StackTrace(True)
 		Dim stackFrame As StackFrame = stackTrace.GetFrame(1)
 		Return stackFrame.GetFileName()
 	End Function
 
 	<MethodImpl(MethodImplOptions.NoInlining)> _
 	Public Function CallerLineNr() As String
-		Dim stackTrace As New StackTrace()
+		Dim stackTrace As New StackTrace(True)
 		Dim stackFrame As StackFrame = stackTrace.GetFrame(1)
 		Return CStr(stackFrame.GetFileLineNumber())
 	End Function
