@@ -102,6 +102,7 @@ Public Class MuseWorker
             m_cp.Start()
         Catch ex As Exception
             Log.Error(ex, LogHelpers.CurrentMethodInfo(1), "")
+            Return False
         End Try
         Return True
     End Function
