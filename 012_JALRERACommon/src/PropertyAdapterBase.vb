@@ -464,7 +464,7 @@ Public Class PropertyAdapterBase
     ''' and it clears the cache and raises RefreshDisplay even when no dependency is mapped.
     ''' </summary>
     Public Overridable Sub OnPropertyChanged(ByVal sender As Object, ByVal e As PropertyChangedEventArgs) Handles Me.PropertyChanged
-        If Me.m_DependencyMap.ContainsKey(e.PropertyName) Then
+        If e.PropertyName IsNot Nothing AndAlso Me.m_DependencyMap.ContainsKey(e.PropertyName) Then
             For Each dep As PropertyDependency In Me.m_DependencyMap(e.PropertyName)
                 If dep.UpdateValue Then
                     Me.RefreshProperty(dep.DependentPropertyName)
