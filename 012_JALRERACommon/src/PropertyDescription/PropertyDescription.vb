@@ -149,7 +149,7 @@ Namespace PropertyDescription
                 ' A missing file, an unreadable one or any parse failure yields an empty root
                 ' instead of an exception.
                 If IO.File.Exists(sFileName) Then
-                    Using fs As New FileStream(sFileName, FileMode.Open)
+                    Using fs As New FileStream(sFileName, FileMode.Open, FileAccess.Read, FileShare.Read)
                         Dim s As New XmlSerializer(GetType(PropertyDescRoot))
                         Dim settings As New XmlReaderSettings()
                         ' DTDs are rejected and no external resources are resolved; a file
