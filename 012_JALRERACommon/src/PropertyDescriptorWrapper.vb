@@ -70,11 +70,11 @@ Public Class PropertyDescriptorWrapper
 
 
     ''' <summary>
-    ''' The cache is replaced first, so it holds the new value even when the write below fails
-    ''' or is skipped.
+    ''' The cache is replaced first, except by Nothing for a property that is not Nullable, so
+    ''' it holds the new value even when the write below is skipped.
     ''' </summary>
     Public Overrides Sub SetValue(ByVal o As Object, ByVal value As Object)
-        m_value = value
+        If value IsNot Nothing OrElse Nullable.GetUnderlyingType(m_pd.PropertyType) IsNot Nothing Then m_value = value
         If value IsNot Nothing Then
             If m_pd.PropertyType.IsAssignableFrom(value.GetType) Then
                 Try
@@ -85,10 +85,10 @@ Public Class PropertyDescriptorWrapper
                     End If
                     m_pd.SetValue(Me.m_owner, value)
                 Catch ex As Exception
-                    ' When a write fails, the cache is reloaded from the owner and the
-                    ' property is reset.
-                    Me.RefreshValue()
+                    ' When a write fails, the property is reset and the cache is
+                    ' reloaded from the owner.
                     m_pd.ResetValue(Me.m_owner)
+                    Me.RefreshValue()
                 End Try
             Else
                 ' Any failure during conversion is swallowed, and the owner is left unchanged.
@@ -119,14 +119,15 @@ Public Class PropertyDescriptorWrapper
                             m_pd.SetValue(Me.m_owner, value)
                             Exit Try
                         Catch ex As Exception
-                            Me.RefreshValue()
                             m_pd.ResetValue(Me.m_owner)
+                            Me.RefreshValue()
                             Exit Try
                         End Try
                     Else
                         Log.DebugFormat("PopertyDescriptorWrapper:SetValue:{0}, {1} type-mismatch", m_pd.Name, value)
                     End If
                 Catch ex As Exception
+                    Me.m_value = Me.m_pd.GetValue(Me.m_owner)
                 End Try
             End If
         ElseIf Nullable.GetUnderlyingType(m_pd.PropertyType) IsNot Nothing Then
@@ -135,8 +136,8 @@ Public Class PropertyDescriptorWrapper
             Try : m_pd.SetValue(Me.m_owner, Nothing) : Catch ex As Exception : End Try
 
         Else
-            ' Properties that are not Nullable reject Nothing, although the cache already
-            ' holds it.
+            ' Properties that are not Nullable reject Nothing, and the cache keeps its
+            ' previous value.
             Throw New ArgumentException("Dieses Feld darf nicht leer sein!")
         End If
 
