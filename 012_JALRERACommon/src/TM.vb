@@ -45,7 +45,7 @@ Public Class TM
         If key.IndexOf("${") > -1 Then
           While key.IndexOf("${") > -1
             Dim iIndexBegin As Int32 = key.IndexOf("${")
-            Dim iIndexEnd As Int32 = key.IndexOf("}")
+            Dim iIndexEnd As Int32 = key.IndexOf("}", iIndexBegin)
             If iIndexBegin < iIndexEnd Then
               Dim sStringToReplace As String = key.Substring(iIndexBegin, (iIndexEnd - iIndexBegin) + 1)
               Dim sReplacement As String = Text(sStringToReplace)
@@ -56,6 +56,8 @@ Public Class TM
                 ' stay untranslated.
                 Return key 'wenn sich der Text nicht mehr aufteilt, haben wir den nächstmöglichen Stand erreicht. Dann fertig.
               End If
+            Else
+              Return key
             End If
           End While
           Return key
@@ -97,6 +99,9 @@ Public Class TM
   ''' </summary>
   Public Shared Sub Add(key As String, value As String)
     key = key.ToLower()
+    If Not (key.StartsWith("${") AndAlso key.EndsWith("}")) Then
+      key = "${" & key & "}"
+    End If
     If (m_textMap.ContainsKey(key)) Then
       Log.WarnFormat("TM: Text '{0}' existiert bereits mit diesem Wert: '{1}'", key, Text(key))
       Return
