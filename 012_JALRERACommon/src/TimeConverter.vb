@@ -27,12 +27,14 @@ Public Class TimeConverter
                     If IsNumeric(value) Then
                         Dim i As Integer = CInt(value)
                         x = New DateTime(Now.Year, Now.Month, Now.Day, i, 0, 0)
+                    Else
+                        Throw
                     End If
                 End Try
 
             End Try
             ' Only hour and minute are kept, so "14:30:45" gives 14:30. If no parse succeeds,
-            ' x keeps its default and the result is 00:00.
+            ' the parse error is thrown.
             Return New DateTime(1899, 12, 30, x.Hour, x.Minute, 0)
         End If
         Return MyBase.ConvertFrom(context, culture, value)
@@ -54,7 +56,7 @@ Public Class TimeConverter
             Try
                 ' Only the three exact formats count as valid here, unlike the fallbacks in
                 ' ConvertFrom.
-                Dim x As DateTime = DateTime.ParseExact(value, New String() {"H", "H:mm", "HH:mm"}, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces)
+                Dim x As DateTime = DateTime.ParseExact(value, New String() {"%H", "H:mm", "HH:mm"}, CultureInfo.CurrentCulture, DateTimeStyles.AllowWhiteSpaces)
                 Return True
 
             Catch ex As Exception
