@@ -389,7 +389,7 @@ Public Class Tools
                 Loop
             End If
 
-            System.IO.Directory.Move(srcFilePath, sNewFilePath)
+            System.IO.File.Move(srcFilePath, sNewFilePath)
 
             Return System.IO.File.Exists(sNewFilePath)
         Catch ex As Exception
@@ -504,6 +504,9 @@ Public Class Tools
 
         Catch e As Exception
             statusDescription = e.Message
+            If TypeOf e Is System.Net.WebException AndAlso CType(e, System.Net.WebException).Response IsNot Nothing Then
+                CType(e, System.Net.WebException).Response.Close()
+            End If
 
         Finally
             If Not rStream Is Nothing Then rStream.Close()
@@ -522,7 +525,7 @@ Public Class Tools
         ' Keys are kept as they are, and each value is URL-encoded as UTF-8. Example: "n=a b"
         ' becomes "n=a+b". Values must arrive unencoded, because "%20" would become "%2520". Every
         ' pair must contain "=", otherwise Substring throws.
-        Dim urlsplit As String() = url.Split("?")
+        Dim urlsplit As String() = url.Split(New Char() {"?"c}, 2)
         If urlsplit.Length > 1 Then
 
             Dim query As String() = urlsplit(1).Split("&")
