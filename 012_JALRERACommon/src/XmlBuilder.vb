@@ -19,7 +19,7 @@ Public Class XmlBuilder
   End Sub
 
   Public Sub NewRoot(name As String)
-    m_DocRoot = m_doc.CreateElement("Data")
+    m_DocRoot = m_doc.CreateElement(name)
     ' An XmlDocument allows only one root element, so a second call throws.
     m_doc.AppendChild(m_DocRoot)
   End Sub
