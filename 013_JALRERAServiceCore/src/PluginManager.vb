@@ -429,13 +429,14 @@ Public Class PluginManager
             ads.ApplicationBase = System.AppDomain.CurrentDomain.BaseDirectory.TrimEnd(IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
             ads.ConfigurationFile = System.AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
             ' The plugin's own folder is added to probing so that its dependencies resolve inside
-            ' the new domain. An exception here yields Nothing and nothing is logged.
+            ' the new domain. An exception here is logged and yields Nothing.
             ads.PrivateBinPath = System.AppDomain.CurrentDomain.BaseDirectory + ";" + System.IO.Path.GetDirectoryName(pluginPath)
             ads.DisallowApplicationBaseProbing = False
             ads.DisallowBindingRedirects = False
             ads.DisallowCodeDownload = False
             ad = AppDomain.CreateDomain(appDomainFriendlyName, AppDomain.CurrentDomain.Evidence, ads, permset, New System.Security.Policy.StrongName() {})
         Catch ex As Exception
+            Log.Error(ex)
         End Try
         Return ad
     End Function
@@ -629,7 +630,7 @@ Public Class RemoteLoader
 
         For Each type As Type In types
 
-            If (type.IsClass) Then
+            If (type.IsClass) AndAlso (String.IsNullOrEmpty(className) OrElse type.FullName = className) Then
 
                 ' Interface für Klassen überprüfen
                 Dim interfaces() As Type = type.GetInterfaces()
