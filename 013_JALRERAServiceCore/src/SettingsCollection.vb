@@ -48,7 +48,10 @@ Public Class SqSettings
 
     Public Property Value(entryName As String) As String
         Get
-            Return Category(GlobalCategoryName).Entry(entryName)
+            If Me.Category(GlobalCategoryName) IsNot Nothing Then
+                Return Me.Category(GlobalCategoryName).Entry(entryName)
+            End If
+            Return ""
         End Get
         Set(value As String)
             Dim cat = Category(GlobalCategoryName)
@@ -56,6 +59,7 @@ Public Class SqSettings
                 cat = Me.m_categories.Add(GlobalCategoryName)
             End If
             cat.Entry(entryName) = value
+            m_hasChanges = True
         End Set
     End Property
 
