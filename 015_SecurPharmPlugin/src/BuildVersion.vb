@@ -11,7 +11,7 @@ Public Class BuildVersion
     Public Const BuildDate As String = "19.03.2024 05:28:26"
     Private Shared parts As New Dictionary(Of String, BuildVersionPart)
     Public Shared Function FullVersion() As String
-        Return String.Format("Version {0}.{1}.{2}.{3} [{4}/{5}]", Major, 0, Patch, Revision, BuildMachine, BuildDate)
+        Return String.Format("Version {0}.{1}.{2}.{3} [{4}/{5}]", Major, Minor, Patch, Revision, BuildMachine, BuildDate)
     End Function
     ''' <summary>
     ''' An unknown name throws KeyNotFoundException; Nothing throws ArgumentNullException.
