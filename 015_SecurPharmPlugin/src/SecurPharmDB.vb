@@ -516,12 +516,10 @@ Public Class SecurPharmDB
         End If
 
         Dim n As Integer
-        n = XmlHelper.GetValue(xmlDoc.DocumentElement.SelectSingleNode(ConstXml.Element__Sno), "")
         ' Sno and ProcessingCount from the reply are written back onto the request, so the next
         ' SecurPharmAPI call with the same request sends that Sno.
-        request.Sno = n
-        n = XmlHelper.GetValue(xmlDoc.DocumentElement.SelectSingleNode(ConstXml.Element__ProcessingCount), "")
-        request.ProcessingCount = n
+        If Integer.TryParse(XmlHelper.GetValue(xmlDoc.DocumentElement.SelectSingleNode(ConstXml.Element__Sno), ""), n) Then request.Sno = n
+        If Integer.TryParse(XmlHelper.GetValue(xmlDoc.DocumentElement.SelectSingleNode(ConstXml.Element__ProcessingCount), ""), n) Then request.ProcessingCount = n
         ' Allowed is read even when Status was false. A value of -1 or -2 returns
         ' NotificationAlreadyFinished or PpnInProgress and replaces the Err set just above. Any
         ' other Allowed value leaves the result as Ok or Err.
