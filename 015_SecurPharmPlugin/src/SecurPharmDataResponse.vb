@@ -195,8 +195,12 @@ Public Class SecurPharmDataResponse
             End If
         End Get
         Set(value As String)
-            ' Guid.Parse throws on Nothing, empty or malformed text, so the empty string returned
-            ' by the getter cannot be written back.
+            ' Nothing or empty text, as returned by the getter, leaves the id unset. Guid.Parse
+            ' throws on malformed text.
+            If String.IsNullOrEmpty(value) Then
+                m_ClientTransaktionscode = Guid.Empty
+                Return
+            End If
             m_ClientTransaktionscode = Guid.Parse(value)
         End Set
     End Property
@@ -220,8 +224,12 @@ Public Class SecurPharmDataResponse
             End If
         End Get
         Set(value As String)
-            ' Guid.Parse throws on Nothing, empty or malformed text, so the empty string returned
-            ' by the getter cannot be written back.
+            ' Nothing or empty text, as returned by the getter, leaves the id unset. Guid.Parse
+            ' throws on malformed text.
+            If String.IsNullOrEmpty(value) Then
+                m_ServerTransaktionscode = Guid.Empty
+                Return
+            End If
             m_ServerTransaktionscode = Guid.Parse(value)
         End Set
     End Property
