@@ -70,7 +70,7 @@ Public Class SecurPharmPlugin
         Log.Info("Starting SecurPharmPlugin...")
 
         ' Start returns at once and the proxy is set up in the background. A failure there is
-        ' only logged and leaves the plugin state as MyBase.Start set it.
+        ' logged and sets the plugin state to stopped.
         Threading.ThreadPool.QueueUserWorkItem(Sub() DoStartSecurPharmProxy())
     End Sub
 
@@ -84,8 +84,8 @@ Public Class SecurPharmPlugin
 
 
     ''' <summary>
-    ''' Only the first call creates a proxy, and any later call does nothing. If m_sp.Init
-    ''' throws, m_sp stays assigned, so calling this again will not build a new one.
+    ''' Only the first successful call creates a proxy, and any later call does nothing. If
+    ''' m_sp.Init throws, m_sp is cleared, so calling this again builds a new one.
     ''' </summary>
     Public Sub DoStartSecurPharmProxy()
         Try
@@ -123,6 +123,8 @@ Public Class SecurPharmPlugin
         Catch ex As Exception
             ' The exception stops here and nothing is rethrown to the host.
             Log.Error(ex)
+            m_sp = Nothing
+            m_state = ServiceState.Stopped
         End Try
     End Sub
 
