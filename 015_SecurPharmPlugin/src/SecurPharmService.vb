@@ -268,6 +268,7 @@ Public Class SecurPharmService
 
         Dim um As HttpWebRequest = HttpWebRequest.Create(url)
         um.UserAgent = "Obbetor"
+        client.UserAgent = "Obbetor"
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim callTimer As New Stopwatch()
         callTimer.Start()
@@ -391,7 +392,7 @@ Public Class SecurPharmService
                 If response.StatusCode = HttpStatusCode.OK Then
                     msg = String.Format(msg, 1, "")
                 Else
-                    msg = String.Format(msg, 2, response.StatusDescription.ToString() & " [" & CInt(response.StatusCode).ToString() & "]")
+                    msg = String.Format(msg, 2, System.Security.SecurityElement.Escape(response.StatusDescription.ToString() & " [" & CInt(response.StatusCode).ToString() & "]"))
                     Ret = ConstReturn.Err
                 End If
             Else
@@ -399,7 +400,7 @@ Public Class SecurPharmService
                 Ret = ConstReturn.Err
             End If
         Catch ex As Exception
-            msg = String.Format(msg, 3, ex.Message)
+            msg = String.Format(msg, 3, System.Security.SecurityElement.Escape(ex.Message))
             Ret = ConstReturn.Exception
             Log.Error(ex)
         End Try
@@ -455,6 +456,7 @@ Public Class SecurPharmService
 
         Dim um As HttpWebRequest = HttpWebRequest.Create(url)
         um.UserAgent = "Obbetor"
+        client.UserAgent = "Obbetor"
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim callTimer As New Stopwatch()
         callTimer.Start()
