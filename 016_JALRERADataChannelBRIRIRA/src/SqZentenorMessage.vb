@@ -93,7 +93,9 @@ Public Class SqZentenorMessage
                             ' 100 characters.
                             m_archiveMsg = True
                             m_archiveMsgTxt = String.Format("MsgId {0}: Nachricht ist für den Partnertyp nicht erlaubt.", CStr(Id))
-                            bririra.BRIRIRA.UpdateStatus(Id, -2, Left(m_archiveMsgTxt, 100)) 'archiviert durch negatives Status-Flag
+                            If m_bMqStatusFieldsSupported Then
+                                bririra.BRIRIRA.UpdateStatus(Id, -2, Left(m_archiveMsgTxt, 100)) 'archiviert durch negatives Status-Flag
+                            End If
                             bOk = True
                         Else
                             Try
