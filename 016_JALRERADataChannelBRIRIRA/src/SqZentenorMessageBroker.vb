@@ -37,16 +37,22 @@ Public Class AMessageArchiveCleaner
 
         Try
             While True
-                Dim addon As ZENTENOR3AddOn = TryCast(m_host.AddOn, ZENTENOR3AddOn)
-                If addon IsNot Nothing Then
-                    ' Cleaning runs only when the queue table has status fields. The add-on is
-                    ' released after every pass either way.
-                    If ZENTENOR3AddOn.SupportsMqStatusFields Then
-                        addon.CleanAMQueueArchive()
+                Try
+                    Dim addon As ZENTENOR3AddOn = TryCast(m_host.AddOn, ZENTENOR3AddOn)
+                    If addon IsNot Nothing Then
+                        ' Cleaning runs only when the queue table has status fields. The add-on is
+                        ' released after every pass either way.
+                        Try
+                            If ZENTENOR3AddOn.SupportsMqStatusFields Then
+                                addon.CleanAMQueueArchive()
+                            End If
+                        Finally
+                            m_host.ReleaseAddon(addon)
+                        End Try
                     End If
-
-                    m_host.ReleaseAddon(addon)
-                End If
+                Catch ex As Exception When Not TypeOf ex Is ThreadInterruptedException AndAlso Not TypeOf ex Is ThreadAbortException
+                    Log.Info("ZENTENORService: AMessageArchiveCleaner pass failed: " & ex.ToString())
+                End Try
 
                 Thread.Sleep(3600000)
             End While
