@@ -38,8 +38,7 @@ Public Class UmbuchungWorker
       ' ID.
       If (sKommunikationspartner Is Nothing) Then
         ' The placeholders are plain text until String.Format fills them after ToString, so
-        ' values go in unescaped. A value containing < or & makes the request unparsable, and
-        ' GetPartnerResponse then returns an empty string.
+        ' the values are escaped there.
         Dim doc As XDocument = <?xml version="1.0" encoding="utf-8"?>
                                  <Request>
                                    <User>
@@ -58,7 +57,7 @@ Public Class UmbuchungWorker
                                    </ID>
                                  </Request>
         sXmlRequest = doc.ToString()
-        sXmlResult = GetPartnerResponse(String.Format(sXmlRequest, sLf, sUmbuchungsNummer))
+        sXmlResult = GetPartnerResponse(String.Format(sXmlRequest, System.Security.SecurityElement.Escape(sLf), System.Security.SecurityElement.Escape(sUmbuchungsNummer)))
 
       Else
         Dim doc As XDocument = <?xml version="1.0" encoding="utf-8"?>
@@ -83,7 +82,7 @@ Public Class UmbuchungWorker
                                    </ID>
                                  </Request>
         sXmlRequest = doc.ToString()
-        sXmlResult = GetPartnerResponse(String.Format(sXmlRequest, sLf, sUmbuchungsNummer, sKommunikationspartner))
+        sXmlResult = GetPartnerResponse(String.Format(sXmlRequest, System.Security.SecurityElement.Escape(sLf), System.Security.SecurityElement.Escape(sUmbuchungsNummer), System.Security.SecurityElement.Escape(sKommunikationspartner)))
 
       End If
 
@@ -119,7 +118,7 @@ Public Class UmbuchungWorker
         Dim kp As CommunicationDataItem = Zentenor3Addon.GetPartnerForKommunikationsPartner(sKommunikationspartner)
         ' Without partner data the transfer is not stored, and nothing is logged.
         If Not kp Is Nothing Then
-          Dim sTicket As String = String.Format(sRequest, kp.login, kp.password, sLf, sUmbuchungsNummer, sKommunikationspartner)
+          Dim sTicket As String = String.Format(sRequest, System.Security.SecurityElement.Escape(kp.login), System.Security.SecurityElement.Escape(kp.password), System.Security.SecurityElement.Escape(sLf), System.Security.SecurityElement.Escape(sUmbuchungsNummer), System.Security.SecurityElement.Escape(sKommunikationspartner))
 
           Dim sPutResult As String = BRIRIRA.PutUmbuchung(sLf, sXmlResult, sTicket)
 
