@@ -498,7 +498,7 @@ Public Class ZENTENOR3AddOn
         Threading.Thread.Sleep(10000)
       End If
 
-      m_DBConnected = (lResult <> 0)
+      m_DBConnected = (lResult > 0)
 
       If m_DBConnected Then
         BRIRIRA.LogSql = nLogLevel
@@ -998,7 +998,7 @@ Public Class ZENTENOR3AddOn
     req.Timeout = 1000 * Timeout
 
     Try
-      Dim resp = CType(req.GetResponse(), HttpWebResponse)
+      Using resp = CType(req.GetResponse(), HttpWebResponse)
       If Not resp.StatusCode = HttpStatusCode.OK Then
         err = MethodBase.GetCurrentMethod().ToString() &
           vbCrLf & "Statuscode: " & resp.StatusCode.ToString()
@@ -1019,6 +1019,7 @@ Public Class ZENTENOR3AddOn
 
         Return recs("XSRF-TOKEN")
       End If
+      End Using
     Catch webEx As WebException
       err = MethodBase.GetCurrentMethod().ToString() &
         vbCrLf & "WebException:" & webEx.Message
@@ -1290,7 +1291,7 @@ Public Class ZENTENOR3AddOn
         End If
 
         'Anforderung nur zurückmeldne wenn vorhanden 
-        If (AnfId = 0) Then
+        If (AnfId = 0) AndAlso srv IsNot Nothing Then
           srv = srv.Replace("existiertnicht", "nichtgefunden")
         End If
 
@@ -2480,7 +2481,8 @@ Public Class ZENTENOR3AddOn
         BRIRIRA.UpdateProcCount(mr.Id, mr.ProcessingCount)
 
       Catch ex As Exception
-
+        Log.Error(ex, LogHelpers.CurrentMethodInfo)
+        Throw
       End Try
     Else
       Throw New ApplicationException("Funktion wird in dieser ZENTENOR Datenbank nicht unterstützt!")
