@@ -82,7 +82,7 @@ Public MustInherit Class ZENTENOR3BaseWorker
   Friend Overloads Function GetPartnerResponse(ByVal xmldoc As System.Xml.XmlDocument) As String
 
     ' Stays Nothing when anything in the Try throws, including the request logging before the
-    ' call; nothing is logged in that case.
+    ' call; the error is logged in that case.
     Dim sResponse As String = Nothing
     Try
       Dim sMessageType As String
@@ -97,7 +97,7 @@ Public MustInherit Class ZENTENOR3BaseWorker
       DcLog.LogData(sMessageType, String.Format("{0}: {1} receives Response: {2}", m_logContext.MsgPrefixId, Zentenor3Addon.Host.Name, sResponse))
 
     Catch ex As Exception
-
+      Log.Error(ex, LogHelpers.CurrentMethodInfo())
     End Try
 
     Return sResponse
