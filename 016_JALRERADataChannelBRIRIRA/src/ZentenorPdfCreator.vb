@@ -142,7 +142,7 @@ Public Class ZentenorPdfCreator
                                       </ID>
                                   </Request>.ToString()
 
-            Dim sConfig As String = String.Format(sTemp, m_sLsKurz, m_sBelegNr, DestPdfFile())
+            Dim sConfig As String = String.Format(sTemp, System.Security.SecurityElement.Escape(m_sLsKurz), System.Security.SecurityElement.Escape(m_sBelegNr), System.Security.SecurityElement.Escape(DestPdfFile()))
 
             Dim sCfgFile As String = ConfigFileName()
             Dim sCfgDir As String = Path.GetDirectoryName(sCfgFile)
@@ -170,7 +170,7 @@ Public Class ZentenorPdfCreator
             Dim myProcess As New Process()
             ' The process is started but not waited for, so the PDF appears later. Callers check
             ' ExistsPdfFile.
-            Dim zentenorProcessStartInfo As ProcessStartInfo = New ProcessStartInfo() With {.UseShellExecute = True, .WorkingDirectory = Path.GetDirectoryName(m_zentenorExePath), .FileName = "mwi.exe", .Arguments = String.Format(" /plan:BY_CFGFILE /cfgfile:{0}", ConfigFileName()), .CreateNoWindow = False, .LoadUserProfile = False}
+            Dim zentenorProcessStartInfo As ProcessStartInfo = New ProcessStartInfo() With {.UseShellExecute = True, .WorkingDirectory = Path.GetDirectoryName(m_zentenorExePath), .FileName = "mwi.exe", .Arguments = String.Format(" /plan:BY_CFGFILE /cfgfile:""{0}""", ConfigFileName()), .CreateNoWindow = False, .LoadUserProfile = False}
             Process.Start(zentenorProcessStartInfo)
             Return True
         Catch ex As Exception
@@ -181,11 +181,11 @@ Public Class ZentenorPdfCreator
     End Function
 
     ''' <summary>
-    ''' Example arguments with debug on and section X: " /plan:BY_CFGFILE /cfgfile:&lt;cfg&gt;
+    ''' Example arguments with debug on and section X: " /plan:BY_CFGFILE /cfgfile:"&lt;cfg&gt;"
     ''' /pbdebug /DbSection:X".
     ''' </summary>
     Public Function RunZENTENOR(ByVal bDebug As Boolean) As Boolean
-        Dim pbdebugStr As String = " /plan:BY_CFGFILE /cfgfile:{0}"
+        Dim pbdebugStr As String = " /plan:BY_CFGFILE /cfgfile:""{0}"""
         Dim pbdebugStrWithPbsDebug As String = " /pbdebug"
         Dim pbdebugStrWithDBSection As String = " /DbSection:{0}"
         Try
