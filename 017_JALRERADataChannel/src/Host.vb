@@ -472,6 +472,7 @@ Public Class Host
                                 Return addOnToInit
 
                             Else
+                                addOnToInit.Dispose()
                                 Return Nothing
                             End If
                         End If
@@ -513,7 +514,7 @@ Public Class Host
                     x.Dispose()
                 Next
 
-                If m_WSHost.State = ServiceModel.CommunicationState.Opened Then
+                If m_WSHost IsNot Nothing AndAlso m_WSHost.State = ServiceModel.CommunicationState.Opened Then
                     Process.TheProcess.StopWebService(Me)
                 End If
 
