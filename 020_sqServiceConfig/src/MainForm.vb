@@ -97,6 +97,7 @@ Public Class MainForm
         Dim dlg As New OpenFileDialog
         If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
             m_tbFile.Text = dlg.FileName
+            m_SettingsFile = dlg.FileName
             LoadSettings(dlg.FileName)
         End If
     End Sub
@@ -179,6 +180,23 @@ Public Class MainForm
 
     Private Sub SaveSettings(filename As String)
 
+        ' The version entries are set before SaveToFile, so they reach the file with this save.
+        ' Failures here are only logged and never shown to the user.
+        Try
+            ' Plugin-Version in sqService-Settings setzen
+            If Settings.m_sqSettings.Category("MUSE-Service") IsNot Nothing Then
+                Settings.m_sqSettings.Category("MUSE-Service").Entry("Version") = PluginManager.GetVersionMUSEService
+            End If
+
+            If Settings.m_sqSettings.Category("BRIRIRA-Service") IsNot Nothing Then
+                Settings.m_sqSettings.Category("BRIRIRA-Service").Entry("Version") = PluginManager.GetVersionZENTENOR3Service
+            End If
+
+            PropertyGrid1.Refresh()
+        Catch ex As Exception
+            Log.Error(ex)
+        End Try
+
         Try
 
             ' Plugins in die Einstellgruppe schreiben
@@ -216,24 +234,6 @@ Public Class MainForm
             Settings.SaveToFile(filename)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
-        End Try
-
-
-        ' The version entries are set after SaveToFile, so they reach the file only on the next
-        ' save. Failures here are only logged and never shown to the user.
-        Try
-            ' Plugin-Version in sqService-Settings setzen
-            If Settings.m_sqSettings.Category("MUSE-Service") IsNot Nothing Then
-                Settings.m_sqSettings.Category("MUSE-Service").Entry("Version") = PluginManager.GetVersionMUSEService
-            End If
-
-            If Settings.m_sqSettings.Category("BRIRIRA-Service") IsNot Nothing Then
-                Settings.m_sqSettings.Category("BRIRIRA-Service").Entry("Version") = PluginManager.GetVersionZENTENOR3Service
-            End If
-
-            PropertyGrid1.Refresh()
-        Catch ex As Exception
-            Log.Error(ex)
         End Try
 
     End Sub
@@ -282,11 +282,17 @@ Public Class MainForm
             UpdateServiceState(sc)
 
             ' The service is started only from Stopped. In StartPending or any other state nothing
-            ' happens. WaitForStatus has no timeout and blocks the UI thread until Running.
+            ' happens. The UI thread is blocked while the service is in StartPending.
             If sc.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
 
                 sc.Start()
-                sc.WaitForStatus(ServiceProcess.ServiceControllerStatus.Running)
+                Do
+                    Try
+                        sc.WaitForStatus(ServiceProcess.ServiceControllerStatus.Running, TimeSpan.FromMilliseconds(m_serviceStatusTimer.Interval))
+                    Catch ex As ServiceProcess.TimeoutException
+                    End Try
+                    sc.Refresh()
+                Loop While sc.Status = ServiceProcess.ServiceControllerStatus.StartPending
             End If
 
         End Using
@@ -491,12 +497,13 @@ Public Class MainForm
         Dim sPassword As String = If(Not String.IsNullOrEmpty(m_tbServicePassword.Text.Trim), m_tbServicePassword.Text, Nothing)
 
         Dim sServiceBinary As String = Path.Combine(System.Windows.Forms.Application.StartupPath, "sqService.exe")
-        ' If the dialog is cancelled, the missing default path is kept and still passed to
-        ' InstallService.
+        ' If the dialog is cancelled, nothing is installed.
         If Not File.Exists(sServiceBinary) Then
             Dim fd As New OpenFileDialog
             If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
                 sServiceBinary = fd.FileName
+            Else
+                Exit Sub
             End If
         End If
 
@@ -635,10 +642,11 @@ Public Class MainForm
     Private Sub m_updater_StartService() Handles m_updater.StartService
         Try
             Me.AddUpdateLog(String.Format("Starte den Dienst '{0}'...", m_serviceName))
-            ' Start failures during an update are swallowed and not logged.
+            ' Start failures during an update are logged and shown in the update log.
             StartService()
         Catch ex As Exception
-
+            Log.Error(ex)
+            Me.AddUpdateLog(ex.Message)
         End Try
     End Sub
 
