@@ -280,7 +280,7 @@ Public Class MyFolderNameEditor
 
     Public Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
         Try
-            Dim dlg As New FolderBrowserDialog
+            Using dlg As New FolderBrowserDialog
             dlg.SelectedPath = value.ToString
             ' Rooting at MyComputer keeps a preselected path on any drive inside the browsable
             ' tree.
@@ -292,6 +292,7 @@ Public Class MyFolderNameEditor
             If dlg.ShowDialog() = DialogResult.OK Then
                 Return dlg.SelectedPath
             End If
+            End Using
         Catch
         End Try
         Return value
