@@ -78,8 +78,8 @@ Public Class Updater
         Try
             If IO.File.Exists(sArchiveFilename) Then
 
-                Dim fs As FileStream = IO.File.OpenRead(sArchiveFilename)
-                Dim zf As ZipFile = New ZipFile(fs)
+                Using fs As FileStream = IO.File.OpenRead(sArchiveFilename)
+                Using zf As ZipFile = New ZipFile(fs)
 
                 ' Kein Case sensitive suchen
 
@@ -99,6 +99,8 @@ Public Class Updater
                     Return sInfo
 
                 End If
+                End Using
+                End Using
 
 
             End If
@@ -114,6 +116,7 @@ Public Class Updater
 
         Dim fs As FileStream = Nothing
         Dim zf As ZipFile = Nothing
+        Dim bServiceWasRunning As Boolean
 
         Try
             fs = File.OpenRead(archiveFilenameIn)
@@ -130,7 +133,6 @@ Public Class Updater
 
             ' The StopService handler sets this flag by reference. The service is restarted only
             ' if it was running before the update.
-            Dim bServiceWasRunning As Boolean
             ' Alle Dienste stoppen
             RaiseEvent StopService(bServiceWasRunning)
 
@@ -165,6 +167,9 @@ Public Class Updater
 
         Catch ex As Exception
             RaiseEvent ProblemOccured(ex.Message)
+            If bServiceWasRunning Then
+                RaiseEvent StartService()
+            End If
         Finally
             If zf IsNot Nothing Then
                 zf.IsStreamOwner = True ' Makes close also shut the underlying stream
@@ -274,7 +279,7 @@ Public Class Updater
     Public Sub UnzipFile(ByVal zf As ZipFile, ByVal zipEntry As ZipEntry)
 
         Dim buffer = New Byte(4095) {} ' 4K is optimum
-        Dim zipStream = zf.GetInputStream(zipEntry)
+        Using zipStream = zf.GetInputStream(zipEntry)
 
         ' Manipulate the output filename here as desired.
         Dim entryFileName = zipEntry.Name
@@ -319,6 +324,7 @@ Public Class Updater
         Else
             System.Threading.Thread.Sleep(50)  ' Simulate some work
         End If
+        End Using
 
     End Sub
 
