@@ -88,6 +88,13 @@ Public Class WholesalePluginTests
     End Sub
 
     <Fact>
+    Public Sub Bestellung_EmptyPgbGuid_IsPlacedUnderANewGuid()
+        Dim r = Order(1, "", Pos("01234567", "1.0000"))
+        Assert.Equal("OK", r.<Status>.Value)
+        Assert.NotEmpty(r.<Auftrag>.<GUID>.Value)
+    End Sub
+
+    <Fact>
     Public Sub Bestellung_RefusedByTheWholesaler_GivesFaultInfo()
         Dim r = Order(2, System.Guid.NewGuid().ToString(), Pos("01234567", "0"))
         Assert.Equal("ErrorMSV3", r.<Status>.Value)
