@@ -302,7 +302,7 @@ Public Class SolraroHandler
                 DefectIdStr = DefectId.Value
             End If
 
-            Dim DefectText = Xmltools.XmlEncodeString(artikelPos.defektText)
+            Dim DefectText = artikelPos.defektText
 
             posXml_Request = <Position>
                                      <DrugCode><%= PharmaCentralNumber %></DrugCode>
@@ -317,7 +317,7 @@ Public Class SolraroHandler
                                     <%= From nlai In artikelPos.niederlassungsArtikelInfos Select <Facility>
                                                                                                       <AvQuantity><%= nlai.verfuegbareMenge %></AvQuantity>
                                                                                                       <Tour><%= nlai.tour %></Tour>
-                                                                                                      <Facility><%= Xmltools.XmlEncodeString(nlai.nlName) %></Facility>
+                                                                                                      <Facility><%= nlai.nlName %></Facility>
                                                                                                       <MainFacility><%= nlai.istStammNl %></MainFacility>
                                                                                                   </Facility> %>
                                 </Facilities>
@@ -443,7 +443,7 @@ Public Class SolraroHandler
             If DefectId IsNot Nothing Then
                 DefectIdStr = DefectId.Value
             End If
-            Dim DefectText = Xmltools.XmlEncodeString(artikelPos.defektText)
+            Dim DefectText = artikelPos.defektText
 
             posXml_Request = <Position>
                                      <DrugCode><%= PharmaCentralNumber %></DrugCode>
@@ -458,7 +458,7 @@ Public Class SolraroHandler
                                     <%= From nlai In artikelPos.niederlassungsArtikelInfos Select <Facility>
                                                                                                       <AvQuantity><%= nlai.verfuegbareMenge %></AvQuantity>
                                                                                                       <Tour><%= nlai.tour %></Tour>
-                                                                                                      <Facility><%= Xmltools.XmlEncodeString(nlai.nlName) %></Facility>
+                                                                                                      <Facility><%= nlai.nlName %></Facility>
                                                                                                       <MainFacility><%= nlai.istStammNl %></MainFacility>
                                                                                                   </Facility> %>
                                 </Facilities>
