@@ -532,9 +532,7 @@ Public Class XmlHelper
             nodeType = xml.SelectSingleNode("//x:Request/x:Type", nsmgr)
         End If
 
-        If Not nodeType Is Nothing Then
-            ' An empty Type element has no FirstChild, so this line throws instead of
-            ' returning "undefinded".
+        If Not nodeType Is Nothing AndAlso nodeType.FirstChild IsNot Nothing Then
             Return nodeType.FirstChild.Value
         Else
             Return "undefinded"
