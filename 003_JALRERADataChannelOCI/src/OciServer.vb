@@ -279,6 +279,7 @@ Public Class OciServer
 
         Catch ex As Exception
             Log.Error(ex, LogHelpers.CurrentMethodInfo(1), "")
+            If TypeOf ex Is System.Net.WebException AndAlso CType(ex, System.Net.WebException).Response IsNot Nothing Then CType(ex, System.Net.WebException).Response.Close()
         End Try
 
     End Sub
