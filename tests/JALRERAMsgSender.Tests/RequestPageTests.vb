@@ -1,6 +1,7 @@
 Public Class RequestPageTests
 
     Private m_received As String
+    Private m_query As Dictionary(Of String, String)
 
     Private Shared Function FreePort() As Integer
         Dim l As New Sockets.TcpListener(IPAddress.Loopback, 0)
@@ -12,6 +13,7 @@ Public Class RequestPageTests
 
     Private Sub Answer(request As HttpRequest, ByRef response As String, ByRef contentType As String)
         m_received = request.Content
+        m_query = request.Query
         response = "<Response><Return>1</Return></Response>"
         contentType = "text/xml"
     End Sub
@@ -41,6 +43,24 @@ Public Class RequestPageTests
                 Assert.Contains("<Type>Artikel</Type>", m_received)
                 Assert.Contains("<Return>1</Return>", CStr(Member(Member(page, "RequestControl1"), "Response")))
                 Assert.Equal("OK", CType(Member(page, "m_tbRespenseStatus"), TextBox).Text)
+            End Using
+        Finally
+            server.Server.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SendKeepsAQuestionMarkInAQueryValue()
+        TestDisplay.Ensure()
+        Dim port = FreePort()
+        Dim server As New HttpServer(New Server(port))
+        AddHandler server.OnProcessRequest, AddressOf Answer
+        Try
+            Using page = NewPageWithTemplate("Artikel")
+                CType(Member(page, "m_cbUrls"), ComboBox).Text = "http://localhost:" & port & "/ZENTENOR3Service/message?text=Wer?Wo"
+                CallPrivate(page, "m_btSend_Click", page, EventArgs.Empty)
+
+                Assert.Equal("Wer?Wo", m_query("text"))
             End Using
         Finally
             server.Server.Close()
