@@ -111,7 +111,7 @@ Public Class SqSettings
 
     Public Shared Function ReadFromFile(ByVal fileName As String, Optional ByRef exception As Object = Nothing) As SqSettings
         Try
-            Using fs As New System.IO.FileStream(fileName, IO.FileMode.Open)
+            Using fs As New System.IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 Dim xs = New XmlSerializer(GetType(SqSettings))
                 Dim o = CType(xs.Deserialize(fs), SqSettings)
                 o.m_hasChanges = False
