@@ -193,4 +193,16 @@ Public Class DataChannelTests
         Assert.Equal({3L, 2L, 4L, 1L}, order)
         Assert.Null(q.GetNextMessage())
     End Sub
+
+    <Fact>
+    Public Sub AMessageForWhichTheHostHasNoAddOnIsNoDuplicateAfterwards()
+        Dim host As New Host() With {.AddOnPath = Path.Combine(DataChannelRun.OutFolder, "missing-addon.dll")}
+        Dim agent As New SqMessageAgent(host, Nothing)
+        Dim doc As New Xml.XmlDocument()
+        doc.LoadXml("<Request><Type>Umbuchung</Type><ID><Key>Umbuchung</Key><Value>" & Guid.NewGuid().ToString("N") & "</Value></ID></Request>")
+        Dim msg As New SqMessage(1, "Umbuchung", doc)
+        agent.AddMessage(msg)
+        agent.WorkOnMessage(msg)
+        Assert.False(agent.MessageExists(New SqMessage(2, "Umbuchung", doc)))
+    End Sub
 End Class
