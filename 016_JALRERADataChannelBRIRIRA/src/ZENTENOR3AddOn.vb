@@ -2288,8 +2288,9 @@ Public Class ZENTENOR3AddOn
 
       Dim bytesToSend As Byte() = Encoding.UTF8.GetBytes(message)
       objReq.ContentLength = bytesToSend.Length
-      objReq.GetRequestStream().Write(bytesToSend, 0, bytesToSend.Length)
-      objReq.GetRequestStream().Close()
+      Using requestStream As Stream = objReq.GetRequestStream()
+        requestStream.Write(bytesToSend, 0, bytesToSend.Length)
+      End Using
 
       Dim response As HttpWebResponse = DirectCast(objReq.GetResponse(), HttpWebResponse)
       Using responseStream As Stream = response.GetResponseStream()
@@ -2310,6 +2311,7 @@ Public Class ZENTENOR3AddOn
       bytesToSend = Nothing
 
     Catch ex As WebException
+      If ex.Response IsNot Nothing Then ex.Response.Close()
       result = XmlHelper.GetFehlerResponse()
       If Not sError Is Nothing Then sError = ex.Message
     Catch ex As Exception
