@@ -88,9 +88,12 @@ Public Class SecurPharmPlugin
     ''' m_sp.Init throws, m_sp is cleared, so calling this again builds a new one.
     ''' </summary>
     Public Sub DoStartSecurPharmProxy()
+        Dim sp As SecurPharmProxy = Nothing
         Try
-            If m_sp Is Nothing Then
-                m_sp = New SecurPharmProxy()
+            ' A Stop that came before this background start leaves the plugin stopped.
+            If m_sp Is Nothing AndAlso m_state = ServiceState.Running Then
+                sp = New SecurPharmProxy()
+                m_sp = sp
 
                 ' Port 8020 is used when no value is stored.
                 m_sp.Port = Settings.Integer(PluginCategory, Port, 8020)
@@ -123,8 +126,11 @@ Public Class SecurPharmPlugin
         Catch ex As Exception
             ' The exception stops here and nothing is rethrown to the host.
             Log.Error(ex)
-            m_sp = Nothing
-            m_state = ServiceState.Stopped
+            ' A Stop (and Start) during this start has replaced m_sp; only this call's proxy is cleared.
+            If m_sp Is sp Then
+                m_sp = Nothing
+                m_state = ServiceState.Stopped
+            End If
         End Try
     End Sub
 
