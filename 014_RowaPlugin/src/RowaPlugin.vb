@@ -43,7 +43,8 @@ Public Class RowaPlugin
 
     Public Sub DoStartRowaProxy()
         Try
-            If m_rp Is Nothing Then
+            ' A Stop that came before this background start leaves the plugin stopped.
+            If m_rp Is Nothing AndAlso m_state = ServiceState.Running Then
                 m_rp = New RowaProxy
                 m_rp.Port = Settings.Integer(PluginCategory, "Port", 8022)
                 m_rp.Init()
