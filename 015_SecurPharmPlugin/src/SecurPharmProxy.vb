@@ -110,6 +110,8 @@ Public Class SecurPharmProxy
 
             End If
         Catch ex As Exception
+            ' Without a listener (port busy) the plugin's start handles the error.
+            If m_Server Is Nothing Then Throw
             JALRERA.Common.Log.Error(ex)
         End Try
     End Function
