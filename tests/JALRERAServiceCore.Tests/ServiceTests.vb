@@ -22,6 +22,18 @@ Public Class EchoPlugin
     End Sub
 End Class
 
+''' <summary>
+''' A second plugin class in the same file as EchoPlugin.
+''' </summary>
+Public Class OtherEchoPlugin
+    Inherits BasePlugin
+
+    Public Sub New()
+        m_name = "OtherEchoPlugin"
+        m_state = ServiceState.Stopped
+    End Sub
+End Class
+
 Public Class ServiceTests
     Private Shared Function Cat(name As String, ParamArray entries As String()) As Category
         Dim c As New Category(name)
@@ -59,6 +71,22 @@ Public Class ServiceTests
             pm.UnloadPlugins()
         End Try
         Assert.Empty(pm.Plugins)
+    End Sub
+
+    <Fact>
+    Public Sub EachClassOfAPluginFileIsLoadedByItsName()
+        Dim dll = New Uri(GetType(EchoPlugin).Assembly.CodeBase).LocalPath
+        WriteSettings(Cat("Plugins", "PluginCount", "1", "Plugin1", dll, "Plugin1ClassCount", "2", "Plugin1:Class1", GetType(EchoPlugin).FullName, "Plugin1:Class2", GetType(OtherEchoPlugin).FullName))
+        Dim pm As New PluginManager()
+        pm.Init()
+        pm.LoadPlugins()
+        Try
+            Assert.Equal(2, pm.Plugins.Count)
+            Assert.NotNull(pm.GetByName("EchoPlugin"))
+            Assert.NotNull(pm.GetByName("OtherEchoPlugin"))
+        Finally
+            pm.UnloadPlugins()
+        End Try
     End Sub
 
     ''' <summary>
