@@ -95,6 +95,34 @@ Public Class ConfigToolTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AFailedUpdateStartsTheServiceThatWasRunningAgain()
+        Dim zipFile = Path.Combine(Tools.GetApplicationPath, "Update", "sqServiceUpdate_test3.zip")
+        Directory.CreateDirectory(Path.GetDirectoryName(zipFile))
+        ' A password-protected package, extracted without its password.
+        Using zip As New ZipOutputStream(File.Create(zipFile))
+            zip.Password = "geheim"
+            zip.PutNextEntry(New ZipEntry("inside.txt"))
+            zip.Write({1, 2, 3}, 0, 3)
+        End Using
+        Dim outFolder = Path.Combine(Path.GetTempPath(), "upd-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(outFolder)
+        Try
+            Dim updater As New sqServiceConfig.Updater()
+            Dim restarted = False
+            AddHandler updater.StopService, Sub(ByRef wasRunning As Boolean) wasRunning = True
+            AddHandler updater.StartService, Sub() restarted = True
+
+            updater.ExtractZipFile(zipFile, Nothing, outFolder)
+
+            Assert.True(restarted)
+            Assert.False(File.Exists(Path.Combine(outFolder, "inside.txt")))
+        Finally
+            Directory.Delete(outFolder, True)
+            File.Delete(zipFile)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Installieren and Deinstallieren through the service control manager (here its stand-in).
     ''' </summary>
