@@ -958,7 +958,7 @@ Public Class WholesaleHandler
       liefervorgabe = 0
       Dim current_guid As String
 
-      ' The VB axis Value is Nothing only when the element is missing.
+      ' A missing or an empty PGBGUID counts as none.
       If Not String.IsNullOrEmpty(bestellPos.Elements("PGBGUID").Value) Then ' vergeben vom Vertriebsplattform-Kunden
         current_guid = bestellPos.Elements("PGBGUID").Value
       Else
