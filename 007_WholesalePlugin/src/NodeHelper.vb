@@ -22,8 +22,8 @@ Public Class NodeHelper
   Public Sub New(n As NodeHelper, path As String)
 
     node = n.node
-    ' With no match, this keeps n's node instead of becoming Nothing.
     If node Is Nothing Then Exit Sub
+    ' With no match, this keeps n's node instead of becoming Nothing.
     Dim nodes As XmlNodeList = node.SelectNodes(path)
     If nodes.Count > 0 Then
       node = nodes(0)
