@@ -12,11 +12,11 @@ Namespace Global.Msv3
 Public Class Msv3Services
 
 	''' <summary>
-	''' Despite the name, CreateBinding uses this value as minutes: TimeSpan(0, 5, 0) gives five
+	''' CreateBinding uses this value as minutes: TimeSpan(0, 5, 0) gives five
 	''' minutes for each of the four timeouts. It is read once per CreateBinding call, so a change
 	''' affects only clients created afterwards.
 	''' </summary>
-	Public Shared DefaultTimeoutSec As Integer = 5
+	Public Shared DefaultTimeoutMinutes As Integer = 5
 
 	''' <summary>
 	''' Only version 1 or 2 selects a client type, and the result must be cast to that version's
@@ -198,10 +198,10 @@ Public Class Msv3Services
 		' last, which happens below.
 		binding.Elements.Add(message)
 		binding.Name = "msv3binding"
-		binding.ReceiveTimeout = New TimeSpan(0, DefaultTimeoutSec, 0)
-		binding.OpenTimeout = New TimeSpan(0, DefaultTimeoutSec, 0)
-		binding.CloseTimeout = New TimeSpan(0, DefaultTimeoutSec, 0)
-		binding.SendTimeout = New TimeSpan(0, DefaultTimeoutSec, 0)
+		binding.ReceiveTimeout = New TimeSpan(0, DefaultTimeoutMinutes, 0)
+		binding.OpenTimeout = New TimeSpan(0, DefaultTimeoutMinutes, 0)
+		binding.CloseTimeout = New TimeSpan(0, DefaultTimeoutMinutes, 0)
+		binding.SendTimeout = New TimeSpan(0, DefaultTimeoutMinutes, 0)
 
 		' Proxy
 		If sProxyAdress.Trim <> "" Then
