@@ -43,7 +43,7 @@ Public Class Msv3Services
 		SetCredentials(service, sUsername, sPassword, False)
 		' sProxyUser must not be Nothing, because Trim is called on it. An empty or blank value
 		' means no proxy login is set.
-		If [sProxyUser].Trim() <> "" Then
+		If sProxyUser.Trim() <> "" Then
 			SetCredentials(service, sProxyUser, sProxyPwd, True)
 		End If
 		Return service
@@ -66,7 +66,7 @@ Public Class Msv3Services
 		
 
 		SetCredentials(service, sUsername, sPassword, False)
-		If [sProxyUser].Trim() <> "" Then
+		If sProxyUser.Trim() <> "" Then
 			SetCredentials(service, sProxyUser, sProxyPwd, True)
 		End If
 		Return service
@@ -89,7 +89,7 @@ Public Class Msv3Services
 		
 
 		SetCredentials(service, sUsername, sPassword, False)
-		If [sProxyUser].Trim() <> "" Then
+		If sProxyUser.Trim() <> "" Then
 			SetCredentials(service, sProxyUser, sProxyPwd, True)
 		End If
 		Return service
@@ -101,7 +101,7 @@ Public Class Msv3Services
 		Dim service As New Msv3.V2VertragsdatenAbfragenService.Msv3VertragsdatenAbfragenClient(binding, address)
 
 		SetCredentials(service, sUsername, sPassword, False)
-		If [sProxyUser].Trim() <> "" Then
+		If sProxyUser.Trim() <> "" Then
 			SetCredentials(service, sProxyUser, sProxyPwd, True)
 		End If
 		Return service
@@ -113,7 +113,7 @@ Public Class Msv3Services
 		Dim service As New Msv3.Services.V2DokumentAbfragen.Msv3DokumentAbfragenClient(binding, address)
 
 		SetCredentials(service, sUsername, sPassword, False)
-		If [sProxyUser].Trim() <> "" Then
+		If sProxyUser.Trim() <> "" Then
 			SetCredentials(service, sProxyUser, sProxyPwd, True)
 		End If
 		Return service
@@ -133,7 +133,7 @@ Public Class Msv3Services
 		Dim service As New Msv3.Services.V2Lieferavis.Msv3LieferavisClient(binding, address)
 
 		SetCredentials(service, sUsername, sPassword, False)
-		If [sProxyUser].Trim() <> "" Then
+		If sProxyUser.Trim() <> "" Then
 			SetCredentials(service, sProxyUser, sProxyPwd, True)
 		End If
 		Return service
@@ -156,7 +156,7 @@ Public Class Msv3Services
 		
 
 		SetCredentials(service, sUsername, sPassword, False)
-		If [sProxyUser].Trim() <> "" Then
+		If sProxyUser.Trim() <> "" Then
 			SetCredentials(service, sProxyUser, sProxyPwd, True)
 		End If
 		Return service
@@ -173,7 +173,7 @@ Public Class Msv3Services
 
 		SetCredentials(service, sUser, sPwd, False)
 
-		If [sProxyUser].Trim() <> "" Then
+		If sProxyUser.Trim() <> "" Then
 			SetCredentials(service, sProxyUser, sProxyPwd, True)
 		End If
 
