@@ -46,9 +46,9 @@ Public Class evteRioPlugin
     ''' These category strings group the settings entries in Init and are also the first key of
     ''' every read in DoStartAuthProxy; both uses must stay identical.
     ''' </summary>
-    Private Const SettingsCategory As String = "evteRio-Authorisierung"
-    Private Const SettingsCategory2 As String = "evteRio-Https"
-    Private Const SettingsCategory3 As String = "evteRio-Interner-Proxy"
+    Private Const AuthSettingsCategory As String = "evteRio-Authorisierung"
+    Private Const HttpsSettingsCategory As String = "evteRio-Https"
+    Private Const OnSiteProxySettingsCategory As String = "evteRio-Interner-Proxy"
 
 #End Region
 
@@ -79,7 +79,7 @@ Public Class evteRioPlugin
 
         ' Each entry's category and Name must match the pair read in DoStartAuthProxy, or the
         ' value entered here never reaches the servers.
-        Me.AddConfigEntry(SettingsCategory,
+        Me.AddConfigEntry(AuthSettingsCategory,
                             New  Service.Core.Interfaces.ConfigEntry With
                                 {.Name = ActivateAuthorisation,
                                  .Description = "WEBAPO® Authorisierung überhaupt verwenden.",
@@ -89,7 +89,7 @@ Public Class evteRioPlugin
 
         ' DefaultAuthPort is passed both here and to the reader, so the registered default and
         ' the fallback stay in step.
-        Me.AddConfigEntry(SettingsCategory,
+        Me.AddConfigEntry(AuthSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = AuthPort,
                                .Description = "Interner Kommunikationsport zur WEBAPO® Authorisierung",
@@ -97,20 +97,20 @@ Public Class evteRioPlugin
                                .Hint = Service.Core.Interfaces.ConfigHint.Numeric
                                })
 
-        Me.AddConfigEntry(SettingsCategory,
+        Me.AddConfigEntry(AuthSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = SingleSignOnUrl,
                                .Description = "Adresse des WEBAPO® Authentifizierungs-Webservice",
                                .DefaultValue = DefaultSingleSignOnUrl
                                })
 
-        Me.AddConfigEntry(SettingsCategory,
+        Me.AddConfigEntry(AuthSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = CertThumbprint,
                                .Description = "Fingerabdruck des Zertifikates zur sicheren Verbindung zu WEBAPO® LAUER FISCHER."
                                })
 
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                            New Service.Core.Interfaces.ConfigEntry With
                                {.Name = ActivateProxy,
                                 .Description = "HTTP(s) Proxy zur AmDB Kommunikation verwenden.",
@@ -118,7 +118,7 @@ Public Class evteRioPlugin
                                 .Sort = -2
                                 })
 
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = HttpProxyIP,
                                .Description = "Lokale IP Adresse dieses Servers auf dem der ProxyServer horcht. (Als IP4 Adresse!)",
@@ -127,7 +127,7 @@ Public Class evteRioPlugin
                                })
 
         ' Same shared constant as the reader uses, for the same reason as AuthPort.
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = HttpProxyPort,
                                .Description = "Lokaler Port zur Anfrageweiterleitung an die Arzneimitteldatenbank.",
@@ -135,14 +135,14 @@ Public Class evteRioPlugin
                                .DefaultValue = DefaultHttpProxyPort
                                })
 
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = RemoteSite,
                                .Description = "Internetadresse der Arzneimitteldatenbank.",
                                .DefaultValue = "https://webapo-pilot.lauer-fischer.de"
                                })
 
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = RemotePort,
                                .Description = "Portnummer für die sicherte HTTPS Verbindung zur Arzneimitteldatenbank (Standard: 443).",
@@ -151,7 +151,7 @@ Public Class evteRioPlugin
                                })
 
         ' Seconds, not milliseconds: 20 here matches the reader's fallback of 20.
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
               New Service.Core.Interfaces.ConfigEntry With
                   {.Name = TimeoutGetRequest,
                    .Description = "Timeout für Get-Request in Sekunden (Standard: 20 Sekunden).",
@@ -159,7 +159,7 @@ Public Class evteRioPlugin
                    .DefaultValue = "20"
                    })
 
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = BufferSize,
                                .Description = "Blockgröße beim Senden und Empfangen. (1400)",
@@ -169,14 +169,14 @@ Public Class evteRioPlugin
 
         ' 1200 seconds is the 20 minutes named in the description; the reader falls back to
         ' the same 1200.
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                New Service.Core.Interfaces.ConfigEntry With
                    {.Name = TimeoutPostRequest,
                     .Description = "Timeout für Post-Request in Sekunden (Standard: 20 Minuten).",
                     .Hint = Service.Core.Interfaces.ConfigHint.Numeric,
                     .DefaultValue = "1200"
                     })
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = ActivateLogging,
                                .Description = "Erweiterte Protokollierung zur Analyse von Problemen aktivieren.",
@@ -184,7 +184,7 @@ Public Class evteRioPlugin
                                .DefaultValue = False
                                })
 
-        Me.AddConfigEntry(SettingsCategory2,
+        Me.AddConfigEntry(HttpsSettingsCategory,
                 New Service.Core.Interfaces.ConfigEntry With
                     {.Name = AttemptsWebRequest,
                      .Description = "Anzahl der Versuche bei Timeout eines WebRequests.",
@@ -194,7 +194,7 @@ Public Class evteRioPlugin
 
         ' An empty address means no in-house proxy. The same four values are handed to both
         ' the sign-on listener and the HTTPS proxy.
-        Me.AddConfigEntry(SettingsCategory3,
+        Me.AddConfigEntry(OnSiteProxySettingsCategory,
                New Service.Core.Interfaces.ConfigEntry With
                    {.Name = OnSiteProxyServerAddress,
                     .Description = "Adresse eines mglw. vorhandenen internen Proxy Servers. Kann leer sein, wenn nicht vorhanden.",
@@ -202,21 +202,21 @@ Public Class evteRioPlugin
                     .DefaultValue = ""
                     })
 
-        Me.AddConfigEntry(SettingsCategory3,
+        Me.AddConfigEntry(OnSiteProxySettingsCategory,
                            New Service.Core.Interfaces.ConfigEntry With
                                {.Name = OnSiteProxyServerPort,
                                 .Description = "Port des mglw. vorhandenen internen Proxy Servers.",
                                 .Hint = Service.Core.Interfaces.ConfigHint.Numeric,
                                 .DefaultValue = ""
                                 })
-        Me.AddConfigEntry(SettingsCategory3,
+        Me.AddConfigEntry(OnSiteProxySettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = OnSiteProxyServerUser,
                                .Description = "Username (wenn benötigt) für internen ProxyServer.",
                                .Hint = Service.Core.Interfaces.ConfigHint.Textbox,
                                .DefaultValue = ""
                                })
-        Me.AddConfigEntry(SettingsCategory3,
+        Me.AddConfigEntry(OnSiteProxySettingsCategory,
                           New Service.Core.Interfaces.ConfigEntry With
                               {.Name = OnSiteProxyServerPwd,
                                .Description = "Passwort (wenn benötigt) für internen ProxyServer.",
@@ -296,19 +296,19 @@ Public Class evteRioPlugin
             '   fehlerhaft (ist eine Sekunde verzögert) und solange bleibt das die IE Oberfläche blockiert !!!
             'Mit ThreadPool.QueueUserWorkItem wird sofort zurückgekehrt und die Genehmigung zum Start des Plugins erteilt.
 
-            If Service.Core.Settings.Boolean(SettingsCategory, ActivateAuthorisation, False) Then
+            If Service.Core.Settings.Boolean(AuthSettingsCategory, ActivateAuthorisation, False) Then
                 ' The field is set before Init is called, so Stop can reach the listener even
                 ' if Init fails.
                 Me.m_authProxy = New AuthProxyServer
-                Me.m_authProxy.Port = Service.Core.Settings.Integer(SettingsCategory, AuthPort, DefaultAuthPort)
-                Me.m_authProxy.CertificateTumbPrint = Service.Core.Settings.String(SettingsCategory, CertThumbprint, "")
-                Me.m_authProxy.RemoteUrl = Service.Core.Settings.String(SettingsCategory, SingleSignOnUrl, "")
-                Me.m_authProxy.OnSiteProxyServerAddress = Service.Core.Settings.String(SettingsCategory3, OnSiteProxyServerAddress, "")
+                Me.m_authProxy.Port = Service.Core.Settings.Integer(AuthSettingsCategory, AuthPort, DefaultAuthPort)
+                Me.m_authProxy.CertificateTumbPrint = Service.Core.Settings.String(AuthSettingsCategory, CertThumbprint, "")
+                Me.m_authProxy.RemoteUrl = Service.Core.Settings.String(AuthSettingsCategory, SingleSignOnUrl, "")
+                Me.m_authProxy.OnSiteProxyServerAddress = Service.Core.Settings.String(OnSiteProxySettingsCategory, OnSiteProxyServerAddress, "")
                 ' 8080 is only the reader's fallback; the registered default for this entry is
                 ' empty.
-                Me.m_authProxy.OnSiteProxyServerPort = Service.Core.Settings.Integer(SettingsCategory3, OnSiteProxyServerPort, 8080)
-                Me.m_authProxy.OnSiteProxyServerUser = Service.Core.Settings.String(SettingsCategory3, OnSiteProxyServerUser, "")
-                Me.m_authProxy.OnSiteProxyServerPwd = Service.Core.Settings.String(SettingsCategory3, OnSiteProxyServerPwd, "")
+                Me.m_authProxy.OnSiteProxyServerPort = Service.Core.Settings.Integer(OnSiteProxySettingsCategory, OnSiteProxyServerPort, 8080)
+                Me.m_authProxy.OnSiteProxyServerUser = Service.Core.Settings.String(OnSiteProxySettingsCategory, OnSiteProxyServerUser, "")
+                Me.m_authProxy.OnSiteProxyServerPwd = Service.Core.Settings.String(OnSiteProxySettingsCategory, OnSiteProxyServerPwd, "")
 
                 ' Only success is logged; on False the method carries on and may still start
                 ' the HTTPS proxy.
@@ -319,33 +319,33 @@ Public Class evteRioPlugin
 
             ' The two toggles are independent: the HTTPS proxy starts even when authorisation
             ' is off or its listener failed.
-            If Service.Core.Settings.Boolean(SettingsCategory2, ActivateProxy, False) Then
+            If Service.Core.Settings.Boolean(HttpsSettingsCategory, ActivateProxy, False) Then
 
                 ' A failure here is logged on its own and leaves an already running sign-on
                 ' listener untouched.
                 Try
                     ' Server is a shared instance, so these values outlive a plugin stop; each
                     ' start assigns every one of them again before Start is called.
-                    HTTPProxyServer.ProxyServer.Server.ListeningIp = Service.Core.Settings.String(SettingsCategory2, HttpProxyIP, "127.0.0.1")
-                    HTTPProxyServer.ProxyServer.Server.ListeningPort = Service.Core.Settings.Integer(SettingsCategory2, HttpProxyPort, DefaultHttpProxyPort)
-                    HTTPProxyServer.ProxyServer.Server.RemotePort = Service.Core.Settings.Integer(SettingsCategory2, RemotePort, "443")
-                    HTTPProxyServer.ProxyServer.Server.RemoteSite = Service.Core.Settings.String(SettingsCategory2, RemoteSite, "")
-                    HTTPProxyServer.ProxyServer.Server.CertificateFile = Service.Core.Settings.String(SettingsCategory2, CertFile, "")
-                    HTTPProxyServer.ProxyServer.Server.BufferSize = Service.Core.Settings.Integer(SettingsCategory2, BufferSize, 0)
+                    HTTPProxyServer.ProxyServer.Server.ListeningIp = Service.Core.Settings.String(HttpsSettingsCategory, HttpProxyIP, "127.0.0.1")
+                    HTTPProxyServer.ProxyServer.Server.ListeningPort = Service.Core.Settings.Integer(HttpsSettingsCategory, HttpProxyPort, DefaultHttpProxyPort)
+                    HTTPProxyServer.ProxyServer.Server.RemotePort = Service.Core.Settings.Integer(HttpsSettingsCategory, RemotePort, "443")
+                    HTTPProxyServer.ProxyServer.Server.RemoteSite = Service.Core.Settings.String(HttpsSettingsCategory, RemoteSite, "")
+                    HTTPProxyServer.ProxyServer.Server.CertificateFile = Service.Core.Settings.String(HttpsSettingsCategory, CertFile, "")
+                    HTTPProxyServer.ProxyServer.Server.BufferSize = Service.Core.Settings.Integer(HttpsSettingsCategory, BufferSize, 0)
                     ' Both timeouts are in seconds: 20 s for GET, 1200 s (20 minutes) for
                     ' POST.
-                    HTTPProxyServer.ProxyServer.Server.TimeoutGetRequest = Service.Core.Settings.Integer(SettingsCategory2, TimeoutGetRequest, 20)
-                    HTTPProxyServer.ProxyServer.Server.TimeoutPostRequest = Service.Core.Settings.Integer(SettingsCategory2, TimeoutPostRequest, 1200)
-                    HTTPProxyServer.ProxyServer.Server.ActivateLogging = Service.Core.Settings.Boolean(SettingsCategory2, ActivateLogging, False)
+                    HTTPProxyServer.ProxyServer.Server.TimeoutGetRequest = Service.Core.Settings.Integer(HttpsSettingsCategory, TimeoutGetRequest, 20)
+                    HTTPProxyServer.ProxyServer.Server.TimeoutPostRequest = Service.Core.Settings.Integer(HttpsSettingsCategory, TimeoutPostRequest, 1200)
+                    HTTPProxyServer.ProxyServer.Server.ActivateLogging = Service.Core.Settings.Boolean(HttpsSettingsCategory, ActivateLogging, False)
                     ' Number of attempts when a web request times out; the fallback 1 matches
                     ' the registered default.
-                    HTTPProxyServer.ProxyServer.Server.AttemptsWebRequest = Service.Core.Settings.Integer(SettingsCategory2, AttemptsWebRequest, 1)
+                    HTTPProxyServer.ProxyServer.Server.AttemptsWebRequest = Service.Core.Settings.Integer(HttpsSettingsCategory, AttemptsWebRequest, 1)
 
                     ' Same in-house proxy values as given to the sign-on listener above.
-                    HTTPProxyServer.ProxyServer.Server.OnSiteProxyServerAddress = Service.Core.Settings.String(SettingsCategory3, OnSiteProxyServerAddress, "")
-                    HTTPProxyServer.ProxyServer.Server.OnSiteProxyServerPort = Service.Core.Settings.Integer(SettingsCategory3, OnSiteProxyServerPort, 8080)
-                    HTTPProxyServer.ProxyServer.Server.OnSiteProxyServerUser = Service.Core.Settings.String(SettingsCategory3, OnSiteProxyServerUser, "")
-                    HTTPProxyServer.ProxyServer.Server.OnSiteProxyServerPwd = Service.Core.Settings.String(SettingsCategory3, OnSiteProxyServerPwd, "")
+                    HTTPProxyServer.ProxyServer.Server.OnSiteProxyServerAddress = Service.Core.Settings.String(OnSiteProxySettingsCategory, OnSiteProxyServerAddress, "")
+                    HTTPProxyServer.ProxyServer.Server.OnSiteProxyServerPort = Service.Core.Settings.Integer(OnSiteProxySettingsCategory, OnSiteProxyServerPort, 8080)
+                    HTTPProxyServer.ProxyServer.Server.OnSiteProxyServerUser = Service.Core.Settings.String(OnSiteProxySettingsCategory, OnSiteProxyServerUser, "")
+                    HTTPProxyServer.ProxyServer.Server.OnSiteProxyServerPwd = Service.Core.Settings.String(OnSiteProxySettingsCategory, OnSiteProxyServerPwd, "")
 
                     ' Only a True result is logged; a False result leaves no trace here.
                     If HTTPProxyServer.ProxyServer.Server.Start Then
