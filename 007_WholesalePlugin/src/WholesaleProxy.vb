@@ -273,8 +273,8 @@ Public Class WholesaleProxy
     '
     Public Function GetConfiguration(doc As XmlDocument) As String
         Dim xResponse As XDocument = OuterResponse
-        Dim nh0 As New NodeHelper(doc, "Request/PartnerList")
-        Dim xNodes = nh0.Nodes("Partner")
+        Dim nhPartnerList As New NodeHelper(doc, "Request/PartnerList")
+        Dim xNodes = nhPartnerList.Nodes("Partner")
         Dim dictResponses As New Dictionary(Of String, String)
         If (Not IsNothing(xNodes)) Then
             For Each node In xNodes
@@ -301,8 +301,8 @@ Public Class WholesaleProxy
     ' Setze die 'Konfiguration' des Plugins (bzw. des Servers)
     '
     Public Function SetConfiguration(doc As XmlDocument) As String
-        Dim nhSolraro As New NodeHelper(doc, "Request/PartnerList")
-        Dim xNodes = nhSolraro.Nodes("Partner")
+        Dim nhPartnerList As New NodeHelper(doc, "Request/PartnerList")
+        Dim xNodes = nhPartnerList.Nodes("Partner")
         If (Not IsNothing(xNodes)) Then
             For Each node In xNodes
                 Dim nh As New NodeHelper(node)
