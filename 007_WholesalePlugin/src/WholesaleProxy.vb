@@ -101,9 +101,9 @@ Public Class WholesaleProxy
         doc.XmlResolver = Nothing
         Try
             doc.LoadXml(qs)
-        Catch ex4 As Exception
-            Dim s = "XML Request ungueltig: " + qs.ToString + vbCrLf + "Exception: " + ex4.Message
-            If Not IsNothing(ex4.InnerException) Then s &= vbCrLf + "InnerException: " + ex4.InnerException.Message
+        Catch ex As Exception
+            Dim s = "XML Request ungueltig: " + qs.ToString + vbCrLf + "Exception: " + ex.Message
+            If Not IsNothing(ex.InnerException) Then s &= vbCrLf + "InnerException: " + ex.InnerException.Message
             Return ErrorXml(-1, s)
         End Try
         Try
@@ -141,8 +141,8 @@ Public Class WholesaleProxy
                 Case Else
                     Return ResultErrorXml("Unknown Request")
             End Select
-        Catch ex1 As Exception
-            Return ErrorXml(-1, ex1.Message)
+        Catch ex As Exception
+            Return ErrorXml(-1, ex.Message)
         End Try
     End Function
 
