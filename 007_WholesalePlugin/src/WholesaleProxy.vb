@@ -280,7 +280,6 @@ Public Class WholesaleProxy
             For Each node In xNodes
                 Dim nh As New NodeHelper(node)
                 Dim sPartnerName = nh.String("Name")
-                Dim sServer = nh.String("Srv")
                 Select Case sPartnerName.ToLower
                     Case "solraro"
                         dictResponses(sPartnerName) = SolraroHandler.GetConfigurationDetailsResponse()
