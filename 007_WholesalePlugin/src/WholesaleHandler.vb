@@ -170,10 +170,10 @@ Public Class WholesaleHandler
   ''' Removes all PartnerList children whose Srv equals the Srv of the given partner.
   ''' </summary>
   Private Shared Sub DeletePartner(partner As System.Xml.XmlNode, ByRef doc As System.Xml.XmlDocument)
-    Dim doc1 As New NodeHelper(partner)
-    Dim srv As String = doc1.String("Srv")
-    Dim doc2 As New NodeHelper(doc, "WholeSaleConfig/PartnerList")
-    Dim msvPartnerList = doc2.Nodes("Partner")
+    Dim docNewPartner As New NodeHelper(partner)
+    Dim srv As String = docNewPartner.String("Srv")
+    Dim docPartnerList As New NodeHelper(doc, "WholeSaleConfig/PartnerList")
+    Dim msvPartnerList = docPartnerList.Nodes("Partner")
     If msvPartnerList IsNot Nothing Then
       For Each msvPartner As System.Xml.XmlNode In msvPartnerList
         Dim docPartner As New NodeHelper(msvPartner)
@@ -203,8 +203,8 @@ Public Class WholesaleHandler
 
   Public Shared Function GetSrvId(doc As System.Xml.XmlDocument) As String
     Dim srvId As String
-    Dim doc1 As New NodeHelper(doc, "Request")
-    srvId = doc1.String("Srv")
+    Dim docRequest As New NodeHelper(doc, "Request")
+    srvId = docRequest.String("Srv")
     Return srvId
   End Function
 
@@ -881,11 +881,11 @@ Public Class WholesaleHandler
     xPos.Add(<Liefervorgabe><%= pos.BestellLiefervorgabe %></Liefervorgabe>)
     If pos.Substitution IsNot Nothing Then
       pzn = pos.Substitution.LieferPzn
-      Dim pzn1 As String = pzn.ToString("D8")
+      Dim lieferPzn As String = pzn.ToString("D8")
       xPos.Add(<Substitution>
                    <SubstGrund><%= pos.Substitution.Substitutionsgrund %></SubstGrund>
                    <DefektGrund><%= pos.Substitution.Grund %></DefektGrund>
-                   <LieferPzn><%= pzn1 %></LieferPzn>
+                   <LieferPzn><%= lieferPzn %></LieferPzn>
                  </Substitution>)
     Else
       For Each ante In pos.Anteile
@@ -913,11 +913,11 @@ Public Class WholesaleHandler
     xPos.Add(<Liefervorgabe><%= pos.BestellLiefervorgabe %></Liefervorgabe>)
     If pos.Substitution IsNot Nothing Then
       pzn = pos.Substitution.LieferPzn
-      Dim pzn1 As String = pzn.ToString("D8")
+      Dim lieferPzn As String = pzn.ToString("D8")
       xPos.Add(<Substitution>
                    <SubstGrund><%= pos.Substitution.Substitutionsgrund %></SubstGrund>
                    <DefektGrund><%= pos.Substitution.Grund %></DefektGrund>
-                   <LieferPzn><%= pzn1 %></LieferPzn>
+                   <LieferPzn><%= lieferPzn %></LieferPzn>
                  </Substitution>)
     Else
       For Each ante In pos.Anteile
@@ -1147,18 +1147,18 @@ Public Class WholesaleHandler
       If m_proxy IsNot Nothing Then
         Client.Proxy = m_proxy
       End If
-      Dim result2 As String
+      Dim downloadedVersions As String
       Try
-        result2 = Client.DownloadString(url)
+        downloadedVersions = Client.DownloadString(url)
       Catch ex As Exception
         versions = String.Format(versions, "Error", ex.Message, "")
         Return False
       End Try
 
-      If Not String.IsNullOrEmpty(result2) Then
+      If Not String.IsNullOrEmpty(downloadedVersions) Then
         ' Only the direct v children of the root are copied into the answer. A response that is
         ' not XML throws here and is not caught.
-        result = XElement.Parse(result2).Elements("v").Select(Function(v) v)
+        result = XElement.Parse(downloadedVersions).Elements("v").Select(Function(v) v)
       End If
       If result IsNot Nothing Then
         Dim sVersList As String = ""
@@ -1183,8 +1183,8 @@ Public Class WholesaleHandler
   ''' </summary>
   Private Function IsBulk(doc As System.Xml.XmlDocument) As Boolean
     Dim bulk As String
-    Dim doc1 As New NodeHelper(doc, "Request")
-    bulk = doc1.String("IsBulk")
+    Dim docRequest As New NodeHelper(doc, "Request")
+    bulk = docRequest.String("IsBulk")
     Return If(bulk.ToLower = "true", True, False)
   End Function
 
