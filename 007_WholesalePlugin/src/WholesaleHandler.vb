@@ -1310,8 +1310,7 @@ Public Class WholesaleHandler
         Dim results = CreateEinzelabfrageAntwort(elem)
         xAntwort.Elements("Response").ElementAtOrDefault(0).Add(results)
       Catch ex As Exception
-        Dim errMsg = ex.Message
-        exList(elem.Id) = errMsg
+        exList(elem.Id) = ex.Message
       End Try
     Next
 
@@ -1385,7 +1384,6 @@ Public Class WholesaleHandler
       Try
         xEinzeln.Add(xArtikel)
       Catch ex As Exception
-        Dim errMsg = ex.Message
       End Try
     Next
     Return xEinzeln
