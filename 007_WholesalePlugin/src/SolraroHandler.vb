@@ -3,7 +3,7 @@ Imports System.ServiceModel
 Imports System.Net.Security
 Imports System.Security.Cryptography.X509Certificates
 Imports System.ServiceModel.Description
-Imports SQ
+Imports JALRERA
 Imports JALRERA.Common
 Imports System.Text
 Imports System.Xml
