@@ -57,7 +57,7 @@ Namespace HTTPProxyServer
 
   Private Shared m_outputLockObj As New Object
 
-  Public Shared m_remoteSite As Object = "https://pharmacy-pilot.example/"
+  Public Shared m_remoteSite As String = "https://pharmacy-pilot.example/"
   Public Shared m_remotePort As Integer = 443
 
   Private Sub New()
@@ -405,7 +405,7 @@ Namespace HTTPProxyServer
     Dim webReq As HttpWebRequest
     Dim webResponse As HttpWebResponse = Nothing
 
-    Dim siteUrl As String = CStr(m_remoteSite)
+    Dim siteUrl As String = m_remoteSite
     If Not (siteUrl.EndsWith("/")) Then
      siteUrl = siteUrl & "/"
     End If
