@@ -43,18 +43,18 @@ Public Class AuthService
     Public Shared Function CreateService(ByVal nPort As Integer) As Boolean
         Try
             Dim sBaseAddress = "http://localhost:" & nPort & "/" & AuthService.ServicePrefix
-            Dim tempHost = New AuthServiceHost(GetType(AuthService), New Uri() {New Uri(sBaseAddress)})
+            Dim serviceHost = New AuthServiceHost(GetType(AuthService), New Uri() {New Uri(sBaseAddress)})
             Dim binding = New WebHttpBinding()
-            tempHost.AddServiceEndpoint(GetType(IAuthService), binding, "").Behaviors.Add(New WebHttpBehavior())
+            serviceHost.AddServiceEndpoint(GetType(IAuthService), binding, "").Behaviors.Add(New WebHttpBehavior())
             ' Find returns Nothing when the host has no ServiceDebugBehavior. In that case the
             ' help page stays as configured.
-            Dim debuggingBehavior = tempHost.Description.Behaviors.Find(Of ServiceDebugBehavior)()
+            Dim debuggingBehavior = serviceHost.Description.Behaviors.Find(Of ServiceDebugBehavior)()
 
             If debuggingBehavior IsNot Nothing Then
                 debuggingBehavior.HttpHelpPageEnabled = True
             End If
 
-            tempHost.Open()
+            serviceHost.Open()
             Return True
         Catch ex As System.Exception
             Log.Exception(ex)
