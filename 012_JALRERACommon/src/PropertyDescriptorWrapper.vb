@@ -78,9 +78,9 @@ Public Class PropertyDescriptorWrapper
         If value IsNot Nothing Then
             If m_pd.PropertyType.IsAssignableFrom(value.GetType) Then
                 Try
-                    ' The value -999123999 as Long, Decimal or string is written to the owner
+                    ' SQNullProxyIntValue as Long, Decimal or string is written to the owner
                     ' as Nothing.
-                    If value.Equals(-999123999L) OrElse value.Equals(-999123999D) OrElse value.Equals((-999123999L).ToString) Then
+                    If value.Equals(SQNullProxyIntValue) OrElse value.Equals(CDec(SQNullProxyIntValue)) OrElse value.Equals(SQNullProxyIntValue.ToString) Then
                         value = Nothing
                     End If
                     m_pd.SetValue(Me.m_owner, value)
@@ -113,7 +113,7 @@ Public Class PropertyDescriptorWrapper
                     If value.GetType Is GetType(String) AndAlso IsNumeric(value) AndAlso m_pd.PropertyType.IsAssignableFrom(GetType(Decimal)) Then value = CDec(value)
                     If m_pd.PropertyType.IsAssignableFrom(value.GetType) Then
                         Try
-                            If value.Equals(-999123999L) OrElse value.Equals(-999123999D) OrElse value.Equals((-999123999L).ToString) Then
+                            If value.Equals(SQNullProxyIntValue) OrElse value.Equals(CDec(SQNullProxyIntValue)) OrElse value.Equals(SQNullProxyIntValue.ToString) Then
                                 value = Nothing
                             End If
                             m_pd.SetValue(Me.m_owner, value)
