@@ -96,19 +96,19 @@ Public Class PropertyAdapterBase
         If m_myPropColl Is Nothing Then
             m_myPropColl = TypeDescriptor.GetProperties(m_obj, attributes)
 
-            Dim m_props As List(Of PropertyDescriptor) = New List(Of PropertyDescriptor)
+            Dim descriptors As List(Of PropertyDescriptor) = New List(Of PropertyDescriptor)
 
             For Each pd As PropertyDescriptor In m_myPropColl
                 If (m_PropertyDictionary.ContainsKey(pd.Name)) Then
                     Dim pdnew As PropertyDescriptor = AdjustProperty(pd)
                     If Not (pdnew Is Nothing) Then
-                        m_props.Add(pdnew)
+                        descriptors.Add(pdnew)
                     End If
                 End If
             Next
 
-            m_props.Sort(New PropertyDescriptorWrapperListSorter())
-            m_myPropColl = New PropertyDescriptorCollection(m_props.ToArray())
+            descriptors.Sort(New PropertyDescriptorWrapperListSorter())
+            m_myPropColl = New PropertyDescriptorCollection(descriptors.ToArray())
         End If
 
         Return m_myPropColl
@@ -401,35 +401,35 @@ Public Class PropertyAdapterBase
     Protected Function AdjustProperty(ByVal pdOrig As PropertyDescriptor) As PropertyDescriptor
 
         Try
-            Dim m_props As New List(Of Attribute)
+            Dim attributes As New List(Of Attribute)
             Dim pi As PropertyItem = m_PropertyDictionary(pdOrig.Name)
 
             If Not String.IsNullOrEmpty(pi.DisplayName) Then
-                m_props.Add(New DisplayNameAttribute(pi.DisplayName))
+                attributes.Add(New DisplayNameAttribute(pi.DisplayName))
             End If
 
             If Not String.IsNullOrEmpty(pi.Category) Then
-                m_props.Add(New CategoryAttribute(pi.Category))
+                attributes.Add(New CategoryAttribute(pi.Category))
             End If
 
             If Not String.IsNullOrEmpty(pi.Description) Then
-                m_props.Add(New DescriptionAttribute(pi.Description))
+                attributes.Add(New DescriptionAttribute(pi.Description))
             End If
 
             If Not pi.Attributes Is Nothing Then
-                m_props.AddRange(pi.Attributes)
+                attributes.AddRange(pi.Attributes)
             End If
 
             ' Matched by type name, so only System.Boolean gets the Yes/No converter. Nullable(Of
             ' Boolean) is named "Nullable`1" and keeps its own converter.
             If pdOrig.PropertyType.Name = "Boolean" Then
-                m_props.Add(New TypeConverterAttribute(GetType(YesNoTypeConverter)))
+                attributes.Add(New TypeConverterAttribute(GetType(YesNoTypeConverter)))
             End If
 
             ' The attribute order is display name, category and description, then the registered
             ' attributes. Any exception, including one from the property getter, is logged and the
             ' property is hidden.
-            Return New PropertyDescriptorWrapper(pdOrig, m_obj, pdOrig.GetValue(m_obj), pdOrig.Name, pdOrig.PropertyType, m_props.ToArray()) With {.m_sortVal = pi.SortValue}
+            Return New PropertyDescriptorWrapper(pdOrig, m_obj, pdOrig.GetValue(m_obj), pdOrig.Name, pdOrig.PropertyType, attributes.ToArray()) With {.m_sortVal = pi.SortValue}
         Catch ex As Exception
             Log.Debug(ex, "", "")
         End Try
