@@ -248,11 +248,11 @@ Public Class LDAP
             Dim i As ActiveDs.IADs
             Dim sBaseUsers As String = Nothing
             Dim bGroup As Boolean
-            Dim sUser As String
+            Dim sObjectClass As String
 
             If bClear Then oCol.Clear()
 
-            sUser = Nothing
+            sObjectClass = Nothing
             If sGroup = "" Then sGroup = m_sFromGroup
             ' The group restriction applies only to users and groups. OUs are always read as a
             ' container.
@@ -260,12 +260,12 @@ Public Class LDAP
 
             Select Case nType
                 Case LDAPDataType.OU
-                    sUser = "organizationalUnit"        ' "organizationalUnit" oder "top"
+                    sObjectClass = "organizationalUnit"        ' "organizationalUnit" oder "top"
                 Case LDAPDataType.User
-                    sUser = "user"
+                    sObjectClass = "user"
                     sBaseUsers = "CN=Users"             ' OU selected in domain relation
                 Case LDAPDataType.Group
-                    sUser = "group"
+                    sObjectClass = "group"
             End Select
 
             If m_bInit Then
@@ -312,8 +312,8 @@ Public Class LDAP
                         ' Nested groups are followed through FillCollectionGroup, which adds only
                         ' members of the requested class.
                         For Each i In GObj.Members
-                            If i.Class = sUser Then oCol(i.GUID) = i
-                            If i.Class = "group" Then FillCollectionGroup(CType(i, ActiveDs.IADsGroup), oCol, sUser)
+                            If i.Class = sObjectClass Then oCol(i.GUID) = i
+                            If i.Class = "group" Then FillCollectionGroup(CType(i, ActiveDs.IADsGroup), oCol, sObjectClass)
                         Next i
 
                     End If
@@ -331,11 +331,11 @@ Public Class LDAP
                     End If
 
                     If Not iObj Is Nothing Then
-                        If Not String.IsNullOrEmpty(sUser) Then iObj.Filter = New Object() {sUser} ' Only specific Class User
+                        If Not String.IsNullOrEmpty(sObjectClass) Then iObj.Filter = New Object() {sObjectClass} ' Only specific Class User
 
                         For Each i In iObj
                             ' Add Element into Dictionary
-                            If i.Class = sUser Then oCol(i.GUID) = i
+                            If i.Class = sObjectClass Then oCol(i.GUID) = i
                             Select Case nType
                                 Case LDAPDataType.OU
                                     If Not String.IsNullOrEmpty(sSubType) Then
