@@ -67,7 +67,6 @@ Public Class DecimalTypeConverter(Of T As Structure)
   Public Overrides Function ConvertFrom(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object) As Object
     ' value must not be Nothing. Text that is not in the map returns Nothing.
     Dim sString As String = value.ToString
-    Dim iCount As Integer = m_stringToValMap.Count
     If (m_stringToValMap.ContainsKey(sString)) Then
       Return Decimal.Parse(CStr(m_stringToValMap(sString)))
     End If

@@ -30,7 +30,6 @@ Public Module EnumExtensions
   <System.Runtime.CompilerServices.Extension> _
   Public Function GetEnumTag(e As [Enum], name As String) As Object
     Dim members = e.[GetType]().GetMember(e.ToString())
-    Dim tag As Object = Nothing
 
     If members IsNot Nothing AndAlso members.Length > 0 Then
       Dim attr = DirectCast(members(0).GetCustomAttributes(GetType(EnumTagAttribute), False), EnumTagAttribute())

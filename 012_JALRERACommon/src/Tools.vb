@@ -477,7 +477,6 @@ Public Class Tools
             request.ContentType = "text/xml"
             request.ContentLength = nContentLen
             request.UserAgent = sUserAgent
-            Dim transferEncoding As String = request.TransferEncoding
 
             If nTimeout > 0 Then
                 request.Timeout = nTimeout
@@ -496,8 +495,6 @@ Public Class Tools
                 sResponse = reader.ReadToEnd
                 reader.Close()
             End Using
-
-            byteArray = System.Text.Encoding.UTF8.GetBytes(sResponse)
 
             response = formatXML(sResponse)
             Return
