@@ -253,7 +253,6 @@ Public Class OciServer
             Dim request = CType(System.Net.WebRequest.Create(url), System.Net.HttpWebRequest)
             Dim bytes As Byte() = System.Text.Encoding.UTF8.GetBytes(data)
             Dim resStream As IO.Stream
-            Dim srResponse As String
 
 
             With request
@@ -271,10 +270,9 @@ Public Class OciServer
 
             resStream = CType(request.GetResponse(), System.Net.HttpWebResponse).GetResponseStream()
             Using sr As New IO.StreamReader(resStream, System.Text.Encoding.UTF8)
-                srResponse = sr.ReadToEnd
+                response = sr.ReadToEnd
                 sr.Close()
             End Using
-            response = srResponse
 
 
         Catch ex As Exception
@@ -345,7 +343,6 @@ Public Class OciServer
 
                     End If
                 End If
-                sParamValue = httpParams.Item(entry)
             Next
             Return True
         Catch ex As Exception
