@@ -268,7 +268,7 @@ Public Class OciServer
                 .GetRequestStream.Close()
             End With
 
-            resStream = CType(request.GetResponse(), System.Net.HttpWebResponse).GetResponseStream()
+            resStream = request.GetResponse().GetResponseStream()
             Using sr As New IO.StreamReader(resStream, System.Text.Encoding.UTF8)
                 response = sr.ReadToEnd
                 sr.Close()
