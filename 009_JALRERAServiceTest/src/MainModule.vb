@@ -17,13 +17,11 @@ Module MainModule
 
 		Dim pm As New PluginManager()
 		Dim svc As New ServiceInfo(pm)
-		Dim svcHostOk As Boolean
 		' A failed host open is only printed, and the plugins still load and run.
 		Try
 			SqServiceHost.Open()
 			SqServiceApi.PluginManager = pm
 			SqServiceApi.ServiceInfo = svc
-			svcHostOk = True
 		Catch ex As Exception
 			Console.WriteLine(ex.Message)
 		End Try
@@ -40,12 +38,10 @@ Module MainModule
 			Log.InfoFormat("FileLogging.KeepDayCount={0}", FileLogging.KeepDayCount)
 			FileLogging.DeleteOldLogFiles()
 
-			Dim i As Integer = 1
 			' This loop never ends by itself. Only an exception leaves it, and Finally then
 			' stops and unloads the plugins.
 			Do
 				Thread.Sleep(10000)
-				i += 1
 			Loop
 		Catch threadAbortException As ThreadAbortException
 		Catch threadInterruptedException As ThreadInterruptedException
