@@ -105,7 +105,7 @@ internal class c__ds_mwi_s6140sta : c__ds_sys_dddwdata
 
         // A new ds_sys is built over the status drop-down data on every call. It must be released
         // through gobj.of_destroy below, on both the found and not-found paths.
-        lds_rgstat = (c__ds_sys)(Sybase.PowerBuilder.PBPowerObject)(Sybase.PowerBuilder.PBPowerObject)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_sys"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_mwi_ddlb_Lagerstatus"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
+        lds_rgstat = (c__ds_sys)(Sybase.PowerBuilder.PBPowerObject)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_sys"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_mwi_ddlb_Lagerstatus"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
 
         ls_filter = new Sybase.PowerBuilder.PBString("DataValue = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_lagstat);
 

@@ -147,7 +147,7 @@ internal class c__ds_mwi_s6145bst : c__ds_sys_dddwdata
                 ls_result += Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)this.GetItemNumber(li_i, new Sybase.PowerBuilder.PBString("sta")));
             }
 
-            li_i += (Sybase.PowerBuilder.PBLong)(Sybase.PowerBuilder.PBLong)((short)1);
+            li_i += (Sybase.PowerBuilder.PBLong)((short)1);
         }
 
         // The document-type filter is cleared so that the cached overload and the other callers
@@ -167,7 +167,7 @@ internal class c__ds_mwi_s6145bst : c__ds_sys_dddwdata
 
         // A temporary ds_sys is built over the document-type drop-down data and destroyed below on
         // every path.
-        lds_belegart = (c__ds_sys)(Sybase.PowerBuilder.PBPowerObject)(Sybase.PowerBuilder.PBPowerObject)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_sys"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_mwi_ddlb_Belegart2"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
+        lds_belegart = (c__ds_sys)(Sybase.PowerBuilder.PBPowerObject)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_sys"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_mwi_ddlb_Belegart2"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
 
         ls_filter = new Sybase.PowerBuilder.PBString("DataValue = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_bla);
 

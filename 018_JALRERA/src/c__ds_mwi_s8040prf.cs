@@ -23,7 +23,7 @@ internal class c__ds_mwi_s8040prf : c__ds_mwi_dddwdata
         PBLong ll_ret = PBLong.DefaultValue;
         ll_ret = c__const.error;
         // For a null al_prf no search is made and c__const.error is returned.
-        if (!((bool) (bool) PBSystemFunctions.IsNull((PBAny) ( al_prf ))))
+        if (!((bool) PBSystemFunctions.IsNull((PBAny) ( al_prf ))))
         {
             // This first Find only checks the rows already loaded. If a row has this PRF, its
             // row number is returned without going to the database.

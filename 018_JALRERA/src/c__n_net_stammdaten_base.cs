@@ -83,7 +83,7 @@ internal partial class c__n_net_stammdaten_base : c__n_net_base
 		ll_prf = of_getprf();
 		if ((bool)!c__fenbenor.GetCurrentApplication().gsrv.str.of_isempty(as_tax))
 		{
-			ids_prf = (c__ds_sys)(c__ds_sys)(c__fenbenor.GetCurrentApplication().gobj.of_create((PBObject)this,new PBString("ds_sys"),new PBString("d_mwc_s8043tax"),new PBString(""))).PBCheckNull();
+			ids_prf = (c__ds_sys)(c__fenbenor.GetCurrentApplication().gobj.of_create((PBObject)this,new PBString("ds_sys"),new PBString("d_mwc_s8043tax"),new PBString(""))).PBCheckNull();
 			ls_filter = new PBString("prf = ") + PBSystemFunctions.String(ll_prf) + new PBString(" AND ") + new PBString("tax = '") + c__fenbenor.GetCurrentApplication().gsrv.str.of_prepareforfind(as_tax) + new PBString("'");
 			ls_find = new PBString("s8043tax.prf = ") + PBSystemFunctions.String(ll_prf) + new PBString(" AND ") + new PBString("s8043tax.tax = '") + c__fenbenor.GetCurrentApplication().gsrv.str.of_prepareforsql(as_tax) + new PBString("'");
 			ll_row = ids_prf.of_findwithdb(ls_filter.Assign(), ls_find.Assign());
@@ -132,7 +132,7 @@ internal partial class c__n_net_stammdaten_base : c__n_net_base
 		// released in the destructor.
 		if ((bool)!PBSystemFunctions.IsValid(ids_s8040prf.Constant()))
 		{
-			ids_s8040prf = (c__ds_mwi_base)(c__ds_mwi_base)(c__fenbenor.GetCurrentApplication().gobj.of_create((PBObject)this,new PBString("ds_mwi_base"),this.of_getsspdataobject(),new PBString(""))).PBCheckNull();
+			ids_s8040prf = (c__ds_mwi_base)(c__fenbenor.GetCurrentApplication().gobj.of_create((PBObject)this,new PBString("ds_mwi_base"),this.of_getsspdataobject(),new PBString(""))).PBCheckNull();
 		}
 		else
 		{

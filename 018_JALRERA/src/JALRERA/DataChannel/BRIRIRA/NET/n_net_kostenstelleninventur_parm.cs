@@ -147,9 +147,7 @@ namespace JALRERA.DataChannel.BRIRIRA.NET
 		public virtual double of_getmenge ()
 		{
 			c__sqdataserviceamor3.InitSession(__nvo__.Session);
-			// The double cast is repeated; converting twice gives the same value as converting
-			// once.
-			double retVal = (double) (double) __nvo__.of_getmenge();
+			double retVal = (double) __nvo__.of_getmenge();
 			c__sqdataserviceamor3.RestoreOldSession();
 			return retVal;
 		}
