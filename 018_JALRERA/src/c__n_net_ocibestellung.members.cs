@@ -2,8 +2,8 @@ using Sybase.PowerBuilder;
 
 /// <summary>
 /// The instance variables, constants and call forwarders of c__n_net_ocibestellung that its
-/// other parts (c__n_net_ocibestellung.cs, .ParseAndBuild.cs, .FillPositionData.cs, .InsertPosition.cs, .PriceCheckAndTexts.cs and the parts in Bririra/net and
-/// sqdataserviceamor3) use but none of them declares.
+/// other parts (c__n_net_ocibestellung.cs, .ParseAndBuild.cs, .FillPositionData.cs, .InsertPosition.cs, .PriceCheckAndTexts.cs, .AdditionalArticleValues.cs and
+/// .InitAndGeneralValues.cs) use but none of them declares.
 /// </summary>
 internal partial class c__n_net_ocibestellung
 {
