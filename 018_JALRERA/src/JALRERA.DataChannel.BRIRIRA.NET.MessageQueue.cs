@@ -6,90 +6,90 @@ internal class c__n_net_amq : c__n_sys {
     /// hit is recorded in ids_amq_getrowflag, and that record drives the next call.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_getamqrow(ref Sybase.PowerBuilder.PBLong al_amqid, ref Sybase.PowerBuilder.PBString as_message) {
-        Sybase.PowerBuilder.PBBoolean a = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong d = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBBoolean lb_return = Sybase.PowerBuilder.PBBoolean.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_partrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_rowcount = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_part = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong f = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong g = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong h = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong i = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong j = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString k = Sybase.PowerBuilder.PBString.DefaultValue;
-        Sybase.PowerBuilder.PBString l = Sybase.PowerBuilder.PBString.DefaultValue;
-        c__ds_mwi_base m = null;
-        m = of_getamqds();
-        c = m.RowCount();
-        bool n = !(bool)(c > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!n) {
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_lastamq = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_markerrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_prio = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_lastprio = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_partmsg = Sybase.PowerBuilder.PBString.DefaultValue;
+        c__ds_mwi_base lds_amq = null;
+        lds_amq = of_getamqds();
+        ll_rowcount = lds_amq.RowCount();
+        bool lb_skip = !(bool)(ll_rowcount > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
             // With no marker yet, reading starts at row 1. This relies on the sort "prio a, amq a"
             // applied by of_loadamqwhere.
-            n = !(bool)(ids_amq_getrowflag.RowCount() > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!n) {
-                g = (Sybase.PowerBuilder.PBLong)ids_amq_getrowflag.GetItemNumber(ids_amq_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("amq"));
-                j = (Sybase.PowerBuilder.PBLong)ids_amq_getrowflag.GetItemNumber(ids_amq_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("prio"));
+            lb_skip = !(bool)(ids_amq_getrowflag.RowCount() > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ll_lastamq = (Sybase.PowerBuilder.PBLong)ids_amq_getrowflag.GetItemNumber(ids_amq_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("amq"));
+                ll_lastprio = (Sybase.PowerBuilder.PBLong)ids_amq_getrowflag.GetItemNumber(ids_amq_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("prio"));
                 // The next row must have the same prio and a higher amq, and must be either a head
                 // whose part is above the last id or an unsplit row. Tail parts of a split message
                 // fail "part > last", so they are never returned on their own. Example: after amq
                 // 10 at prio 5, rows with amq 11 and part 10 are skipped.
-                k = new Sybase.PowerBuilder.PBString("(prio = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)j) + new Sybase.PowerBuilder.PBString(") AND ((amq > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)g) + new Sybase.PowerBuilder.PBString(" AND part > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)g) + new Sybase.PowerBuilder.PBString(") OR (amq > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)g) + new Sybase.PowerBuilder.PBString(" AND ISNULL(part)))");
-                f = m.of_find(k);
-                n = !(bool)(f == (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                if (!n) {
+                ls_find = new Sybase.PowerBuilder.PBString("(prio = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastprio) + new Sybase.PowerBuilder.PBString(") AND ((amq > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastamq) + new Sybase.PowerBuilder.PBString(" AND part > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastamq) + new Sybase.PowerBuilder.PBString(") OR (amq > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastamq) + new Sybase.PowerBuilder.PBString(" AND ISNULL(part)))");
+                ll_row = lds_amq.of_find(ls_find);
+                lb_skip = !(bool)(ll_row == (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                if (!lb_skip) {
                     // When nothing is left at this priority, the search moves on to the first row
                     // of any higher prio value.
-                    k = new Sybase.PowerBuilder.PBString("prio > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)j);
-                    f = m.of_find(k);
+                    ls_find = new Sybase.PowerBuilder.PBString("prio > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastprio);
+                    ll_row = lds_amq.of_find(ls_find);
                 }
             } else {
-                f = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
+                ll_row = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
             }
         }
-        n = !(bool)(c > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & f > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!n) {
-            a = new Sybase.PowerBuilder.PBBoolean(true);
-            i = (Sybase.PowerBuilder.PBLong)m.GetItemNumber(f, new Sybase.PowerBuilder.PBString("prio"));
-            al_amqid = (Sybase.PowerBuilder.PBLong)m.GetItemNumber(f, new Sybase.PowerBuilder.PBString("Amq"));
-            d = (Sybase.PowerBuilder.PBLong)m.GetItemNumber(f, new Sybase.PowerBuilder.PBString("Part"));
-            n = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)d);
-            if (!n) {
-                as_message = m.GetItemString(f, new Sybase.PowerBuilder.PBString("Msg"));
+        lb_skip = !(bool)(ll_rowcount > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & ll_row > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            lb_return = new Sybase.PowerBuilder.PBBoolean(true);
+            ll_prio = (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("prio"));
+            al_amqid = (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("Amq"));
+            ll_part = (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("Part"));
+            lb_skip = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)ll_part);
+            if (!lb_skip) {
+                as_message = lds_amq.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("Msg"));
                 // The delimiter is removed only when it is on both ends. Mid(s, 2, Len - 2) drops
                 // exactly one character on each side, so "@abc@" becomes "abc".
-                n = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
-                if (!n) {
+                lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
+                if (!lb_skip) {
                     as_message = Sybase.PowerBuilder.PBSystemFunctions.Mid(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(as_message) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
                 }
-                h = ids_amq_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                ids_amq_getrowflag.SetItem(h, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_amqid);
-                ids_amq_getrowflag.SetItem(h, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)i);
+                ll_markerrow = ids_amq_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                ids_amq_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_amqid);
+                ids_amq_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)ll_prio);
             } else {
                 as_message = new Sybase.PowerBuilder.PBString("");
-                k = new Sybase.PowerBuilder.PBString("Part = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)d);
+                ls_find = new Sybase.PowerBuilder.PBString("Part = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_part);
                 // All rows that share the head's Part are joined in their current datastore order,
                 // starting with the head itself, since its amq equals its part. The order of the
                 // parts therefore depends on the amq sort.
-                b = m.Find(k, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), c);
-                while ((bool)(b > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
-                    l = m.GetItemString(b, new Sybase.PowerBuilder.PBString("Msg"));
-                    n = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(l, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(l, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
-                    if (!n) {
-                        l = Sybase.PowerBuilder.PBSystemFunctions.Mid(l, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(l) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
+                ll_partrow = lds_amq.Find(ls_find, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rowcount);
+                while ((bool)(ll_partrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
+                    ls_partmsg = lds_amq.GetItemString(ll_partrow, new Sybase.PowerBuilder.PBString("Msg"));
+                    lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
+                    if (!lb_skip) {
+                        ls_partmsg = Sybase.PowerBuilder.PBSystemFunctions.Mid(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(ls_partmsg) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
                     }
-                    as_message = as_message + l;
-                    // The search end c + 1 lies past the last row. This lets the search step past
+                    as_message = as_message + ls_partmsg;
+                    // The search end ll_rowcount + 1 lies past the last row. This lets the search step past
                     // the final row and return 0, which ends the loop.
-                    b = m.Find(k, b + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), c + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+                    ll_partrow = lds_amq.Find(ls_find, ll_partrow + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rowcount + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
                 }
-                h = ids_amq_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                ids_amq_getrowflag.SetItem(h, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_amqid);
-                ids_amq_getrowflag.SetItem(h, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)i);
+                ll_markerrow = ids_amq_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                ids_amq_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_amqid);
+                ids_amq_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)ll_prio);
             }
         } else {
-            a = new Sybase.PowerBuilder.PBBoolean(false);
+            lb_return = new Sybase.PowerBuilder.PBBoolean(false);
         }
-        return a;
+        return lb_return;
     }
     /// <summary>
     /// Deletes the head row and every part row of an entry. It commits only when both deletes
@@ -97,36 +97,36 @@ internal class c__n_net_amq : c__n_sys {
     /// that it no longer shows the entry.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_deleteamqrow(Sybase.PowerBuilder.PBLong al_amq) {
-        Sybase.PowerBuilder.PBBoolean a = Sybase.PowerBuilder.PBBoolean.DefaultValue;
+        Sybase.PowerBuilder.PBBoolean lb_return = Sybase.PowerBuilder.PBBoolean.DefaultValue;
         Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBString c = Sybase.PowerBuilder.PBString.DefaultValue;
         c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbstartreadwritetransaction(new Sybase.PowerBuilder.PBString("Schreiben s8600amq"));
         // Both statements always run, because the & operator does not short-circuit, and then
         // their results are combined.
-        bool d = !(bool)(c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_execute(new Sybase.PowerBuilder.PBString("DELETE FROM S8600AMQ WHERE AMQ = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq)) & c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_execute(new Sybase.PowerBuilder.PBString("DELETE FROM S8600AMQ WHERE PART = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq)));
-        if (!d) {
-            a = new Sybase.PowerBuilder.PBBoolean(true);
+        bool lb_skip = !(bool)(c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_execute(new Sybase.PowerBuilder.PBString("DELETE FROM S8600AMQ WHERE AMQ = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq)) & c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_execute(new Sybase.PowerBuilder.PBString("DELETE FROM S8600AMQ WHERE PART = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq)));
+        if (!lb_skip) {
+            lb_return = new Sybase.PowerBuilder.PBBoolean(true);
             c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbcommit();
         } else {
             c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbrollback();
         }
-        d = !(bool)(a & Sybase.PowerBuilder.PBSystemFunctions.IsValid((Sybase.PowerBuilder.PBPowerObject)ids_amq));
-        if (!d) {
+        lb_skip = !(bool)(lb_return & Sybase.PowerBuilder.PBSystemFunctions.IsValid((Sybase.PowerBuilder.PBPowerObject)ids_amq));
+        if (!lb_skip) {
             ids_amq.of_retrieveandcommit(new Sybase.PowerBuilder.PBString(""));
         }
-        return a;
+        return lb_return;
     }
     [Sybase.PowerBuilder.PBFunctionAttribute("of_load", new string[] { }, (Sybase.PowerBuilder.PBModifier)0, (Sybase.PowerBuilder.PBFunctionType)4)]
     public virtual Sybase.PowerBuilder.PBLong of_load() {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBDateTime b = Sybase.PowerBuilder.PBDateTime.DefaultValue;
-        b.SetNull();
-        a = of_loadamqwhere(new Sybase.PowerBuilder.PBString(""), b);
-        return a;
+        Sybase.PowerBuilder.PBLong ll_rows = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBDateTime ldtm_crd = Sybase.PowerBuilder.PBDateTime.DefaultValue;
+        ldtm_crd.SetNull();
+        ll_rows = of_loadamqwhere(new Sybase.PowerBuilder.PBString(""), ldtm_crd);
+        return ll_rows;
     }
     public virtual Sybase.PowerBuilder.PBInt of_writetomessagequeue(Sybase.PowerBuilder.PBString as_message) {
-        Sybase.PowerBuilder.PBString a = Sybase.PowerBuilder.PBString.DefaultValue;
-        return of_writetomessagequeue(as_message, a);
+        Sybase.PowerBuilder.PBString ls_type = Sybase.PowerBuilder.PBString.DefaultValue;
+        return of_writetomessagequeue(as_message, ls_type);
     }
     /// <summary>
     /// Sets status, status text, change date and user on the head row. Only when the status is
@@ -134,52 +134,52 @@ internal class c__n_net_amq : c__n_sys {
     /// extra columns do not exist, it does nothing and returns true.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_updatemqstatus(Sybase.PowerBuilder.PBLong al_amq, Sybase.PowerBuilder.PBLong al_status, Sybase.PowerBuilder.PBString as_statusdesc) {
-        Sybase.PowerBuilder.PBDateTime a = Sybase.PowerBuilder.PBDateTime.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong d = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString f = Sybase.PowerBuilder.PBString.DefaultValue;
-        Sybase.PowerBuilder.PBString g = Sybase.PowerBuilder.PBString.DefaultValue;
+        Sybase.PowerBuilder.PBDateTime ldtm_now = Sybase.PowerBuilder.PBDateTime.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_proccount = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_transid = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_ret = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_user = Sybase.PowerBuilder.PBString.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
         c__ds_mwi_base h = null;
-        f = user;
+        ls_user = user;
         // Parts are retrieved as well, but only the head row is changed, so the save writes just
         // that row.
         ids_amq_where.of_retrievewhere(new Sybase.PowerBuilder.PBString("AMQ = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq) + new Sybase.PowerBuilder.PBString(" OR PART = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq));
-        bool i = !(bool)ib_newcolsexist;
-        if (!i) {
-            g = new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq);
-            e = ids_amq_where.of_find(g);
-            i = !(bool)(e > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!i) {
-                b = (Sybase.PowerBuilder.PBLong)ids_amq_where.GetItemNumber(e, new Sybase.PowerBuilder.PBString("processingcount"));
+        bool lb_skip = !(bool)ib_newcolsexist;
+        if (!lb_skip) {
+            ls_find = new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq);
+            ll_row = ids_amq_where.of_find(ls_find);
+            lb_skip = !(bool)(ll_row > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ll_proccount = (Sybase.PowerBuilder.PBLong)ids_amq_where.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("processingcount"));
                 // A null count is taken as 0, so the first in-work update stores 1.
-                i = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)b);
-                if (!i) {
-                    b = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0);
+                lb_skip = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)ll_proccount);
+                if (!lb_skip) {
+                    ll_proccount = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0);
                 }
-                b++;
-                a = Sybase.PowerBuilder.PBSystemFunctions.DateTime(Sybase.PowerBuilder.PBSystemFunctions.Today(), Sybase.PowerBuilder.PBSystemFunctions.Now());
-                ids_amq_where.SetItem(e, new Sybase.PowerBuilder.PBString("chd"), (Sybase.PowerBuilder.PBAny)a);
-                ids_amq_where.SetItem(e, new Sybase.PowerBuilder.PBString("chuser"), f);
-                ids_amq_where.SetItem(e, new Sybase.PowerBuilder.PBString("status"), (Sybase.PowerBuilder.PBAny)al_status);
-                ids_amq_where.SetItem(e, new Sybase.PowerBuilder.PBString("statusdesc"), as_statusdesc);
-                i = !(bool)(al_status == state_inwork_1);
-                if (!i) {
-                    ids_amq_where.SetItem(e, new Sybase.PowerBuilder.PBString("processingstart"), (Sybase.PowerBuilder.PBAny)a);
-                    ids_amq_where.SetItem(e, new Sybase.PowerBuilder.PBString("processingcount"), (Sybase.PowerBuilder.PBAny)b);
+                ll_proccount++;
+                ldtm_now = Sybase.PowerBuilder.PBSystemFunctions.DateTime(Sybase.PowerBuilder.PBSystemFunctions.Today(), Sybase.PowerBuilder.PBSystemFunctions.Now());
+                ids_amq_where.SetItem(ll_row, new Sybase.PowerBuilder.PBString("chd"), (Sybase.PowerBuilder.PBAny)ldtm_now);
+                ids_amq_where.SetItem(ll_row, new Sybase.PowerBuilder.PBString("chuser"), ls_user);
+                ids_amq_where.SetItem(ll_row, new Sybase.PowerBuilder.PBString("status"), (Sybase.PowerBuilder.PBAny)al_status);
+                ids_amq_where.SetItem(ll_row, new Sybase.PowerBuilder.PBString("statusdesc"), as_statusdesc);
+                lb_skip = !(bool)(al_status == state_inwork_1);
+                if (!lb_skip) {
+                    ids_amq_where.SetItem(ll_row, new Sybase.PowerBuilder.PBString("processingstart"), (Sybase.PowerBuilder.PBAny)ldtm_now);
+                    ids_amq_where.SetItem(ll_row, new Sybase.PowerBuilder.PBString("processingcount"), (Sybase.PowerBuilder.PBAny)ll_proccount);
                 }
             }
-            c = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Aktualisiere s8600amq"), c__ta.write);
-            // d stays at its default unless the save fails, so the result is true whenever the
+            ll_transid = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Aktualisiere s8600amq"), c__ta.write);
+            // ll_ret stays at its default unless the save fails, so the result is true whenever the
             // save did not return a negative value.
-            i = !(bool)(ids_amq_where.ue_save() < (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!i) {
-                d = c__const.error;
+            lb_skip = !(bool)(ids_amq_where.ue_save() < (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ll_ret = c__const.error;
             }
-            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)c, d);
+            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)ll_transid, ll_ret);
         }
-        return d != c__const.error;
+        return ll_ret != c__const.error;
     }
     /// <summary>
     /// Same traversal as the two-argument overload, but it also returns the metadata columns of the
@@ -187,177 +187,177 @@ internal class c__n_net_amq : c__n_sys {
     /// datastore that of_getamqds created.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_getamqrow(ref Sybase.PowerBuilder.PBLong al_amqid, ref Sybase.PowerBuilder.PBString as_message, ref Sybase.PowerBuilder.PBDateTime adtm_crd, ref Sybase.PowerBuilder.PBString as_cruser, ref Sybase.PowerBuilder.PBDateTime adtm_chd, ref Sybase.PowerBuilder.PBString as_chuser, ref Sybase.PowerBuilder.PBString as_typ, ref Sybase.PowerBuilder.PBLong al_status, ref Sybase.PowerBuilder.PBString as_statusdesc, ref Sybase.PowerBuilder.PBDateTime adtm_procstart, ref Sybase.PowerBuilder.PBLong al_proccount) {
-        Sybase.PowerBuilder.PBBoolean a = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong d = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong f = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong g = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong h = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBBoolean lb_return = Sybase.PowerBuilder.PBBoolean.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_partrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_firstpartrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_lastpartrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_rowcount = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_prio = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_lastprio = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_part = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong i = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong j = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong k = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong l = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString m = Sybase.PowerBuilder.PBString.DefaultValue;
-        Sybase.PowerBuilder.PBString n = Sybase.PowerBuilder.PBString.DefaultValue;
-        c__ds_mwi_base o = null;
-        o = of_getamqds();
-        e = o.RowCount();
-        bool p = !(bool)(e > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!p) {
-            p = !(bool)(ids_amq_getrowflag.RowCount() > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!p) {
-                k = (Sybase.PowerBuilder.PBLong)ids_amq_getrowflag.GetItemNumber(ids_amq_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("amq"));
-                g = (Sybase.PowerBuilder.PBLong)ids_amq_getrowflag.GetItemNumber(ids_amq_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("prio"));
-                m = new Sybase.PowerBuilder.PBString("(prio = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)g) + new Sybase.PowerBuilder.PBString(") AND ((amq > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)k) + new Sybase.PowerBuilder.PBString(" AND part > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)k) + new Sybase.PowerBuilder.PBString(") OR (amq > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)k) + new Sybase.PowerBuilder.PBString(" AND ISNULL(part)))");
-                j = o.of_find(m);
-                p = !(bool)(j == (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                if (!p) {
-                    m = new Sybase.PowerBuilder.PBString("prio > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)g);
-                    j = o.of_find(m);
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_lastamq = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_markerrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_partmsg = Sybase.PowerBuilder.PBString.DefaultValue;
+        c__ds_mwi_base lds_amq = null;
+        lds_amq = of_getamqds();
+        ll_rowcount = lds_amq.RowCount();
+        bool lb_skip = !(bool)(ll_rowcount > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            lb_skip = !(bool)(ids_amq_getrowflag.RowCount() > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ll_lastamq = (Sybase.PowerBuilder.PBLong)ids_amq_getrowflag.GetItemNumber(ids_amq_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("amq"));
+                ll_lastprio = (Sybase.PowerBuilder.PBLong)ids_amq_getrowflag.GetItemNumber(ids_amq_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("prio"));
+                ls_find = new Sybase.PowerBuilder.PBString("(prio = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastprio) + new Sybase.PowerBuilder.PBString(") AND ((amq > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastamq) + new Sybase.PowerBuilder.PBString(" AND part > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastamq) + new Sybase.PowerBuilder.PBString(") OR (amq > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastamq) + new Sybase.PowerBuilder.PBString(" AND ISNULL(part)))");
+                ll_row = lds_amq.of_find(ls_find);
+                lb_skip = !(bool)(ll_row == (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                if (!lb_skip) {
+                    ls_find = new Sybase.PowerBuilder.PBString("prio > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastprio);
+                    ll_row = lds_amq.of_find(ls_find);
                 }
             } else {
-                j = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
+                ll_row = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
             }
         }
-        p = !(bool)(e > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & j > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!p) {
-            a = new Sybase.PowerBuilder.PBBoolean(true);
-            f = (Sybase.PowerBuilder.PBLong)o.GetItemNumber(j, new Sybase.PowerBuilder.PBString("prio"));
-            adtm_crd = o.GetItemDateTime(j, new Sybase.PowerBuilder.PBString("crd"));
-            as_cruser = o.GetItemString(j, new Sybase.PowerBuilder.PBString("cruser"));
-            adtm_chd = o.GetItemDateTime(j, new Sybase.PowerBuilder.PBString("chd"));
-            as_chuser = o.GetItemString(j, new Sybase.PowerBuilder.PBString("chuser"));
-            as_typ = o.GetItemString(j, new Sybase.PowerBuilder.PBString("typ"));
-            al_status = (Sybase.PowerBuilder.PBLong)o.GetItemNumber(j, new Sybase.PowerBuilder.PBString("status"));
-            as_statusdesc = o.GetItemString(j, new Sybase.PowerBuilder.PBString("statusdesc"));
-            adtm_procstart = o.GetItemDateTime(j, new Sybase.PowerBuilder.PBString("processingstart"));
-            al_proccount = (Sybase.PowerBuilder.PBLong)o.GetItemNumber(j, new Sybase.PowerBuilder.PBString("processingcount"));
-            al_amqid = (Sybase.PowerBuilder.PBLong)o.GetItemNumber(j, new Sybase.PowerBuilder.PBString("Amq"));
-            h = (Sybase.PowerBuilder.PBLong)o.GetItemNumber(j, new Sybase.PowerBuilder.PBString("Part"));
-            p = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)h);
-            if (!p) {
-                as_message = o.GetItemString(j, new Sybase.PowerBuilder.PBString("Msg"));
-                p = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
-                if (!p) {
+        lb_skip = !(bool)(ll_rowcount > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & ll_row > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            lb_return = new Sybase.PowerBuilder.PBBoolean(true);
+            ll_prio = (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("prio"));
+            adtm_crd = lds_amq.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("crd"));
+            as_cruser = lds_amq.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("cruser"));
+            adtm_chd = lds_amq.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("chd"));
+            as_chuser = lds_amq.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("chuser"));
+            as_typ = lds_amq.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("typ"));
+            al_status = (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("status"));
+            as_statusdesc = lds_amq.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("statusdesc"));
+            adtm_procstart = lds_amq.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("processingstart"));
+            al_proccount = (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("processingcount"));
+            al_amqid = (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("Amq"));
+            ll_part = (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("Part"));
+            lb_skip = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)ll_part);
+            if (!lb_skip) {
+                as_message = lds_amq.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("Msg"));
+                lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
+                if (!lb_skip) {
                     as_message = Sybase.PowerBuilder.PBSystemFunctions.Mid(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(as_message) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
                 }
-                l = ids_amq_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                ids_amq_getrowflag.SetItem(l, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_amqid);
-                ids_amq_getrowflag.SetItem(l, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)f);
+                ll_markerrow = ids_amq_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                ids_amq_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_amqid);
+                ids_amq_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)ll_prio);
             } else {
                 as_message = new Sybase.PowerBuilder.PBString("");
-                m = new Sybase.PowerBuilder.PBString("Part = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)h);
-                // c and d record the first and last part rows found, but they are not used for the
-                // result.
-                b = o.Find(m, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), e);
-                c = b;
-                while ((bool)(b > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
-                    n = o.GetItemString(b, new Sybase.PowerBuilder.PBString("Msg"));
-                    p = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(n, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(n, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
-                    if (!p) {
-                        n = Sybase.PowerBuilder.PBSystemFunctions.Mid(n, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(n) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
+                ls_find = new Sybase.PowerBuilder.PBString("Part = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_part);
+                // ll_firstpartrow and ll_lastpartrow record the first and last part rows found, but they
+                // are not used for the result.
+                ll_partrow = lds_amq.Find(ls_find, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rowcount);
+                ll_firstpartrow = ll_partrow;
+                while ((bool)(ll_partrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
+                    ls_partmsg = lds_amq.GetItemString(ll_partrow, new Sybase.PowerBuilder.PBString("Msg"));
+                    lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
+                    if (!lb_skip) {
+                        ls_partmsg = Sybase.PowerBuilder.PBSystemFunctions.Mid(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(ls_partmsg) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
                     }
-                    as_message = as_message + n;
-                    d = b;
-                    b = o.Find(m, b + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), e + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+                    as_message = as_message + ls_partmsg;
+                    ll_lastpartrow = ll_partrow;
+                    ll_partrow = lds_amq.Find(ls_find, ll_partrow + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rowcount + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
                 }
-                l = ids_amq_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                ids_amq_getrowflag.SetItem(l, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_amqid);
-                ids_amq_getrowflag.SetItem(l, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)f);
+                ll_markerrow = ids_amq_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                ids_amq_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_amqid);
+                ids_amq_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)ll_prio);
             }
         } else {
-            a = new Sybase.PowerBuilder.PBBoolean(false);
+            lb_return = new Sybase.PowerBuilder.PBBoolean(false);
         }
-        return a;
+        return lb_return;
     }
     /// <summary>
     /// Moves an entry and all of its parts from S8600AMQ to the archive in one write transaction.
     /// Returns true only when copy, move and both saves succeed.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_archivemqrow(Sybase.PowerBuilder.PBLong al_amq) {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong d = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString f = Sybase.PowerBuilder.PBString.DefaultValue;
-        c__ds_mwi_base g = null;
-        e = c__const.error;
-        c = ids_amq_where.of_retrievewhere(new Sybase.PowerBuilder.PBString("AMQ = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq) + new Sybase.PowerBuilder.PBString(" OR PART = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq));
-        // With no retrieved rows, e keeps its initial error and nothing is archived.
-        bool h = !(bool)(c > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!h) {
-            h = !(bool)ib_newcolsexist;
-            if (!h) {
+        Sybase.PowerBuilder.PBLong ll_firstrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_lastrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_rows = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_transid = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_ret = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
+        c__ds_mwi_base lds_arc = null;
+        ll_ret = c__const.error;
+        ll_rows = ids_amq_where.of_retrievewhere(new Sybase.PowerBuilder.PBString("AMQ = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq) + new Sybase.PowerBuilder.PBString(" OR PART = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq));
+        // With no retrieved rows, ll_ret keeps its initial error and nothing is archived.
+        bool lb_skip = !(bool)(ll_rows > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            lb_skip = !(bool)ib_newcolsexist;
+            if (!lb_skip) {
                 // The archive datastore layout follows the queue layout, so the column lists of
                 // copy and save match.
-                g = (c__ds_mwi_base)(object)(Sybase.PowerBuilder.PBPowerObject)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_mwi_base"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_net_s8600arc_full"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
+                lds_arc = (c__ds_mwi_base)(object)(Sybase.PowerBuilder.PBPowerObject)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_mwi_base"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_net_s8600arc_full"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
             } else {
-                g = (c__ds_mwi_base)(object)(Sybase.PowerBuilder.PBPowerObject)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_mwi_base"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_net_s8600arc"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
+                lds_arc = (c__ds_mwi_base)(object)(Sybase.PowerBuilder.PBPowerObject)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_mwi_base"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_net_s8600arc"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
             }
             // The timestamp adaptor is unregistered, so that copied rows keep their own timestamps
             // on save.
-            g.of_getadaptorlist().of_unregisteradaptor(c__adaptor.ds_timestamp);
-            f = new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq);
-            a = ids_amq_where.Find(f, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), c + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+            lds_arc.of_getadaptorlist().of_unregisteradaptor(c__adaptor.ds_timestamp);
+            ls_find = new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq);
+            ll_firstrow = ids_amq_where.Find(ls_find, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rows + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
             // For a split head, the range runs from the head to the row before the first one that
             // does not belong to this part id. When there is no such row, the range runs to the
             // end. This assumes that the parts directly follow the head in the retrieved order.
-            h = !(bool)(a > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & !Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)ids_amq_where.GetItemNumber(a, new Sybase.PowerBuilder.PBString("part"))));
-            if (!h) {
-                f = new Sybase.PowerBuilder.PBString("part <> ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq) + new Sybase.PowerBuilder.PBString(" OR IsNull(part)");
-                b = ids_amq_where.Find(f, a + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), c + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
-                h = !(bool)(b != (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                if (!h) {
-                    b -= (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
+            lb_skip = !(bool)(ll_firstrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & !Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)ids_amq_where.GetItemNumber(ll_firstrow, new Sybase.PowerBuilder.PBString("part"))));
+            if (!lb_skip) {
+                ls_find = new Sybase.PowerBuilder.PBString("part <> ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq) + new Sybase.PowerBuilder.PBString(" OR IsNull(part)");
+                ll_lastrow = ids_amq_where.Find(ls_find, ll_firstrow + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rows + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+                lb_skip = !(bool)(ll_lastrow != (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                if (!lb_skip) {
+                    ll_lastrow -= (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
                 } else {
-                    b = c;
+                    ll_lastrow = ll_rows;
                 }
             } else {
                 // An unsplit entry is archived as a single row.
-                b = a;
+                ll_lastrow = ll_firstrow;
             }
-            h = !(bool)(a > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & b > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!h) {
-                e = (Sybase.PowerBuilder.PBLong)ids_amq_where.RowsCopy(a, b, new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)0), (Sybase.PowerBuilder.IPBDataStore)(c__ds_mwi_base)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)g), g.RowCount() + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)0));
-                h = !(bool)(e == c__const.ok);
-                if (!h) {
+            lb_skip = !(bool)(ll_firstrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & ll_lastrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ll_ret = (Sybase.PowerBuilder.PBLong)ids_amq_where.RowsCopy(ll_firstrow, ll_lastrow, new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)0), (Sybase.PowerBuilder.IPBDataStore)(c__ds_mwi_base)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)lds_arc), lds_arc.RowCount() + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)0));
+                lb_skip = !(bool)(ll_ret == c__const.ok);
+                if (!lb_skip) {
                     // Moving rows into the delete buffer of the same datastore makes ue_save
-                    // delete them from S8600AMQ. The copy into g has already been made by that
+                    // delete them from S8600AMQ. The copy into lds_arc has already been made by that
                     // point.
-                    e = (Sybase.PowerBuilder.PBLong)ids_amq_where.RowsMove(a, b, new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)0), (Sybase.PowerBuilder.IPBDataStore)(c__ds_mwi_base)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)ids_amq_where), (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)1));
+                    ll_ret = (Sybase.PowerBuilder.PBLong)ids_amq_where.RowsMove(ll_firstrow, ll_lastrow, new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)0), (Sybase.PowerBuilder.IPBDataStore)(c__ds_mwi_base)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)ids_amq_where), (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)1));
                 }
-                h = !(bool)(e == c__const.ok);
-                if (!h) {
-                    d = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Archivieren eines MessageQueue-Eintrags, samt allen Parts"), c__ta.write);
+                lb_skip = !(bool)(ll_ret == c__const.ok);
+                if (!lb_skip) {
+                    ll_transid = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Archivieren eines MessageQueue-Eintrags, samt allen Parts"), c__ta.write);
                     // Both saves run inside one of_start/of_finish pair, so a failure in either
                     // one makes of_finish receive error for the whole unit.
-                    h = !(bool)(ids_amq_where.ue_save() != c__const.error & g.ue_save() != c__const.error);
-                    if (!h) {
-                        e = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)d, c__const.ok);
+                    lb_skip = !(bool)(ids_amq_where.ue_save() != c__const.error & lds_arc.ue_save() != c__const.error);
+                    if (!lb_skip) {
+                        ll_ret = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)ll_transid, c__const.ok);
                     } else {
-                        e = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)d, c__const.error);
+                        ll_ret = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)ll_transid, c__const.error);
                     }
                 }
             }
             // The temporary archive datastore is destroyed on every path once rows were retrieved.
-            c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(g);
+            c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_arc);
         }
-        return e == c__const.ok;
+        return ll_ret == c__const.ok;
     }
     public virtual Sybase.PowerBuilder.PBBoolean of_deletearcrows(Sybase.PowerBuilder.PBDateTime adtm_date) {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        b = c__const.error;
-        a = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Entfernen alter MessageQueue-Archiv-Einträge"), c__ta.write);
+        Sybase.PowerBuilder.PBLong ll_transid = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_ret = Sybase.PowerBuilder.PBLong.DefaultValue;
+        ll_ret = c__const.error;
+        ll_transid = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Entfernen alter MessageQueue-Archiv-Einträge"), c__ta.write);
         if ((bool)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_execute(new Sybase.PowerBuilder.PBString("DELETE FROM S8600ARC WHERE crd < ") + c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_datetimetodbstring(adtm_date), new Sybase.PowerBuilder.PBBoolean(false))) {
-            b = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)a, c__const.ok);
+            ll_ret = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)ll_transid, c__const.ok);
         } else {
-            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)a, c__const.error);
+            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)ll_transid, c__const.error);
         }
-        return b == c__const.ok;
+        return ll_ret == c__const.ok;
     }
     public virtual Sybase.PowerBuilder.PBBoolean of_newmqlogcolsexist() {
         return ib_newcolsexist;
@@ -368,60 +368,60 @@ internal class c__n_net_amq : c__n_sys {
     /// the id.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_getamqrowbyid(Sybase.PowerBuilder.PBLong al_amqid, ref Sybase.PowerBuilder.PBString as_message, ref Sybase.PowerBuilder.PBDateTime adtm_crd, ref Sybase.PowerBuilder.PBString as_cruser, ref Sybase.PowerBuilder.PBDateTime adtm_chd, ref Sybase.PowerBuilder.PBString as_chuser, ref Sybase.PowerBuilder.PBString as_typ, ref Sybase.PowerBuilder.PBLong al_status, ref Sybase.PowerBuilder.PBString as_statusdesc, ref Sybase.PowerBuilder.PBDateTime adtm_procstart, ref Sybase.PowerBuilder.PBLong al_proccount) {
-        Sybase.PowerBuilder.PBBoolean a = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong d = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong f = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong g = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString h = Sybase.PowerBuilder.PBString.DefaultValue;
-        Sybase.PowerBuilder.PBString i = Sybase.PowerBuilder.PBString.DefaultValue;
-        e = ids_amq_where.of_retrievewhere(new Sybase.PowerBuilder.PBString("AMQ = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amqid) + new Sybase.PowerBuilder.PBString(" OR PART = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amqid));
-        h = new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amqid);
-        f = ids_amq_where.of_find(h);
-        bool j = !(bool)(f > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!j) {
-            a = new Sybase.PowerBuilder.PBBoolean(true);
-            adtm_crd = ids_amq_where.GetItemDateTime(f, new Sybase.PowerBuilder.PBString("crd"));
-            as_cruser = ids_amq_where.GetItemString(f, new Sybase.PowerBuilder.PBString("cruser"));
-            adtm_chd = ids_amq_where.GetItemDateTime(f, new Sybase.PowerBuilder.PBString("chd"));
-            as_chuser = ids_amq_where.GetItemString(f, new Sybase.PowerBuilder.PBString("chuser"));
-            as_typ = ids_amq_where.GetItemString(f, new Sybase.PowerBuilder.PBString("typ"));
-            al_status = (Sybase.PowerBuilder.PBLong)ids_amq_where.GetItemNumber(f, new Sybase.PowerBuilder.PBString("status"));
-            as_statusdesc = ids_amq_where.GetItemString(f, new Sybase.PowerBuilder.PBString("statusdesc"));
-            adtm_procstart = ids_amq_where.GetItemDateTime(f, new Sybase.PowerBuilder.PBString("processingstart"));
-            al_proccount = (Sybase.PowerBuilder.PBLong)ids_amq_where.GetItemNumber(f, new Sybase.PowerBuilder.PBString("processingcount"));
-            g = (Sybase.PowerBuilder.PBLong)ids_amq_where.GetItemNumber(f, new Sybase.PowerBuilder.PBString("Part"));
-            j = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)g);
-            if (!j) {
-                as_message = ids_amq_where.GetItemString(f, new Sybase.PowerBuilder.PBString("Msg"));
-                j = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
-                if (!j) {
+        Sybase.PowerBuilder.PBBoolean lb_return = Sybase.PowerBuilder.PBBoolean.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_partrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_firstpartrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_lastpartrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_rows = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_part = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_partmsg = Sybase.PowerBuilder.PBString.DefaultValue;
+        ll_rows = ids_amq_where.of_retrievewhere(new Sybase.PowerBuilder.PBString("AMQ = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amqid) + new Sybase.PowerBuilder.PBString(" OR PART = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amqid));
+        ls_find = new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amqid);
+        ll_row = ids_amq_where.of_find(ls_find);
+        bool lb_skip = !(bool)(ll_row > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            lb_return = new Sybase.PowerBuilder.PBBoolean(true);
+            adtm_crd = ids_amq_where.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("crd"));
+            as_cruser = ids_amq_where.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("cruser"));
+            adtm_chd = ids_amq_where.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("chd"));
+            as_chuser = ids_amq_where.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("chuser"));
+            as_typ = ids_amq_where.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("typ"));
+            al_status = (Sybase.PowerBuilder.PBLong)ids_amq_where.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("status"));
+            as_statusdesc = ids_amq_where.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("statusdesc"));
+            adtm_procstart = ids_amq_where.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("processingstart"));
+            al_proccount = (Sybase.PowerBuilder.PBLong)ids_amq_where.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("processingcount"));
+            ll_part = (Sybase.PowerBuilder.PBLong)ids_amq_where.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("Part"));
+            lb_skip = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)ll_part);
+            if (!lb_skip) {
+                as_message = ids_amq_where.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("Msg"));
+                lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
+                if (!lb_skip) {
                     as_message = Sybase.PowerBuilder.PBSystemFunctions.Mid(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(as_message) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
                 }
             } else {
                 as_message = new Sybase.PowerBuilder.PBString("");
-                h = new Sybase.PowerBuilder.PBString("Part = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)g);
-                // The part search starts at the head row f, not at row 1. Part rows that come
+                ls_find = new Sybase.PowerBuilder.PBString("Part = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_part);
+                // The part search starts at the head row ll_row, not at row 1. Part rows that come
                 // before the head in the retrieved order are left out of the join.
-                b = ids_amq_where.Find(h, f, e);
-                c = b;
-                while ((bool)(b > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
-                    i = ids_amq_where.GetItemString(b, new Sybase.PowerBuilder.PBString("Msg"));
-                    j = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(i, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(i, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
-                    if (!j) {
-                        i = Sybase.PowerBuilder.PBSystemFunctions.Mid(i, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(i) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
+                ll_partrow = ids_amq_where.Find(ls_find, ll_row, ll_rows);
+                ll_firstpartrow = ll_partrow;
+                while ((bool)(ll_partrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
+                    ls_partmsg = ids_amq_where.GetItemString(ll_partrow, new Sybase.PowerBuilder.PBString("Msg"));
+                    lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
+                    if (!lb_skip) {
+                        ls_partmsg = Sybase.PowerBuilder.PBSystemFunctions.Mid(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(ls_partmsg) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
                     }
-                    as_message = as_message + i;
-                    d = b;
-                    b = ids_amq_where.Find(h, b + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), e + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+                    as_message = as_message + ls_partmsg;
+                    ll_lastpartrow = ll_partrow;
+                    ll_partrow = ids_amq_where.Find(ls_find, ll_partrow + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rows + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
                 }
             }
         } else {
-            a = new Sybase.PowerBuilder.PBBoolean(false);
+            lb_return = new Sybase.PowerBuilder.PBBoolean(false);
         }
-        return a;
+        return lb_return;
     }
     /// <summary>
     /// Creates and fills the archive cache and its marker on first use. Later calls return the
@@ -441,125 +441,125 @@ internal class c__n_net_amq : c__n_sys {
     /// row.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBLong of_loadarc() {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
-        a = of_getarcds().of_retrieveandcommit(new Sybase.PowerBuilder.PBString(""));
+        Sybase.PowerBuilder.PBLong ll_rows = Sybase.PowerBuilder.PBLong.DefaultValue;
+        ll_rows = of_getarcds().of_retrieveandcommit(new Sybase.PowerBuilder.PBString(""));
         ids_arc_getrowflag.Reset();
-        return a;
+        return ll_rows;
     }
     /// <summary>
     /// Archive counterpart of of_getamqrow, keyed by arc instead of amq and without priority
     /// grouping. The "amq" column of the marker holds the last arc id returned.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_getarcrow(ref Sybase.PowerBuilder.PBLong al_arcid, ref Sybase.PowerBuilder.PBString as_message, ref Sybase.PowerBuilder.PBDateTime adtm_crd, ref Sybase.PowerBuilder.PBString as_cruser, ref Sybase.PowerBuilder.PBDateTime adtm_chd, ref Sybase.PowerBuilder.PBString as_chuser, ref Sybase.PowerBuilder.PBString as_typ, ref Sybase.PowerBuilder.PBLong al_status, ref Sybase.PowerBuilder.PBString as_statusdesc, ref Sybase.PowerBuilder.PBDateTime adtm_procstart, ref Sybase.PowerBuilder.PBLong al_proccount) {
-        Sybase.PowerBuilder.PBBoolean a = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong d = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong f = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong g = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString h = Sybase.PowerBuilder.PBString.DefaultValue;
-        Sybase.PowerBuilder.PBString i = Sybase.PowerBuilder.PBString.DefaultValue;
-        c__ds_mwi_base j = null;
-        j = of_getarcds();
-        b = j.RowCount();
-        bool k = !(bool)(b > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!k) {
-            k = !(bool)(ids_arc_getrowflag.RowCount() > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!k) {
-                c = (Sybase.PowerBuilder.PBLong)ids_arc_getrowflag.GetItemNumber(ids_arc_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("amq"));
+        Sybase.PowerBuilder.PBBoolean lb_return = Sybase.PowerBuilder.PBBoolean.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_rowcount = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_lastarc = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_part = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_markerrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_partrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_partmsg = Sybase.PowerBuilder.PBString.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
+        c__ds_mwi_base lds_arc = null;
+        lds_arc = of_getarcds();
+        ll_rowcount = lds_arc.RowCount();
+        bool lb_skip = !(bool)(ll_rowcount > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            lb_skip = !(bool)(ids_arc_getrowflag.RowCount() > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ll_lastarc = (Sybase.PowerBuilder.PBLong)ids_arc_getrowflag.GetItemNumber(ids_arc_getrowflag.RowCount(), new Sybase.PowerBuilder.PBString("amq"));
                 // Without a priority level, the traversal ends as soon as no higher arc id is left
                 // that is a head or an unsplit row.
-                i = new Sybase.PowerBuilder.PBString("(arc > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)c) + new Sybase.PowerBuilder.PBString(" AND part > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)c) + new Sybase.PowerBuilder.PBString(") OR (arc > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)c) + new Sybase.PowerBuilder.PBString(" AND ISNULL(part))");
-                d = j.of_find(i);
+                ls_find = new Sybase.PowerBuilder.PBString("(arc > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastarc) + new Sybase.PowerBuilder.PBString(" AND part > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastarc) + new Sybase.PowerBuilder.PBString(") OR (arc > ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_lastarc) + new Sybase.PowerBuilder.PBString(" AND ISNULL(part))");
+                ll_row = lds_arc.of_find(ls_find);
             } else {
-                d = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
+                ll_row = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
             }
         }
-        k = !(bool)(b > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & d > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!k) {
-            a = new Sybase.PowerBuilder.PBBoolean(true);
-            adtm_crd = j.GetItemDateTime(d, new Sybase.PowerBuilder.PBString("crd"));
-            as_cruser = j.GetItemString(d, new Sybase.PowerBuilder.PBString("cruser"));
-            adtm_chd = j.GetItemDateTime(d, new Sybase.PowerBuilder.PBString("chd"));
-            as_chuser = j.GetItemString(d, new Sybase.PowerBuilder.PBString("chuser"));
-            as_typ = j.GetItemString(d, new Sybase.PowerBuilder.PBString("typ"));
-            al_status = (Sybase.PowerBuilder.PBLong)j.GetItemNumber(d, new Sybase.PowerBuilder.PBString("status"));
-            as_statusdesc = j.GetItemString(d, new Sybase.PowerBuilder.PBString("statusdesc"));
-            adtm_procstart = j.GetItemDateTime(d, new Sybase.PowerBuilder.PBString("processingstart"));
-            al_proccount = (Sybase.PowerBuilder.PBLong)j.GetItemNumber(d, new Sybase.PowerBuilder.PBString("processingcount"));
-            al_arcid = (Sybase.PowerBuilder.PBLong)j.GetItemNumber(d, new Sybase.PowerBuilder.PBString("arc"));
-            e = (Sybase.PowerBuilder.PBLong)j.GetItemNumber(d, new Sybase.PowerBuilder.PBString("part"));
-            k = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)e);
-            if (!k) {
-                as_message = j.GetItemString(d, new Sybase.PowerBuilder.PBString("Msg"));
-                k = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
-                if (!k) {
+        lb_skip = !(bool)(ll_rowcount > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & ll_row > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            lb_return = new Sybase.PowerBuilder.PBBoolean(true);
+            adtm_crd = lds_arc.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("crd"));
+            as_cruser = lds_arc.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("cruser"));
+            adtm_chd = lds_arc.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("chd"));
+            as_chuser = lds_arc.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("chuser"));
+            as_typ = lds_arc.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("typ"));
+            al_status = (Sybase.PowerBuilder.PBLong)lds_arc.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("status"));
+            as_statusdesc = lds_arc.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("statusdesc"));
+            adtm_procstart = lds_arc.GetItemDateTime(ll_row, new Sybase.PowerBuilder.PBString("processingstart"));
+            al_proccount = (Sybase.PowerBuilder.PBLong)lds_arc.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("processingcount"));
+            al_arcid = (Sybase.PowerBuilder.PBLong)lds_arc.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("arc"));
+            ll_part = (Sybase.PowerBuilder.PBLong)lds_arc.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("part"));
+            lb_skip = !(bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)ll_part);
+            if (!lb_skip) {
+                as_message = lds_arc.GetItemString(ll_row, new Sybase.PowerBuilder.PBString("Msg"));
+                lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
+                if (!lb_skip) {
                     as_message = Sybase.PowerBuilder.PBSystemFunctions.Mid(as_message, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(as_message) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
                 }
-                f = ids_arc_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                ids_arc_getrowflag.SetItem(f, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_arcid);
+                ll_markerrow = ids_arc_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                ids_arc_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_arcid);
             } else {
                 as_message = new Sybase.PowerBuilder.PBString("");
-                i = new Sybase.PowerBuilder.PBString("Part = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)e);
-                g = j.Find(i, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), b);
-                while ((bool)(g > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
-                    h = j.GetItemString(g, new Sybase.PowerBuilder.PBString("msg"));
-                    k = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(h, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(h, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
-                    if (!k) {
-                        h = Sybase.PowerBuilder.PBSystemFunctions.Mid(h, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(h) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
+                ls_find = new Sybase.PowerBuilder.PBString("Part = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)ll_part);
+                ll_partrow = lds_arc.Find(ls_find, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rowcount);
+                while ((bool)(ll_partrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
+                    ls_partmsg = lds_arc.GetItemString(ll_partrow, new Sybase.PowerBuilder.PBString("msg"));
+                    lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Left(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen & Sybase.PowerBuilder.PBSystemFunctions.Right(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)) == constbegrenzungszeichen);
+                    if (!lb_skip) {
+                        ls_partmsg = Sybase.PowerBuilder.PBSystemFunctions.Mid(ls_partmsg, (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2), Sybase.PowerBuilder.PBSystemFunctions.Len(ls_partmsg) - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(2));
                     }
-                    as_message = as_message + h;
-                    g = j.Find(i, g + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), b + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+                    as_message = as_message + ls_partmsg;
+                    ll_partrow = lds_arc.Find(ls_find, ll_partrow + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), ll_rowcount + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
                 }
-                f = ids_arc_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                ids_arc_getrowflag.SetItem(f, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_arcid);
+                ll_markerrow = ids_arc_getrowflag.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                ids_arc_getrowflag.SetItem(ll_markerrow, new Sybase.PowerBuilder.PBString("amq"), (Sybase.PowerBuilder.PBAny)al_arcid);
             }
         } else {
-            a = new Sybase.PowerBuilder.PBBoolean(false);
+            lb_return = new Sybase.PowerBuilder.PBBoolean(false);
         }
-        return a;
+        return lb_return;
     }
     /// <summary>
     /// Overwrites processingcount with the given value and stamps chd on the head row. It is
     /// skipped, and returns true, when the extra columns do not exist.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_updateprocessingcount(Sybase.PowerBuilder.PBLong al_amq, Sybase.PowerBuilder.PBLong al_proccount) {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_ret = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_transid = Sybase.PowerBuilder.PBLong.DefaultValue;
         ids_amq_where.of_retrievewhere(new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq) + new Sybase.PowerBuilder.PBString(" OR PART = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq));
-        bool d = !(bool)ib_newcolsexist;
-        if (!d) {
-            b = ids_amq_where.of_find(new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq));
-            d = !(bool)(b > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!d) {
-                ids_amq_where.SetItem(b, new Sybase.PowerBuilder.PBString("processingcount"), (Sybase.PowerBuilder.PBAny)al_proccount);
-                ids_amq_where.SetItem(b, new Sybase.PowerBuilder.PBString("chd"), (Sybase.PowerBuilder.PBAny)Sybase.PowerBuilder.PBSystemFunctions.DateTime(Sybase.PowerBuilder.PBSystemFunctions.Today(), Sybase.PowerBuilder.PBSystemFunctions.Now()));
+        bool lb_skip = !(bool)ib_newcolsexist;
+        if (!lb_skip) {
+            ll_row = ids_amq_where.of_find(new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_amq));
+            lb_skip = !(bool)(ll_row > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ids_amq_where.SetItem(ll_row, new Sybase.PowerBuilder.PBString("processingcount"), (Sybase.PowerBuilder.PBAny)al_proccount);
+                ids_amq_where.SetItem(ll_row, new Sybase.PowerBuilder.PBString("chd"), (Sybase.PowerBuilder.PBAny)Sybase.PowerBuilder.PBSystemFunctions.DateTime(Sybase.PowerBuilder.PBSystemFunctions.Today(), Sybase.PowerBuilder.PBSystemFunctions.Now()));
             }
-            c = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("ProcessingCount manuell setzen"), c__ta.write);
-            d = !(bool)(ids_amq_where.ue_save() < (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!d) {
-                a = c__const.error;
+            ll_transid = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("ProcessingCount manuell setzen"), c__ta.write);
+            lb_skip = !(bool)(ids_amq_where.ue_save() < (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ll_ret = c__const.error;
             }
-            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)c, a);
+            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)ll_transid, ll_ret);
         }
-        return a != c__const.error;
+        return ll_ret != c__const.error;
     }
     /// <summary>
     /// "Anforderung" gets the high priority, and every other type, null included, gets the default.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBLong of_getpriofortype(Sybase.PowerBuilder.PBString as_type) {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString b = as_type;
-        if ((bool)(b == new Sybase.PowerBuilder.PBString("Anforderung"))) {
-            a = c__net_constant.high;
+        Sybase.PowerBuilder.PBLong ll_prio = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_type = as_type;
+        if ((bool)(ls_type == new Sybase.PowerBuilder.PBString("Anforderung"))) {
+            ll_prio = c__net_constant.high;
         } else {
-            a = c__net_constant.@default;
+            ll_prio = c__net_constant.@default;
         }
         // The prio value returned here feeds the "prio a" sort, so the order of the constants
         // decides which entries are read first.
-        return a;
+        return ll_prio;
     }
     /// <summary>
     /// Writes one message to the queue and returns ok or error. A message longer than constmaxlen
@@ -567,105 +567,105 @@ internal class c__n_net_amq : c__n_sys {
     /// the rows are only added to the cached datastore.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBLong of_writetomessagequeue(Sybase.PowerBuilder.PBString as_message, Sybase.PowerBuilder.PBString as_type, Sybase.PowerBuilder.PBBoolean ab_save) {
-        Sybase.PowerBuilder.PBDateTime a = Sybase.PowerBuilder.PBDateTime.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong d = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong f = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong g = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong h = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString i = Sybase.PowerBuilder.PBString.DefaultValue;
-        Sybase.PowerBuilder.PBArray j = new Sybase.PowerBuilder.PBUnboundedStringArray();
-        c__ds_mwi_base k = null;
-        c__n_mwi_generatedidsrv l = null;
-        c__n_mwi_stringsrv m = null;
-        l = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getgeneratedidsrv();
-        m = (c__n_mwi_stringsrv)(object)(c__n_sys_stringsrv)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)c__sqdataserviceamor3.GetCurrentApplication().gsrv.str);
-        b = c__const.ok;
-        k = of_getamqds();
-        a = Sybase.PowerBuilder.PBSystemFunctions.DateTime(Sybase.PowerBuilder.PBSystemFunctions.Today(), Sybase.PowerBuilder.PBSystemFunctions.Now());
-        i = user;
-        bool n = !(bool)!m.of_isempty(as_message);
-        if (!n) {
-            n = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Len(as_message) > constmaxlen);
-            if (!n) {
+        Sybase.PowerBuilder.PBDateTime ldtm_now = Sybase.PowerBuilder.PBDateTime.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_ret = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_transid = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_parts = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_part = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_id = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_partid = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_user = Sybase.PowerBuilder.PBString.DefaultValue;
+        Sybase.PowerBuilder.PBArray ls_parts = new Sybase.PowerBuilder.PBUnboundedStringArray();
+        c__ds_mwi_base lds_amq = null;
+        c__n_mwi_generatedidsrv lnv_genid = null;
+        c__n_mwi_stringsrv lnv_string = null;
+        lnv_genid = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getgeneratedidsrv();
+        lnv_string = (c__n_mwi_stringsrv)(object)(c__n_sys_stringsrv)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)c__sqdataserviceamor3.GetCurrentApplication().gsrv.str);
+        ll_ret = c__const.ok;
+        lds_amq = of_getamqds();
+        ldtm_now = Sybase.PowerBuilder.PBSystemFunctions.DateTime(Sybase.PowerBuilder.PBSystemFunctions.Today(), Sybase.PowerBuilder.PBSystemFunctions.Now());
+        ls_user = user;
+        bool lb_skip = !(bool)!lnv_string.of_isempty(as_message);
+        if (!lb_skip) {
+            lb_skip = !(bool)(Sybase.PowerBuilder.PBSystemFunctions.Len(as_message) > constmaxlen);
+            if (!lb_skip) {
                 // Each chunk is constmaxlen characters long and is wrapped in the delimiter on
                 // both sides, so the readers can strip it again. Example: 4000 characters give
                 // chunks of 1898, 1898 and 204 characters, stored as 1900, 1900 and 206
                 // characters.
                 while ((bool)(Sybase.PowerBuilder.PBSystemFunctions.Len(as_message) > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0))) {
-                    e++;
-                    j[j.Extend((int)e)] = (object)(constbegrenzungszeichen + Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, constmaxlen) + constbegrenzungszeichen);
+                    ll_part++;
+                    ls_parts[ls_parts.Extend((int)ll_part)] = (object)(constbegrenzungszeichen + Sybase.PowerBuilder.PBSystemFunctions.Left(as_message, constmaxlen) + constbegrenzungszeichen);
                     as_message = Sybase.PowerBuilder.PBSystemFunctions.Mid(as_message, constmaxlen + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
                 }
             } else {
                 // A message that fits is stored without delimiters and without a Part. An empty
                 // message adds no array entry, so the loop below inserts nothing.
-                j[j.Extend((int)(Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1))] = (object)as_message;
+                ls_parts[ls_parts.Extend((int)(Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1))] = (object)as_message;
             }
         }
-        e = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
-        d = Sybase.PowerBuilder.PBSystemFunctions.UpperBound((Sybase.PowerBuilder.PBAny)j);
+        ll_part = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
+        ll_parts = Sybase.PowerBuilder.PBSystemFunctions.UpperBound((Sybase.PowerBuilder.PBAny)ls_parts);
         // The loop stops at the first id that cannot be generated. Rows already inserted stay in
-        // the datastore, but they are not saved, because b is then error.
-        while ((bool)(e <= d & b == c__const.ok)) {
-            f = l.of_getid(new Sybase.PowerBuilder.PBString("amq"));
-            n = !(bool)(f == c__const.error);
-            if (!n) {
-                b = c__const.error;
+        // the datastore, but they are not saved, because ll_ret is then error.
+        while ((bool)(ll_part <= ll_parts & ll_ret == c__const.ok)) {
+            ll_id = lnv_genid.of_getid(new Sybase.PowerBuilder.PBString("amq"));
+            lb_skip = !(bool)(ll_id == c__const.error);
+            if (!lb_skip) {
+                ll_ret = c__const.error;
             }
-            n = !(bool)(b == c__const.ok);
-            if (!n) {
+            lb_skip = !(bool)(ll_ret == c__const.ok);
+            if (!lb_skip) {
                 // Only for a split message, the id of the first part becomes the Part of every
                 // row, including the first one. So the head row has amq = part, and the other
                 // parts have a higher amq with the same part.
-                n = !(bool)(d > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1) & e == (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
-                if (!n) {
-                    g = f;
+                lb_skip = !(bool)(ll_parts > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1) & ll_part == (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+                if (!lb_skip) {
+                    ll_partid = ll_id;
                 }
-                h = k.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                k.SetItem(h, new Sybase.PowerBuilder.PBString("Amq"), (Sybase.PowerBuilder.PBAny)f);
-                // g stays 0 for an unsplit message, so Part remains null. The readers use that
+                ll_row = lds_amq.InsertRow((Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                lds_amq.SetItem(ll_row, new Sybase.PowerBuilder.PBString("Amq"), (Sybase.PowerBuilder.PBAny)ll_id);
+                // ll_partid stays 0 for an unsplit message, so Part remains null. The readers use that
                 // null to tell single rows from split ones.
-                n = !(bool)(g > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                if (!n) {
-                    k.SetItem(h, new Sybase.PowerBuilder.PBString("Part"), (Sybase.PowerBuilder.PBAny)g);
+                lb_skip = !(bool)(ll_partid > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                if (!lb_skip) {
+                    lds_amq.SetItem(ll_row, new Sybase.PowerBuilder.PBString("Part"), (Sybase.PowerBuilder.PBAny)ll_partid);
                 }
-                k.SetItem(h, new Sybase.PowerBuilder.PBString("Msg"), (Sybase.PowerBuilder.PBString)(object)j[e]);
-                k.SetItem(h, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)of_getpriofortype(as_type));
+                lds_amq.SetItem(ll_row, new Sybase.PowerBuilder.PBString("Msg"), (Sybase.PowerBuilder.PBString)(object)ls_parts[ll_part]);
+                lds_amq.SetItem(ll_row, new Sybase.PowerBuilder.PBString("prio"), (Sybase.PowerBuilder.PBAny)of_getpriofortype(as_type));
                 // crd, cruser and typ are only set on the first row, and only when the extra
                 // columns exist and a type is given.
-                n = !(bool)(e == (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
-                if (!n) {
-                    n = !(bool)(ib_newcolsexist & !c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_isempty(as_type));
-                    if (!n) {
-                        k.SetItem(h, new Sybase.PowerBuilder.PBString("crd"), (Sybase.PowerBuilder.PBAny)a);
-                        k.SetItem(h, new Sybase.PowerBuilder.PBString("cruser"), i);
-                        k.SetItem(h, new Sybase.PowerBuilder.PBString("typ"), as_type);
+                lb_skip = !(bool)(ll_part == (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+                if (!lb_skip) {
+                    lb_skip = !(bool)(ib_newcolsexist & !c__sqdataserviceamor3.GetCurrentApplication().gsrv.str.of_isempty(as_type));
+                    if (!lb_skip) {
+                        lds_amq.SetItem(ll_row, new Sybase.PowerBuilder.PBString("crd"), (Sybase.PowerBuilder.PBAny)ldtm_now);
+                        lds_amq.SetItem(ll_row, new Sybase.PowerBuilder.PBString("cruser"), ls_user);
+                        lds_amq.SetItem(ll_row, new Sybase.PowerBuilder.PBString("typ"), as_type);
                     }
                 }
             }
-            e++;
+            ll_part++;
         }
-        n = !(bool)(k.RowCount() > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & b == c__const.ok & ab_save);
-        if (!n) {
-            c = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Schreibe s8600amq"), c__ta.write);
-            n = !(bool)(k.ue_save() < (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!n) {
-                b = c__const.error;
+        lb_skip = !(bool)(lds_amq.RowCount() > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0) & ll_ret == c__const.ok & ab_save);
+        if (!lb_skip) {
+            ll_transid = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Schreibe s8600amq"), c__ta.write);
+            lb_skip = !(bool)(lds_amq.ue_save() < (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ll_ret = c__const.error;
             } else {
                 // A save can report success and still flag a transaction object error. That case
                 // is logged and treated as a failure, so of_finish receives error.
-                n = !(bool)k.ib_settransobjecterrordedected;
-                if (!n) {
+                lb_skip = !(bool)lds_amq.ib_settransobjecterrordedected;
+                if (!lb_skip) {
                     JALRERA.Common.Log.Error((object)new Sybase.PowerBuilder.PBString("TransObjectErrorDedected").Value);
-                    b = c__const.error;
+                    ll_ret = c__const.error;
                 }
             }
-            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)c, b);
+            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)ll_transid, ll_ret);
         }
-        return b;
+        return ll_ret;
     }
     public virtual Sybase.PowerBuilder.PBInt of_writetomessagequeue(Sybase.PowerBuilder.PBString as_message, Sybase.PowerBuilder.PBString as_type) {
         Sybase.PowerBuilder.PBString a = Sybase.PowerBuilder.PBString.DefaultValue;
@@ -677,10 +677,10 @@ internal class c__n_net_amq : c__n_sys {
     /// </summary>
     public virtual c__ds_mwi_base of_getamqds() {
         Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
-        bool b = !(bool)!Sybase.PowerBuilder.PBSystemFunctions.IsValid((Sybase.PowerBuilder.PBPowerObject)ids_amq);
-        if (!b) {
-            b = !(bool)ib_newcolsexist;
-            if (!b) {
+        bool lb_skip = !(bool)!Sybase.PowerBuilder.PBSystemFunctions.IsValid((Sybase.PowerBuilder.PBPowerObject)ids_amq);
+        if (!lb_skip) {
+            lb_skip = !(bool)ib_newcolsexist;
+            if (!lb_skip) {
                 ids_amq = (c__ds_mwi_base)(object)(Sybase.PowerBuilder.PBPowerObject)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_mwi_base"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_net_s8600amq_full"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
             } else {
                 ids_amq = (c__ds_mwi_base)(object)(Sybase.PowerBuilder.PBPowerObject)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_mwi_base"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_net_s8600amq"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
@@ -699,83 +699,83 @@ internal class c__n_net_amq : c__n_sys {
     /// retrieve, not the final row count.
     /// </summary>
     public virtual Sybase.PowerBuilder.PBLong of_loadamqwhere(Sybase.PowerBuilder.PBString as_where, Sybase.PowerBuilder.PBDateTime adtm_crd) {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_rows = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBArray c = new Sybase.PowerBuilder.PBUnboundedLongArray();
-        Sybase.PowerBuilder.PBArray d = new Sybase.PowerBuilder.PBUnboundedLongArray();
+        Sybase.PowerBuilder.PBArray ll_partids = new Sybase.PowerBuilder.PBUnboundedLongArray();
         Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong f = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong g = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_checkrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_found = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBBoolean h = Sybase.PowerBuilder.PBBoolean.DefaultValue;
         Sybase.PowerBuilder.PBBoolean i = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBBoolean j = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBString k = Sybase.PowerBuilder.PBString.DefaultValue;
-        Sybase.PowerBuilder.PBString l = Sybase.PowerBuilder.PBString.DefaultValue;
-        c__ds_mwi_base m = null;
-        m = of_getamqds();
-        l = as_where;
-        bool n = !(bool)!Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)adtm_crd);
-        if (!n) {
+        Sybase.PowerBuilder.PBBoolean lb_partsfound = Sybase.PowerBuilder.PBBoolean.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
+        Sybase.PowerBuilder.PBString ls_where = Sybase.PowerBuilder.PBString.DefaultValue;
+        c__ds_mwi_base lds_amq = null;
+        lds_amq = of_getamqds();
+        ls_where = as_where;
+        bool lb_skip = !(bool)!Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)adtm_crd);
+        if (!lb_skip) {
             // The date condition is appended straight to as_where. The caller's text must leave
             // room for it to join correctly.
-            l += new Sybase.PowerBuilder.PBString(" S8600AMQ.CRD <= ") + c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_datetimetodbstring(adtm_crd);
+            ls_where += new Sybase.PowerBuilder.PBString(" S8600AMQ.CRD <= ") + c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_datetimetodbstring(adtm_crd);
         }
-        a = m.of_retrievewhere(l);
-        n = !(bool)(a > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!n) {
-            b = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
-            while ((bool)(b <= a)) {
-                // Every distinct Part id among the hits is collected once. The lookup in d keeps
+        ll_rows = lds_amq.of_retrievewhere(ls_where);
+        lb_skip = !(bool)(ll_rows > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            ll_row = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
+            while ((bool)(ll_row <= ll_rows)) {
+                // Every distinct Part id among the hits is collected once. The lookup in ll_partids keeps
                 // the list free of duplicates.
-                n = !(bool)!Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)m.GetItemNumber(b, new Sybase.PowerBuilder.PBString("part")));
-                if (!n) {
-                    n = !(bool)(of_searchforentry_2_1746598010610163697(c__sqdataserviceamor3.GetCurrentApplication().gsrv.arr, (Sybase.PowerBuilder.PBUnboundedLongArray)(object)d.ToUnbounded(typeof(Sybase.PowerBuilder.PBLong)), (Sybase.PowerBuilder.PBLong)m.GetItemNumber(b, new Sybase.PowerBuilder.PBString("part"))) == c__const.error);
-                    if (!n) {
-                        d[d.Extend((int)(Sybase.PowerBuilder.PBSystemFunctions.UpperBound((Sybase.PowerBuilder.PBAny)d) + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)))] = (object)(Sybase.PowerBuilder.PBLong)m.GetItemNumber(b, new Sybase.PowerBuilder.PBString("part"));
-                        j = new Sybase.PowerBuilder.PBBoolean(true);
+                lb_skip = !(bool)!Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("part")));
+                if (!lb_skip) {
+                    lb_skip = !(bool)(of_searchforentry_2_1746598010610163697(c__sqdataserviceamor3.GetCurrentApplication().gsrv.arr, (Sybase.PowerBuilder.PBUnboundedLongArray)(object)ll_partids.ToUnbounded(typeof(Sybase.PowerBuilder.PBLong)), (Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("part"))) == c__const.error);
+                    if (!lb_skip) {
+                        ll_partids[ll_partids.Extend((int)(Sybase.PowerBuilder.PBSystemFunctions.UpperBound((Sybase.PowerBuilder.PBAny)ll_partids) + (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1)))] = (object)(Sybase.PowerBuilder.PBLong)lds_amq.GetItemNumber(ll_row, new Sybase.PowerBuilder.PBString("part"));
+                        lb_partsfound = new Sybase.PowerBuilder.PBBoolean(true);
                     }
                 }
-                b += (Sybase.PowerBuilder.PBLong)1;
+                ll_row += (Sybase.PowerBuilder.PBLong)1;
             }
             // With reset switched off, the second retrieve appends rows to those already loaded,
             // rather than replacing them. Reset is switched on again right after the sort.
-            m.of_resetbeforeretrieve(new Sybase.PowerBuilder.PBBoolean(false));
-            n = !(bool)j;
-            if (!n) {
-                of_retrievearray_5_1746598010_345412925(c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds, (Sybase.PowerBuilder.PBUnboundedLongArray)(object)d.ToUnbounded(typeof(Sybase.PowerBuilder.PBLong)), new Sybase.PowerBuilder.PBString("s8600amq.part"), new Sybase.PowerBuilder.PBString(""), new Sybase.PowerBuilder.PBString("Einlesen der Messageteile"), m);
+            lds_amq.of_resetbeforeretrieve(new Sybase.PowerBuilder.PBBoolean(false));
+            lb_skip = !(bool)lb_partsfound;
+            if (!lb_skip) {
+                of_retrievearray_5_1746598010_345412925(c__sqdataserviceamor3.GetCurrentApplication().gsrv.ds, (Sybase.PowerBuilder.PBUnboundedLongArray)(object)ll_partids.ToUnbounded(typeof(Sybase.PowerBuilder.PBLong)), new Sybase.PowerBuilder.PBString("s8600amq.part"), new Sybase.PowerBuilder.PBString(""), new Sybase.PowerBuilder.PBString("Einlesen der Messageteile"), lds_amq);
             }
             // The traversal in of_getamqrow and the joining of parts both depend on this order.
-            m.SetSort(new Sybase.PowerBuilder.PBString("prio a, amq a"));
-            m.Sort();
-            m.of_resetbeforeretrieve(new Sybase.PowerBuilder.PBBoolean(true));
-            f = m.RowCount();
-            n = !(bool)(f > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-            if (!n) {
-                k = new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)m.GetItemNumber(f, new Sybase.PowerBuilder.PBString("amq")));
+            lds_amq.SetSort(new Sybase.PowerBuilder.PBString("prio a, amq a"));
+            lds_amq.Sort();
+            lds_amq.of_resetbeforeretrieve(new Sybase.PowerBuilder.PBBoolean(true));
+            ll_checkrow = lds_amq.RowCount();
+            lb_skip = !(bool)(ll_checkrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+            if (!lb_skip) {
+                ls_find = new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)lds_amq.GetItemNumber(ll_checkrow, new Sybase.PowerBuilder.PBString("amq")));
             }
-            // The scan runs from the last row upward and searches backwards from row f - 1 to row
+            // The scan runs from the last row upward and searches backwards from row ll_checkrow - 1 to row
             // 1. A row is discarded when the same amq appears earlier, which removes rows loaded
             // twice by the part retrieve. Row 1 is never checked, because it has nothing above it.
-            while ((bool)(f > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1))) {
-                g = m.Find(new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)m.GetItemNumber(f, new Sybase.PowerBuilder.PBString("amq"))), f - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
-                n = !(bool)(g > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-                if (!n) {
+            while ((bool)(ll_checkrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1))) {
+                ll_found = lds_amq.Find(new Sybase.PowerBuilder.PBString("amq = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)lds_amq.GetItemNumber(ll_checkrow, new Sybase.PowerBuilder.PBString("amq"))), ll_checkrow - (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1));
+                lb_skip = !(bool)(ll_found > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+                if (!lb_skip) {
                     // RowsDiscard removes the row without queuing a delete, so the database is not
                     // changed.
-                    m.RowsDiscard(f, f, new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)0));
+                    lds_amq.RowsDiscard(ll_checkrow, ll_checkrow, new Sybase.PowerBuilder.PBDWBufferValue((Sybase.PowerBuilder.PBDWBuffer)0));
                 }
-                f -= (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
+                ll_checkrow -= (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1);
             }
         }
         ids_amq_getrowflag.Reset();
-        return a;
+        return ll_rows;
     }
     public virtual Sybase.PowerBuilder.PBLong of_loadamqwhere(Sybase.PowerBuilder.PBString as_where) {
-        Sybase.PowerBuilder.PBDateTime a = Sybase.PowerBuilder.PBDateTime.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        a.SetNull();
-        b = of_loadamqwhere(as_where, a);
-        return b;
+        Sybase.PowerBuilder.PBDateTime ldtm_crd = Sybase.PowerBuilder.PBDateTime.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_rows = Sybase.PowerBuilder.PBLong.DefaultValue;
+        ldtm_crd.SetNull();
+        ll_rows = of_loadamqwhere(as_where, ldtm_crd);
+        return ll_rows;
     }
     [Sybase.PowerBuilder.PBEventAttribute("create")]
     public override void create() {
@@ -800,19 +800,19 @@ internal class c__n_net_amq : c__n_sys {
     [Sybase.PowerBuilder.PBEventAttribute("constructor")]
     [Sybase.PowerBuilder.PBEventTokenAttribute((Sybase.PowerBuilder.PBEventTokens)76)]
     public override Sybase.PowerBuilder.PBLong constructor() {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_transid = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBBoolean b = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        c = base.constructor();
-        a = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Prüfen, ob die Spalten crd, cruser, chd, chuser, typ, status, statusdesc, processingstart, processingcount in S8600AMQ existieren"), c__ta.read);
+        Sybase.PowerBuilder.PBLong ll_ret = Sybase.PowerBuilder.PBLong.DefaultValue;
+        ll_ret = base.constructor();
+        ll_transid = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Prüfen, ob die Spalten crd, cruser, chd, chuser, typ, status, statusdesc, processingstart, processingcount in S8600AMQ existieren"), c__ta.read);
         ib_newcolsexist = c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_execute(new Sybase.PowerBuilder.PBString("SELECT crd, cruser, chd, chuser, typ, status, statusdesc, processingstart, processingcount FROM S8600AMQ WHERE 1=2"), new Sybase.PowerBuilder.PBBoolean(false));
         // The transaction is only finished when of_start returned a positive handle.
-        bool d = !(bool)(a > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
-        if (!d) {
-            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)a, c__const.ok);
+        bool lb_skip = !(bool)(ll_transid > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0));
+        if (!lb_skip) {
+            c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_finish((Sybase.PowerBuilder.PBInt)ll_transid, c__const.ok);
         }
-        d = !(bool)ib_newcolsexist;
-        if (!d) {
+        lb_skip = !(bool)ib_newcolsexist;
+        if (!lb_skip) {
             ids_amq_where = (c__ds_mwi_base)(object)(Sybase.PowerBuilder.PBPowerObject)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_mwi_base"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_net_s8600amq_full"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
         } else {
             ids_amq_where = (c__ds_mwi_base)(object)(Sybase.PowerBuilder.PBPowerObject)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create((Sybase.PowerBuilder.PBPowerObject)this, new Sybase.PowerBuilder.PBString("ds_mwi_base"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("d_net_s8600amq"), (Sybase.PowerBuilder.PBAny)new Sybase.PowerBuilder.PBString("")));
