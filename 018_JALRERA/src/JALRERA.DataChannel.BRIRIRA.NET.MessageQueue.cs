@@ -10,7 +10,6 @@ internal class c__n_net_amq : c__n_sys {
         Sybase.PowerBuilder.PBLong ll_partrow = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_rowcount = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_part = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_lastamq = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_markerrow = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -98,8 +97,6 @@ internal class c__n_net_amq : c__n_sys {
     /// </summary>
     public virtual Sybase.PowerBuilder.PBBoolean of_deleteamqrow(Sybase.PowerBuilder.PBLong al_amq) {
         Sybase.PowerBuilder.PBBoolean lb_return = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBString c = Sybase.PowerBuilder.PBString.DefaultValue;
         c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_dbstartreadwritetransaction(new Sybase.PowerBuilder.PBString("Schreiben s8600amq"));
         // Both statements always run, because the & operator does not short-circuit, and then
         // their results are combined.
@@ -141,7 +138,6 @@ internal class c__n_net_amq : c__n_sys {
         Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBString ls_user = Sybase.PowerBuilder.PBString.DefaultValue;
         Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
-        c__ds_mwi_base h = null;
         ls_user = user;
         // Parts are retrieved as well, but only the head row is changed, so the save writes just
         // that row.
@@ -195,7 +191,6 @@ internal class c__n_net_amq : c__n_sys {
         Sybase.PowerBuilder.PBLong ll_prio = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_lastprio = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_part = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong i = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_lastamq = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_markerrow = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -668,7 +663,6 @@ internal class c__n_net_amq : c__n_sys {
         return ll_ret;
     }
     public virtual Sybase.PowerBuilder.PBInt of_writetomessagequeue(Sybase.PowerBuilder.PBString as_message, Sybase.PowerBuilder.PBString as_type) {
-        Sybase.PowerBuilder.PBString a = Sybase.PowerBuilder.PBString.DefaultValue;
         return (Sybase.PowerBuilder.PBInt)of_writetomessagequeue(as_message, as_type, new Sybase.PowerBuilder.PBBoolean(true));
     }
     /// <summary>
@@ -676,7 +670,6 @@ internal class c__n_net_amq : c__n_sys {
     /// without sorting or joining parts. Later calls return the same cached object.
     /// </summary>
     public virtual c__ds_mwi_base of_getamqds() {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
         bool lb_skip = !(bool)!Sybase.PowerBuilder.PBSystemFunctions.IsValid((Sybase.PowerBuilder.PBPowerObject)ids_amq);
         if (!lb_skip) {
             lb_skip = !(bool)ib_newcolsexist;
@@ -701,13 +694,9 @@ internal class c__n_net_amq : c__n_sys {
     public virtual Sybase.PowerBuilder.PBLong of_loadamqwhere(Sybase.PowerBuilder.PBString as_where, Sybase.PowerBuilder.PBDateTime adtm_crd) {
         Sybase.PowerBuilder.PBLong ll_rows = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBArray c = new Sybase.PowerBuilder.PBUnboundedLongArray();
         Sybase.PowerBuilder.PBArray ll_partids = new Sybase.PowerBuilder.PBUnboundedLongArray();
-        Sybase.PowerBuilder.PBLong e = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_checkrow = Sybase.PowerBuilder.PBLong.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_found = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBBoolean h = Sybase.PowerBuilder.PBBoolean.DefaultValue;
-        Sybase.PowerBuilder.PBBoolean i = Sybase.PowerBuilder.PBBoolean.DefaultValue;
         Sybase.PowerBuilder.PBBoolean lb_partsfound = Sybase.PowerBuilder.PBBoolean.DefaultValue;
         Sybase.PowerBuilder.PBString ls_find = Sybase.PowerBuilder.PBString.DefaultValue;
         Sybase.PowerBuilder.PBString ls_where = Sybase.PowerBuilder.PBString.DefaultValue;
@@ -788,7 +777,6 @@ internal class c__n_net_amq : c__n_sys {
     [Sybase.PowerBuilder.PBEventAttribute("destructor")]
     [Sybase.PowerBuilder.PBEventTokenAttribute((Sybase.PowerBuilder.PBEventTokens)168)]
     public override Sybase.PowerBuilder.PBLong destructor() {
-        Sybase.PowerBuilder.PBLong a = Sybase.PowerBuilder.PBLong.DefaultValue;
         c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(ids_amq);
         c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(ids_amq_getrowflag);
         c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(ids_amq_where);
@@ -801,7 +789,6 @@ internal class c__n_net_amq : c__n_sys {
     [Sybase.PowerBuilder.PBEventTokenAttribute((Sybase.PowerBuilder.PBEventTokens)76)]
     public override Sybase.PowerBuilder.PBLong constructor() {
         Sybase.PowerBuilder.PBLong ll_transid = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBBoolean b = Sybase.PowerBuilder.PBBoolean.DefaultValue;
         Sybase.PowerBuilder.PBLong ll_ret = Sybase.PowerBuilder.PBLong.DefaultValue;
         ll_ret = base.constructor();
         ll_transid = (Sybase.PowerBuilder.PBLong)c__sqdataserviceamor3.GetCurrentApplication().sqlca.of_start(new Sybase.PowerBuilder.PBString("Prüfen, ob die Spalten crd, cruser, chd, chuser, typ, status, statusdesc, processingstart, processingcount in S8600AMQ existieren"), c__ta.read);
