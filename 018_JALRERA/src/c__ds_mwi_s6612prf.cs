@@ -14,16 +14,16 @@ internal class c__ds_mwi_s6612prf : c__ds_sys_dddwdata
     [Sybase.PowerBuilder.PBFunctionAttribute("of_getprf", new string[] { "long" }, (Sybase.PowerBuilder.PBModifier)0, (Sybase.PowerBuilder.PBFunctionType)4)]
     public virtual Sybase.PowerBuilder.PBLong of_getprf(Sybase.PowerBuilder.PBLong al_prf)
     {
-        Sybase.PowerBuilder.PBString a = new Sybase.PowerBuilder.PBString("ds_mwi_s6612prf::of_Getprf");
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        b = c__const.error;
+        Sybase.PowerBuilder.PBString ls_scriptname = new Sybase.PowerBuilder.PBString("ds_mwi_s6612prf::of_Getprf");
+        Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
+        ll_row = c__const.error;
         if ((bool)Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)al_prf))
         {
-            return b;
+            return ll_row;
         }
         // Searches only the rows already loaded and never retrieves.
-        b = this.Find(new Sybase.PowerBuilder.PBString("PRF = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_prf), (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), this.RowCount());
-        return b;
+        ll_row = this.Find(new Sybase.PowerBuilder.PBString("PRF = ") + Sybase.PowerBuilder.PBSystemFunctions.String((Sybase.PowerBuilder.PBAny)al_prf), (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(1), this.RowCount());
+        return ll_row;
     }
 
     /// <summary>
@@ -33,34 +33,34 @@ internal class c__ds_mwi_s6612prf : c__ds_sys_dddwdata
     [Sybase.PowerBuilder.PBFunctionAttribute("of_getprfforham", new string[] { "long", "long" }, (Sybase.PowerBuilder.PBModifier)0, (Sybase.PowerBuilder.PBFunctionType)4)]
     public virtual Sybase.PowerBuilder.PBLong of_getprfforham(Sybase.PowerBuilder.PBLong al_hau, Sybase.PowerBuilder.PBLong al_mze)
     {
-        Sybase.PowerBuilder.PBString a = new Sybase.PowerBuilder.PBString("ds_mwi_s6612prf::of_Getprfforham");
-        Sybase.PowerBuilder.PBLong b = Sybase.PowerBuilder.PBLong.DefaultValue;
-        Sybase.PowerBuilder.PBLong c = Sybase.PowerBuilder.PBLong.DefaultValue;
-        c__ds_mwi_s6611ham d = null;
-        c__n_mwi_dddwmgr e = null;
+        Sybase.PowerBuilder.PBString ls_scriptname = new Sybase.PowerBuilder.PBString("ds_mwi_s6612prf::of_Getprfforham");
+        Sybase.PowerBuilder.PBLong ll_ret = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_hamrow = Sybase.PowerBuilder.PBLong.DefaultValue;
+        c__ds_mwi_s6611ham lds_s6611ham = null;
+        c__n_mwi_dddwmgr lnv_dddwmgr = null;
         {
-            e = (c__n_mwi_dddwmgr)(object)(c__n_sys_dddwmgr)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr());
-            d = e.of_gets6611ham();
+            lnv_dddwmgr = (c__n_mwi_dddwmgr)(object)(c__n_sys_dddwmgr)(object)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getdddwmgr());
+            lds_s6611ham = lnv_dddwmgr.of_gets6611ham();
         }
-        c = d.of_gethaujemze(al_hau, al_mze);
-        if ((bool)(c > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0)))
+        ll_hamrow = lds_s6611ham.of_gethaujemze(al_hau, al_mze);
+        if ((bool)(ll_hamrow > (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0)))
         {
-            if ((bool)!Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)d.GetItemNumber(c, new Sybase.PowerBuilder.PBString("PRF"))))
+            if ((bool)!Sybase.PowerBuilder.PBSystemFunctions.IsNull((Sybase.PowerBuilder.PBAny)lds_s6611ham.GetItemNumber(ll_hamrow, new Sybase.PowerBuilder.PBString("PRF"))))
             {
-                b = of_getprf((Sybase.PowerBuilder.PBLong)d.GetItemNumber(c, new Sybase.PowerBuilder.PBString("PRF")));
+                ll_ret = of_getprf((Sybase.PowerBuilder.PBLong)lds_s6611ham.GetItemNumber(ll_hamrow, new Sybase.PowerBuilder.PBString("PRF")));
             }
             else
             {
                 // 0 means "no profile assigned", unlike the error returned when the site row
                 // itself is missing.
-                b = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0);
+                ll_ret = (Sybase.PowerBuilder.PBLong)new Sybase.PowerBuilder.PBInt(0);
             }
         }
         else
         {
-            b = c__const.error;
+            ll_ret = c__const.error;
         }
-        return b;
+        return ll_ret;
     }
 
     [Sybase.PowerBuilder.PBEventAttribute("create")]
