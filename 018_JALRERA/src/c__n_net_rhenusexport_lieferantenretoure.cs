@@ -150,7 +150,7 @@ internal class c__n_net_rhenusexport_lieferantenretoure : c__n_net_rhenusexport
 		ln_string = (c__n_mwi_stringsrv)(c__n_sys_stringsrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gsrv.str);
 
 		// The matching service collects errors on the instance rather than showing them, so that
-		// of_geterrmsg can feed an_error. of_reset on line 158 clears this state before returning.
+		// of_geterrmsg can feed an_error. of_reset at the end clears this state before returning.
 		ln_matching.of_setshowerr(c__n_mwc_basematchingsrv.constshowerr_instance);
 
 		ll_ret = c__const.ok;
@@ -178,7 +178,7 @@ internal class c__n_net_rhenusexport_lieferantenretoure : c__n_net_rhenusexport
 		as_xml = ln_xml.of_savetostring(new PBEncodingValue(PBEncoding.UTF16LE));
 		// The writer saves the declaration with encoding "utf-8" in lowercase. This rewrites it to
 		// "UTF-8", and only an exact match of the whole declaration is replaced. Note that the
-		// string itself was saved as UTF-16LE on line 155.
+		// string itself was saved as UTF-16LE just above.
 		as_xml = ln_string.of_globalreplace(as_xml, (PBString)("<?xml version=\"1.0\" encoding=\"utf-8\"?>"), (PBString)("<?xml version=\"1.0\" encoding=\"UTF-8\"?>"));
 
 		ln_matching.of_reset();
