@@ -52,7 +52,7 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBInt(long v) { return new PBInt(unchecked((short)v)); }
         public static implicit operator PBInt(ulong v) { return new PBInt(unchecked((short)v)); }
         public static implicit operator PBInt(float v) { return new PBInt(unchecked((short)(long)PBConvert.RoundAway((double)v))); }
-        public static implicit operator PBInt(double v) { return new PBInt(unchecked((short)(long)PBConvert.RoundAway((double)v))); }
+        public static implicit operator PBInt(double v) { return new PBInt(unchecked((short)(long)PBConvert.RoundAway(v))); }
         public static implicit operator PBInt(decimal v) { return new PBInt(unchecked((short)(long)PBConvert.RoundAway((double)v))); }
         public static implicit operator PBInt(char v) { return new PBInt(unchecked((short)v)); }
         public static explicit operator sbyte(PBInt v) { return unchecked((sbyte)v._v); }
@@ -344,7 +344,7 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBUInt(long v) { return new PBUInt(unchecked((ushort)v)); }
         public static implicit operator PBUInt(ulong v) { return new PBUInt(unchecked((ushort)v)); }
         public static implicit operator PBUInt(float v) { return new PBUInt(unchecked((ushort)(long)PBConvert.RoundAway((double)v))); }
-        public static implicit operator PBUInt(double v) { return new PBUInt(unchecked((ushort)(long)PBConvert.RoundAway((double)v))); }
+        public static implicit operator PBUInt(double v) { return new PBUInt(unchecked((ushort)(long)PBConvert.RoundAway(v))); }
         public static implicit operator PBUInt(decimal v) { return new PBUInt(unchecked((ushort)(long)PBConvert.RoundAway((double)v))); }
         public static implicit operator PBUInt(char v) { return new PBUInt(unchecked((ushort)v)); }
         public static explicit operator sbyte(PBUInt v) { return unchecked((sbyte)v._v); }
@@ -635,7 +635,7 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBLong(long v) { return new PBLong(unchecked((int)v)); }
         public static implicit operator PBLong(ulong v) { return new PBLong(unchecked((int)v)); }
         public static implicit operator PBLong(float v) { return new PBLong(unchecked((int)(long)PBConvert.RoundAway((double)v))); }
-        public static implicit operator PBLong(double v) { return new PBLong(unchecked((int)(long)PBConvert.RoundAway((double)v))); }
+        public static implicit operator PBLong(double v) { return new PBLong(unchecked((int)(long)PBConvert.RoundAway(v))); }
         public static implicit operator PBLong(decimal v) { return new PBLong(unchecked((int)(long)PBConvert.RoundAway((double)v))); }
         public static implicit operator PBLong(char v) { return new PBLong(unchecked((int)v)); }
         public static explicit operator sbyte(PBLong v) { return unchecked((sbyte)v._v); }
@@ -927,7 +927,7 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBULong(long v) { return new PBULong(unchecked((uint)v)); }
         public static implicit operator PBULong(ulong v) { return new PBULong(unchecked((uint)v)); }
         public static implicit operator PBULong(float v) { return new PBULong(unchecked((uint)(long)PBConvert.RoundAway((double)v))); }
-        public static implicit operator PBULong(double v) { return new PBULong(unchecked((uint)(long)PBConvert.RoundAway((double)v))); }
+        public static implicit operator PBULong(double v) { return new PBULong(unchecked((uint)(long)PBConvert.RoundAway(v))); }
         public static implicit operator PBULong(decimal v) { return new PBULong(unchecked((uint)(long)PBConvert.RoundAway((double)v))); }
         public static implicit operator PBULong(char v) { return new PBULong(unchecked((uint)v)); }
         public static explicit operator sbyte(PBULong v) { return unchecked((sbyte)v._v); }
@@ -1183,8 +1183,8 @@ namespace Sybase.PowerBuilder
         private readonly bool _null;
         public PBLongLong(long v) { _v = v; _null = false; }
         public PBLongLong(int v) { _v = unchecked((long)v); _null = false; }
-        public PBLongLong(double v) { _v = unchecked((long)(long)PBConvert.RoundAway(v)); _null = false; }
-        public PBLongLong(decimal v) { _v = unchecked((long)(long)PBConvert.RoundAway((double)v)); _null = false; }
+        public PBLongLong(double v) { _v = unchecked((long)PBConvert.RoundAway(v)); _null = false; }
+        public PBLongLong(decimal v) { _v = unchecked((long)PBConvert.RoundAway((double)v)); _null = false; }
         public PBLongLong(IPBValue v) { this = PBConvert.ToLongLong(v); }
         public PBLongLong(PBInt v) { this = v; }
         public PBLongLong(PBUInt v) { this = v; }
@@ -1217,9 +1217,9 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBLongLong(uint v) { return new PBLongLong(unchecked((long)v)); }
         public static implicit operator PBLongLong(long v) { return new PBLongLong(v); }
         public static implicit operator PBLongLong(ulong v) { return new PBLongLong(unchecked((long)v)); }
-        public static implicit operator PBLongLong(float v) { return new PBLongLong(unchecked((long)(long)PBConvert.RoundAway((double)v))); }
-        public static implicit operator PBLongLong(double v) { return new PBLongLong(unchecked((long)(long)PBConvert.RoundAway((double)v))); }
-        public static implicit operator PBLongLong(decimal v) { return new PBLongLong(unchecked((long)(long)PBConvert.RoundAway((double)v))); }
+        public static implicit operator PBLongLong(float v) { return new PBLongLong(unchecked((long)PBConvert.RoundAway((double)v))); }
+        public static implicit operator PBLongLong(double v) { return new PBLongLong(unchecked((long)PBConvert.RoundAway(v))); }
+        public static implicit operator PBLongLong(decimal v) { return new PBLongLong(unchecked((long)PBConvert.RoundAway((double)v))); }
         public static implicit operator PBLongLong(char v) { return new PBLongLong(unchecked((long)v)); }
         public static explicit operator sbyte(PBLongLong v) { return unchecked((sbyte)v._v); }
         public static explicit operator byte(PBLongLong v) { return unchecked((byte)v._v); }
@@ -1510,7 +1510,7 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBULongLong(long v) { return new PBULongLong(unchecked((ulong)v)); }
         public static implicit operator PBULongLong(ulong v) { return new PBULongLong(v); }
         public static implicit operator PBULongLong(float v) { return new PBULongLong(unchecked((ulong)(long)PBConvert.RoundAway((double)v))); }
-        public static implicit operator PBULongLong(double v) { return new PBULongLong(unchecked((ulong)(long)PBConvert.RoundAway((double)v))); }
+        public static implicit operator PBULongLong(double v) { return new PBULongLong(unchecked((ulong)(long)PBConvert.RoundAway(v))); }
         public static implicit operator PBULongLong(decimal v) { return new PBULongLong(unchecked((ulong)(long)PBConvert.RoundAway((double)v))); }
         public static implicit operator PBULongLong(char v) { return new PBULongLong(unchecked((ulong)v)); }
         public static explicit operator sbyte(PBULongLong v) { return unchecked((sbyte)v._v); }
@@ -1811,7 +1811,7 @@ namespace Sybase.PowerBuilder
         public static explicit operator ushort(PBReal v) { return unchecked((ushort)(long)PBConvert.RoundAway((double)v._v)); }
         public static explicit operator int(PBReal v) { return unchecked((int)(long)PBConvert.RoundAway((double)v._v)); }
         public static explicit operator uint(PBReal v) { return unchecked((uint)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator long(PBReal v) { return unchecked((long)(long)PBConvert.RoundAway((double)v._v)); }
+        public static explicit operator long(PBReal v) { return unchecked((long)PBConvert.RoundAway((double)v._v)); }
         public static explicit operator ulong(PBReal v) { return unchecked((ulong)(long)PBConvert.RoundAway((double)v._v)); }
         public static explicit operator float(PBReal v) { return (float)v._v; }
         public static explicit operator double(PBReal v) { return (double)v._v; }
@@ -1828,7 +1828,7 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBUInt(PBReal v) { return v._null ? PBUInt.NullValue : new PBUInt(unchecked((ushort)(long)PBConvert.RoundAway((double)v._v))); }
         public static implicit operator PBLong(PBReal v) { return v._null ? PBLong.NullValue : new PBLong(unchecked((int)(long)PBConvert.RoundAway((double)v._v))); }
         public static implicit operator PBULong(PBReal v) { return v._null ? PBULong.NullValue : new PBULong(unchecked((uint)(long)PBConvert.RoundAway((double)v._v))); }
-        public static implicit operator PBLongLong(PBReal v) { return v._null ? PBLongLong.NullValue : new PBLongLong(unchecked((long)(long)PBConvert.RoundAway((double)v._v))); }
+        public static implicit operator PBLongLong(PBReal v) { return v._null ? PBLongLong.NullValue : new PBLongLong(unchecked((long)PBConvert.RoundAway((double)v._v))); }
         public static implicit operator PBULongLong(PBReal v) { return v._null ? PBULongLong.NullValue : new PBULongLong(unchecked((ulong)(long)PBConvert.RoundAway((double)v._v))); }
         public static implicit operator PBDecimal(PBReal v) { return v._null ? PBDecimal.NullValue : new PBDecimal(PBConvert.ToDecimalSafe((double)v._v)); }
         public static implicit operator PBDouble(PBReal v) { return v._null ? PBDouble.NullValue : new PBDouble((double)v._v); }
@@ -2098,7 +2098,7 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBDecimal(long v) { return new PBDecimal((decimal)v); }
         public static implicit operator PBDecimal(ulong v) { return new PBDecimal((decimal)v); }
         public static implicit operator PBDecimal(float v) { return new PBDecimal(PBConvert.ToDecimalSafe((double)v)); }
-        public static implicit operator PBDecimal(double v) { return new PBDecimal(PBConvert.ToDecimalSafe((double)v)); }
+        public static implicit operator PBDecimal(double v) { return new PBDecimal(PBConvert.ToDecimalSafe(v)); }
         public static implicit operator PBDecimal(decimal v) { return new PBDecimal(v); }
         public static implicit operator PBDecimal(char v) { return new PBDecimal((decimal)v); }
         public static explicit operator sbyte(PBDecimal v) { return unchecked((sbyte)(long)PBConvert.RoundAway((double)v._v)); }
@@ -2107,7 +2107,7 @@ namespace Sybase.PowerBuilder
         public static explicit operator ushort(PBDecimal v) { return unchecked((ushort)(long)PBConvert.RoundAway((double)v._v)); }
         public static explicit operator int(PBDecimal v) { return unchecked((int)(long)PBConvert.RoundAway((double)v._v)); }
         public static explicit operator uint(PBDecimal v) { return unchecked((uint)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator long(PBDecimal v) { return unchecked((long)(long)PBConvert.RoundAway((double)v._v)); }
+        public static explicit operator long(PBDecimal v) { return unchecked((long)PBConvert.RoundAway((double)v._v)); }
         public static explicit operator ulong(PBDecimal v) { return unchecked((ulong)(long)PBConvert.RoundAway((double)v._v)); }
         public static explicit operator float(PBDecimal v) { return (float)v._v; }
         public static explicit operator double(PBDecimal v) { return (double)v._v; }
@@ -2124,7 +2124,7 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBUInt(PBDecimal v) { return v._null ? PBUInt.NullValue : new PBUInt(unchecked((ushort)(long)PBConvert.RoundAway((double)v._v))); }
         public static implicit operator PBLong(PBDecimal v) { return v._null ? PBLong.NullValue : new PBLong(unchecked((int)(long)PBConvert.RoundAway((double)v._v))); }
         public static implicit operator PBULong(PBDecimal v) { return v._null ? PBULong.NullValue : new PBULong(unchecked((uint)(long)PBConvert.RoundAway((double)v._v))); }
-        public static implicit operator PBLongLong(PBDecimal v) { return v._null ? PBLongLong.NullValue : new PBLongLong(unchecked((long)(long)PBConvert.RoundAway((double)v._v))); }
+        public static implicit operator PBLongLong(PBDecimal v) { return v._null ? PBLongLong.NullValue : new PBLongLong(unchecked((long)PBConvert.RoundAway((double)v._v))); }
         public static implicit operator PBULongLong(PBDecimal v) { return v._null ? PBULongLong.NullValue : new PBULongLong(unchecked((ulong)(long)PBConvert.RoundAway((double)v._v))); }
         public static implicit operator PBReal(PBDecimal v) { return v._null ? PBReal.NullValue : new PBReal((float)v._v); }
         public static implicit operator PBDouble(PBDecimal v) { return v._null ? PBDouble.NullValue : new PBDouble((double)v._v); }
@@ -2392,18 +2392,18 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBDouble(double v) { return new PBDouble(v); }
         public static implicit operator PBDouble(decimal v) { return new PBDouble((double)v); }
         public static implicit operator PBDouble(char v) { return new PBDouble((double)v); }
-        public static explicit operator sbyte(PBDouble v) { return unchecked((sbyte)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator byte(PBDouble v) { return unchecked((byte)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator short(PBDouble v) { return unchecked((short)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator ushort(PBDouble v) { return unchecked((ushort)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator int(PBDouble v) { return unchecked((int)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator uint(PBDouble v) { return unchecked((uint)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator long(PBDouble v) { return unchecked((long)(long)PBConvert.RoundAway((double)v._v)); }
-        public static explicit operator ulong(PBDouble v) { return unchecked((ulong)(long)PBConvert.RoundAway((double)v._v)); }
+        public static explicit operator sbyte(PBDouble v) { return unchecked((sbyte)(long)PBConvert.RoundAway(v._v)); }
+        public static explicit operator byte(PBDouble v) { return unchecked((byte)(long)PBConvert.RoundAway(v._v)); }
+        public static explicit operator short(PBDouble v) { return unchecked((short)(long)PBConvert.RoundAway(v._v)); }
+        public static explicit operator ushort(PBDouble v) { return unchecked((ushort)(long)PBConvert.RoundAway(v._v)); }
+        public static explicit operator int(PBDouble v) { return unchecked((int)(long)PBConvert.RoundAway(v._v)); }
+        public static explicit operator uint(PBDouble v) { return unchecked((uint)(long)PBConvert.RoundAway(v._v)); }
+        public static explicit operator long(PBDouble v) { return unchecked((long)PBConvert.RoundAway(v._v)); }
+        public static explicit operator ulong(PBDouble v) { return unchecked((ulong)(long)PBConvert.RoundAway(v._v)); }
         public static explicit operator float(PBDouble v) { return (float)v._v; }
-        public static explicit operator double(PBDouble v) { return (double)v._v; }
-        public static explicit operator decimal(PBDouble v) { return PBConvert.ToDecimalSafe((double)v._v); }
-        public static explicit operator char(PBDouble v) { return unchecked((char)(long)PBConvert.RoundAway((double)v._v)); }
+        public static explicit operator double(PBDouble v) { return v._v; }
+        public static explicit operator decimal(PBDouble v) { return PBConvert.ToDecimalSafe(v._v); }
+        public static explicit operator char(PBDouble v) { return unchecked((char)(long)PBConvert.RoundAway(v._v)); }
         public static explicit operator bool(PBDouble v) { return !v._null && v._v != 0; }
         public static explicit operator string(PBDouble v) { return v.ToString(); }
         public static explicit operator PBString(PBDouble v) { return v._null ? PBString.NullValue : new PBString(v.ToString()); }
@@ -2411,14 +2411,14 @@ namespace Sybase.PowerBuilder
         public static explicit operator PBDouble(PBString v) { return PBConvert.ToDouble(v); }
         public static explicit operator PBDouble(PBChar v) { return v.IsNull ? NullValue : new PBDouble((double)v.Value); }
         public static explicit operator PBDouble(PBBoolean v) { return v.IsNull ? NullValue : new PBDouble((double)(v.Value ? 1 : 0)); }
-        public static implicit operator PBInt(PBDouble v) { return v._null ? PBInt.NullValue : new PBInt(unchecked((short)(long)PBConvert.RoundAway((double)v._v))); }
-        public static implicit operator PBUInt(PBDouble v) { return v._null ? PBUInt.NullValue : new PBUInt(unchecked((ushort)(long)PBConvert.RoundAway((double)v._v))); }
-        public static implicit operator PBLong(PBDouble v) { return v._null ? PBLong.NullValue : new PBLong(unchecked((int)(long)PBConvert.RoundAway((double)v._v))); }
-        public static implicit operator PBULong(PBDouble v) { return v._null ? PBULong.NullValue : new PBULong(unchecked((uint)(long)PBConvert.RoundAway((double)v._v))); }
-        public static implicit operator PBLongLong(PBDouble v) { return v._null ? PBLongLong.NullValue : new PBLongLong(unchecked((long)(long)PBConvert.RoundAway((double)v._v))); }
-        public static implicit operator PBULongLong(PBDouble v) { return v._null ? PBULongLong.NullValue : new PBULongLong(unchecked((ulong)(long)PBConvert.RoundAway((double)v._v))); }
+        public static implicit operator PBInt(PBDouble v) { return v._null ? PBInt.NullValue : new PBInt(unchecked((short)(long)PBConvert.RoundAway(v._v))); }
+        public static implicit operator PBUInt(PBDouble v) { return v._null ? PBUInt.NullValue : new PBUInt(unchecked((ushort)(long)PBConvert.RoundAway(v._v))); }
+        public static implicit operator PBLong(PBDouble v) { return v._null ? PBLong.NullValue : new PBLong(unchecked((int)(long)PBConvert.RoundAway(v._v))); }
+        public static implicit operator PBULong(PBDouble v) { return v._null ? PBULong.NullValue : new PBULong(unchecked((uint)(long)PBConvert.RoundAway(v._v))); }
+        public static implicit operator PBLongLong(PBDouble v) { return v._null ? PBLongLong.NullValue : new PBLongLong(unchecked((long)PBConvert.RoundAway(v._v))); }
+        public static implicit operator PBULongLong(PBDouble v) { return v._null ? PBULongLong.NullValue : new PBULongLong(unchecked((ulong)(long)PBConvert.RoundAway(v._v))); }
         public static implicit operator PBReal(PBDouble v) { return v._null ? PBReal.NullValue : new PBReal((float)v._v); }
-        public static implicit operator PBDecimal(PBDouble v) { return v._null ? PBDecimal.NullValue : new PBDecimal(PBConvert.ToDecimalSafe((double)v._v)); }
+        public static implicit operator PBDecimal(PBDouble v) { return v._null ? PBDecimal.NullValue : new PBDecimal(PBConvert.ToDecimalSafe(v._v)); }
         public static PBDouble operator +(PBDouble a, PBInt b) { return a.IsNull || b.IsNull ? PBDouble.NullValue : new PBDouble(a.Value + ((PBDouble)b).Value); }
         public static PBDouble operator -(PBDouble a, PBInt b) { return a.IsNull || b.IsNull ? PBDouble.NullValue : new PBDouble(a.Value - ((PBDouble)b).Value); }
         public static PBDouble operator *(PBDouble a, PBInt b) { return a.IsNull || b.IsNull ? PBDouble.NullValue : new PBDouble(a.Value * ((PBDouble)b).Value); }
