@@ -83,7 +83,7 @@ Public Class WarenabgangslieferscheineWorker
 
             'Beginne die Übergabe der Warenabgangslieferscheine zu Bririra
             If Me.BRIRIRA.BeginWarenAbgangsLieferscheine(Kommunikationspartner) Then
-                Dim intZentenor3InnRef As Integer = 0
+                Dim verbrauchID As Integer = 0
                 Dim hdfSTOOrderNodes As Xml.XmlNodeList
                 hdfSTOOrderNodes = OrderInfoVerbrauchID.SelectNodes("/Response/Data/Warenabgangslieferschein")
                 For Each xOrder As Xml.XmlNode In hdfSTOOrderNodes
@@ -92,11 +92,11 @@ Public Class WarenabgangslieferscheineWorker
                     Dim sOrderNumber As String = xOrder.Item("VerbrauchID").InnerText
                     Dim oXML As String = xOrder.OuterXml
 
-                    ' Reset to -1 so a reference left from the previous note is never counted;
-                    ' only a positive reference after a successful store is collected.
-                    intZentenor3InnRef = -1
-                    If (Me.BRIRIRA.PutWarenabgangslieferschein(lieferstelle, oXML, intZentenor3InnRef) AndAlso intZentenor3InnRef > 0) Then
-                        lstWarenabgangID.Add(CStr(intZentenor3InnRef))
+                    ' Reset to -1 so a VerbrauchID left from the previous note is never counted;
+                    ' only a positive VerbrauchID after a successful store is collected.
+                    verbrauchID = -1
+                    If (Me.BRIRIRA.PutWarenabgangslieferschein(lieferstelle, oXML, verbrauchID) AndAlso verbrauchID > 0) Then
+                        lstWarenabgangID.Add(CStr(verbrauchID))
                     End If
                 Next
 
@@ -123,8 +123,8 @@ Public Class WarenabgangslieferscheineWorker
 
                     Dim sb As New Text.StringBuilder
                     Dim sIDBlok As String
-                    ' References are integers and the partner value is escaped, so the spliced IDs
-                    ' stay well-formed. The stored references are sent back as VerbrauchID values.
+                    ' VerbrauchIDs are integers and the partner value is escaped, so the spliced IDs
+                    ' stay well-formed. The partner's VerbrauchIDs of the stored notes are sent back.
                     For Each soNumber As String In lstWarenabgangID
                         sb.AppendFormat(sMyID, soNumber)
                     Next
