@@ -1400,8 +1400,8 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
     Private m_warenabgangslieferscheine As n_net_warenabgangslieferscheine
 
     ''' <summary>
-    ''' Without a preceding Begin nothing is added and the result is False. nVerbrauchID is
-    ''' filled in by the backend.
+    ''' Without a preceding Begin nothing is added and the result is False. nVerbrauchID
+    ''' receives the partner's VerbrauchID that the position carries.
     ''' </summary>
     Public Function PutWarenabgangslieferschein(sLieferstelle As String, sXmlPosition As String, ByRef nVerbrauchID As Integer) As Boolean
         SyncLock syncobj
