@@ -46,7 +46,6 @@ Public Class ZENTENOR3AddOn
   Public Shared SupportsMqStatusFields As Boolean = False
 
   ''' <summary>
-  ''' 10646 
   ''' Über das Bririra Property soll im gesamten VB Code jedesmal auf die "selbe" Zentenor-Instanz zugegriffen werden.
   ''' Wird die Zentenor-Guest-Instanz nicht benötigt, wird diese beim "Hosts" stoping welches über einen TaskManager getriggert wird, in einem eigens dafür definierten WorkerThread entladen, und wenn benötigt 
   ''' wird sie über das Property - also bei Bedarf - neu erzeugt.
@@ -816,7 +815,7 @@ Public Class ZENTENOR3AddOn
     Return retVal
   End Function
 
-  ' 11603 Encrypt/Decrypt INI-File: Auslagerung in eigene Prozedur um Lesbarkeit und Wartbarkeit des Add-Ons zu gewährleisten.
+  ' Encrypt/Decrypt INI-File: Auslagerung in eigene Prozedur um Lesbarkeit und Wartbarkeit des Add-Ons zu gewährleisten.
   Private Function DecryptIniData(fVersion As String) As Object
 
     Dim nVersion As Decimal = Nothing
@@ -1692,7 +1691,7 @@ Public Class ZENTENOR3AddOn
     Next
 
     If Not String.IsNullOrEmpty(Wirkstoff) Then
-      '04.10.2010 10388 Aufruf Dao_Wirkstoff.GetFeldsubstanz um Partnerdaten gekürzt.
+      '04.10.2010 Aufruf Dao_Wirkstoff.GetFeldsubstanz um Partnerdaten gekürzt.
       srv = BRIRIRA.GetWirkstoff(Wirkstoff, Gen, partner)
     Else
       srv = XmlHelper.GetNotAllParamsFilledResponse
@@ -2020,7 +2019,7 @@ Public Class ZENTENOR3AddOn
   End Function
 
   ''' <summary>
-  ''' 11256 ZENTENOR Verschlankung
+  ''' ZENTENOR Verschlankung
   ''' </summary>
   ''' <remarks>Historie
   ''' 13.04.2012
