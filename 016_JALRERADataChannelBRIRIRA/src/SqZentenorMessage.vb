@@ -70,7 +70,7 @@ Public Class SqZentenorMessage
 
         If Not bririra.IsMessageFiltered(RequestType) Then
             ' The queue id is written into the document before it is forwarded.
-            XmlHelper.SetMsgId(Doc, CLng(CStr(Id)))
+            XmlHelper.SetMsgId(Doc, Id)
 
             If bririra.IsPartnerNotify(RequestType) Then
                 If bririra.HasMusePartner Then
@@ -92,7 +92,7 @@ Public Class SqZentenorMessage
                             ' The message counts as done and is archived. Status texts are cut to
                             ' 100 characters.
                             m_archiveMsg = True
-                            m_archiveMsgTxt = String.Format("MsgId {0}: Nachricht ist für den Partnertyp nicht erlaubt.", CStr(Id))
+                            m_archiveMsgTxt = String.Format("MsgId {0}: Nachricht ist für den Partnertyp nicht erlaubt.", Id)
                             If m_bMqStatusFieldsSupported Then
                                 bririra.BRIRIRA.UpdateStatus(Id, -2, Left(m_archiveMsgTxt, 100)) 'archiviert durch negatives Status-Flag
                             End If
@@ -136,7 +136,7 @@ Public Class SqZentenorMessage
                         If m_bMqStatusFieldsSupported Then
                             bririra.BRIRIRA.UpdateStatus(Id, -2, Left(sMsg, 100)) 'archiviert durch negatives Status-Flag
                             m_archiveMsgTxt = String.Format("MsgId {0}: Nachricht wird archiviert, da der Kommunikationspartner der Nachricht nicht in der Konfiguration " _
-                                                            & "gefunden wurde.", CStr(Id))
+                                                            & "gefunden wurde.", Id)
                         End If
                     End If
                 Else
