@@ -266,8 +266,6 @@ Public Class SecurPharmService
         request.Parameters.Clear()
         request.AddParameter("application/x-www-form-urlencoded", "grant_type=password&client_id=securPharm", ParameterType.RequestBody)
 
-        Dim um As HttpWebRequest = HttpWebRequest.Create(url)
-        um.UserAgent = "Obbetor"
         client.UserAgent = "Obbetor"
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim callTimer As New Stopwatch()
@@ -454,8 +452,6 @@ Public Class SecurPharmService
         request.AddHeader("Cache-Control", "no-cache")
         request.AddHeader("Authorization", "Bearer " & token.AccesToken)
 
-        Dim um As HttpWebRequest = HttpWebRequest.Create(url)
-        um.UserAgent = "Obbetor"
         client.UserAgent = "Obbetor"
         ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
         Dim callTimer As New Stopwatch()
