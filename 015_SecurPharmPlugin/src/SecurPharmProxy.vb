@@ -737,7 +737,7 @@ Public Class SecurPharmProxy
     Private Function SecurPharm(ByVal request As SecurPharmDataRequest, ByVal config As SecurPharmConfig) As Boolean
         Dim result As Boolean
         Dim successful As Boolean = True
-        Dim dbResult As Integer = 1
+        Dim dbResult As Integer = SecurPharmDB.ConstReturn.Ok
 
         Dim response As New SecurPharmDataResponse
 
@@ -762,24 +762,24 @@ Public Class SecurPharmProxy
             dbResult = m_db.SecurPharmAPI(request, response, 2)
 
             'Any child request cannot be sent because of ZENTENOR contraints
-            If dbResult = 1 Then
-                If Not IsAllowedSendNGDA(request, response) Then dbResult = 2
+            If dbResult = SecurPharmDB.ConstReturn.Ok Then
+                If Not IsAllowedSendNGDA(request, response) Then dbResult = SecurPharmDB.ConstReturn.NotAllowed
             End If
 
             'Number of child requests exceeds ZENTENOR constraints 
-            If dbResult = 1 Then
+            If dbResult = SecurPharmDB.ConstReturn.Ok Then
                 dbResult = m_db.IsAllowedDecommission(request, response)
 
                 'Only for UndoDecommission needed
-                If dbResult = 1 AndAlso request.GetAPI = "UndoDecommission" Then
+                If dbResult = SecurPharmDB.ConstReturn.Ok AndAlso request.GetAPI = "UndoDecommission" Then
                     dbResult = m_db.RefTransactionServer(request)
                 End If
             End If
 
             Select Case dbResult
-                Case 2
+                Case SecurPharmDB.ConstReturn.NotAllowed
                     m_db.SecurPharmAPI(request, response, 4)
-                Case 1
+                Case SecurPharmDB.ConstReturn.Ok
                     Dim service As New SecurPharmService
 
                     service.ProxyServerAddress = ProxyServerAddress
@@ -803,9 +803,9 @@ Public Class SecurPharmProxy
                     Else
                         m_db.SecurPharmAPI(request, response, 3)
                     End If
-                Case -1 ' Andere Anmeldung
+                Case SecurPharmDB.ConstReturn.NotificationAlreadyFinished ' Andere Anmeldung
                     Log.LogSecurPharm($"SPPID {request.Id.ToString} wurde bereits durch einen anderen Thread auf 'InArbeit' oder 'Erledigt' gesetzt.")
-                Case -2 ' Gleiche Packung 
+                Case SecurPharmDB.ConstReturn.PpnInProgress ' Gleiche Packung 
                     Log.LogSecurPharm($"SPPID {request.Id.ToString}: Die selbe Packung (PPN,Charge,Seriennummer) wird bereits durch einen anderen Thread bearbeitet (SPPID <> {request.Id.ToString}, doppel gescannte Packung).")
             End Select
 
@@ -985,7 +985,7 @@ Public Class SecurPharmProxy
 
             Next
 
-            If m_db.SaveConfig(m_configList) = 0 Then
+            If m_db.SaveConfig(m_configList) = SecurPharmDB.ConstReturn.Err Then
                 configOk = False
             End If
 
