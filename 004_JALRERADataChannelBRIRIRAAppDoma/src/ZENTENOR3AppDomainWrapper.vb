@@ -773,7 +773,7 @@ Public Class ZENTENOR3AppDomainWrapper
                             dokParm.of_seterfasserkurz(XmlHelper.GetValue(dokNode.Item("DokuErfasser"), ""))
                             dokParm.of_setbefund(XmlHelper.GetValue(dokNode.Item("Befund"), ""))
                             dokParm.of_setinfotext(XmlHelper.GetValue(dokNode.Item("Infotext"), ""))
-                            dokParm.of_setkmp(kmp.GetParnterID(1))
+                            dokParm.of_setkmp(kmp.GetParnterID(CommunicationDataWhat.Message))
 
                             dok.of_addposition(dokParm)
                             dokParm.Dispose()
@@ -844,7 +844,7 @@ Public Class ZENTENOR3AppDomainWrapper
         SyncLock syncobj
             Try
                 Return Me.ZENTENOR3NET.of_getartikel(
-                        mandant, art, CInt(partner.type), partner.GetParnterID(1))
+                        mandant, art, CInt(partner.type), partner.GetParnterID(CommunicationDataWhat.Message))
 
             Catch ex As Exception
                 PBErrorHandling(ex)
@@ -2062,7 +2062,7 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
     End Function
 
     ''' <summary>
-    ''' Loads the partner record by its description, taken from item.GetParnterID(1), and writes
+    ''' Loads the partner record by its description, the item's message partner id, and writes
     ''' it into item. Encrypted passwords are AES-decrypted with the values from
     ''' GetKundeS6800GSP and GetIVS6800GSP. The result is the backend's, converted through a
     ''' string, or -1 on an exception.
@@ -2071,7 +2071,7 @@ status As Integer, bla As Integer, pzn As String, expDateString As String) As In
         Dim ret As String
         Dim nv As New n_net_kmp()
 
-        nv.of_setdes(item.GetParnterID(1))
+        nv.of_setdes(item.GetParnterID(CommunicationDataWhat.Message))
         Dim pwd As String
         Dim ivKundePw As String
         SyncLock syncobj
