@@ -37,29 +37,13 @@ Public Class RequestPageTests
         AddHandler server.OnProcessRequest, AddressOf Answer
         Try
             Using page = NewPageWithTemplate("Artikel")
-                CType(Member(page, "m_cbUrls"), ComboBox).Text = "http://localhost:" & port & "/ZENTENOR3Service/message"
+                CType(Member(page, "m_cbUrls"), ComboBox).Text = "http://localhost:" & port & "/ZENTENOR3Service/message?text=Wer?Wo"
                 CallPrivate(page, "m_btSend_Click", page, EventArgs.Empty)
 
                 Assert.Contains("<Type>Artikel</Type>", m_received)
                 Assert.Contains("<Return>1</Return>", CStr(Member(Member(page, "RequestControl1"), "Response")))
                 Assert.Equal("OK", CType(Member(page, "m_tbRespenseStatus"), TextBox).Text)
-            End Using
-        Finally
-            server.Server.Close()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub SendKeepsAQuestionMarkInAQueryValue()
-        TestDisplay.Ensure()
-        Dim port = FreePort()
-        Dim server As New HttpServer(New Server(port))
-        AddHandler server.OnProcessRequest, AddressOf Answer
-        Try
-            Using page = NewPageWithTemplate("Artikel")
-                CType(Member(page, "m_cbUrls"), ComboBox).Text = "http://localhost:" & port & "/ZENTENOR3Service/message?text=Wer?Wo"
-                CallPrivate(page, "m_btSend_Click", page, EventArgs.Empty)
-
+                ' A second question mark stays in the query value.
                 Assert.Equal("Wer?Wo", m_query("text"))
             End Using
         Finally
