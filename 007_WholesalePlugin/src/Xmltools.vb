@@ -531,29 +531,5 @@ Public Class Xmltools
     Return rez
   End Function
 
-  Public Shared Function XmlEncodeString(s As String) As String
-    If (s Is Nothing) Then
-      Return s
-    End If
-    ' "&" must be replaced first, otherwise the ampersands of the entities added below would be
-    ' escaped again.
-    s = s.Replace("&", "&amp;")
-    s = s.Replace("""", "&quot;")
-    s = s.Replace("'", "&apos;")
-    s = s.Replace("<", "&lt;")
-    s = s.Replace(">", "&gt;")
-    ' results from testing the ESC api, but not tested successful:
-    s = s.Replace("Ä", "&#196;")
-    s = s.Replace("É", "&#201;")
-    s = s.Replace("Ö", "&#214;")
-    s = s.Replace("Ü", "&#220;")
-    s = s.Replace("ä", "&#228;")
-    s = s.Replace("é", "&#233;")
-    s = s.Replace("ö", "&#246;")
-    s = s.Replace("ü", "&#252;")
-    s = s.Replace("ß", "&#223;")
-    Return s
-  End Function
-
 
 End Class
