@@ -1,6 +1,9 @@
 Imports JALRERA.DataChannel.BRIRIRA.NET
 Imports Sybase.PowerBuilder
 
+' Mono can crash when test classes load their assemblies side by side, so the classes run one after the other.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The MUSE handlers of 018 behind the dispatcher's licence check, on the test database (DSN Z17T, see .ci/run):
 ''' the service comes up as 004 starts it, each handler runs on rows the test inserts with fresh keys.
