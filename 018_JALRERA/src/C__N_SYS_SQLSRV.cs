@@ -435,6 +435,8 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 				break;
 			}
 			as_zrange1 = PBSystemFunctions.Trim(as_zrange1);
+			as_zrange1 = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv().
+					of_globalreplace(as_zrange1, new PBString("'"), new PBString("''"));
 			if (PBSystemFunctions.Pos(as_zrange1, new PBString("-")) == new PBInt(
 					0))
 			{
@@ -1098,6 +1100,11 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 				break;
 			}
 			as_zrange = PBSystemFunctions.Trim(as_zrange);
+			// Literals double their apostrophes; a token with fn:: carries SQL of its own.
+			if (PBSystemFunctions.Pos(PBSystemFunctions.Lower(as_zrange), new PBString("fn::")) == new PBInt(0))
+			{
+				as_zrange = lnv_service.of_globalreplace(as_zrange, new PBString("'"), new PBString("''"));
+			}
 			if (PBSystemFunctions.Pos(as_zrange, new PBString("-")) == new PBInt(
 					0))
 			{

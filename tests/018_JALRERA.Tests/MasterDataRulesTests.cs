@@ -61,6 +61,28 @@ namespace JALRERA018.Tests
             });
         }
 
+        private static string Matching(string values, string where)
+        {
+            using (OdbcConnection connection = new OdbcConnection(ConnectString))
+            using (OdbcCommand command = new OdbcCommand("SELECT string_agg(x::text, ',' ORDER BY x) FROM (VALUES " + values + ") v(x) WHERE " + where, connection))
+            {
+                connection.Open();
+                return command.ExecuteScalar() as string;
+            }
+        }
+
+        /// <summary>Range clauses of the SQL service, run on the database: a name with an apostrophe.</summary>
+        [Fact]
+        public void RangeClausesQuoteAnApostrophe()
+        {
+            InService(() =>
+            {
+                c__n_sys_sqlsrv sql = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getsqlsrv();
+                Assert.Equal("O'Brien", Matching("('O''Brien'), ('Otto')", sql.of_whereclausefromrange(new PBString("O'Brien"), new PBString("x"), new PBString("string"))));
+                Assert.Equal("O'Brien", Matching("('O''Brien'), ('Otto')", sql.of_findstmtfromrange(new PBString("O'Brien"), new PBString("x"), new PBString("string"))));
+            });
+        }
+
         /// <summary>The Barcode request behind its licence check: a GS1 code finds the client's article by its GTIN, in detail with its packs.</summary>
         [Fact]
         public void BarcodeHandlerFindsTheArticleOfAGs1Code()
