@@ -656,7 +656,7 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 			if (ab_opposite)
 			{
 				as_zstmt = as_zstmt + new PBString(" OR (") + as_field + new PBString(" < '") + 
-						as_token + new PBString("' OR (") + as_field + new PBString(
+						as_token + new PBString("' AND (") + as_field + new PBString(
 						" NOT LIKE '") + as_token + new PBString("%')") + new PBString(
 						")");
 			}
@@ -734,25 +734,25 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 				if (PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange1), new PBInt(4))) == new PBString("fn::") & PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange2), new PBInt(4))) == new PBString("fn::") )
 				{
 					// fn:: vor beiden Ausdrucken, also keine Quotes
-					as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" AND ") + 
+					as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" OR ") + 
 							as_field + new PBString(" > ") + as_zrange2 + 
 							new PBString(")");
 				}
 				else if (PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange1), new PBInt(4))) == new PBString("fn::") & PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange2), new PBInt(4))) != new PBString("fn::"))
 				{
-					as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" AND ") + 
+					as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" OR ") + 
 							as_field + new PBString(" > '") + as_zrange2 + 
 							new PBString("')");
 				}
 				else if (PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange1), new PBInt(4))) != new PBString("fn::") & PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange2), new PBInt(4))) == new PBString("fn::"))
 				{
-					as_zstmt = as_zstmt + new PBString(" OR ('") + as_zrange1 + new PBString("' > ") + as_field + new PBString(" AND ") + 
+					as_zstmt = as_zstmt + new PBString(" OR ('") + as_zrange1 + new PBString("' > ") + as_field + new PBString(" OR ") + 
 							as_field + new PBString(" > ") + as_zrange2 + 
 							new PBString(")");
 				}
 				else
 				{
-					as_zstmt = as_zstmt + new PBString(" OR ('") + as_zrange1 + new PBString("' > ") + as_field + new PBString(" AND ") + 
+					as_zstmt = as_zstmt + new PBString(" OR ('") + as_zrange1 + new PBString("' > ") + as_field + new PBString(" OR ") + 
 							as_field + new PBString(" > '") + as_zrange2 + 
 							new PBString("')");
 				}
@@ -791,7 +791,7 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 			if (ab_opposite)
 			{
 				// Negated version
-				as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" AND ") + 
+				as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" OR ") + 
 						as_field + new PBString(" > ") + as_zrange2 + 
 						new PBString(")");
 			}
@@ -810,34 +810,34 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 				// Negated version
 				if (PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange1), new PBInt(4))) == new PBString("fn::") & PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange2), new PBInt(4))) == new PBString("fn::"))
 				{
-					as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" AND ") + 
+					as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" OR ") + 
 							as_field + new PBString(" > ") + as_zrange2 + 
 							new PBString(")");
 				}
 				else if (PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange1), new PBInt(4))) == new PBString("fn::") & PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange2), new PBInt(4))) != new PBString("fn::"))
 				{
-					as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" AND ") + 
+					as_zstmt = as_zstmt + new PBString(" OR (") + as_zrange1 + new PBString(" > ") + as_field + new PBString(" OR ") + 
 							new PBString("(") + as_field + new PBString(" > '") + 
-							as_zrange2 + new PBString("' OR (") + as_field + 
+							as_zrange2 + new PBString("' AND (") + as_field + 
 							new PBString(" NOT LIKE '") + as_zrange2 + new PBString(
 							"%')") + new PBString("))");
 				}
 				else if (PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange1), new PBInt(4))) != new PBString("fn::") & PBSystemFunctions.Lower(PBSystemFunctions.Left(PBSystemFunctions.Trim(as_zrange2), new PBInt(4))) == new PBString("fn::"))
 				{
 					as_zstmt = as_zstmt + new PBString(" OR ((") + as_field + new PBString(" < '") + 
-							as_zrange1 + new PBString("' OR (") + as_field + 
+							as_zrange1 + new PBString("' AND (") + as_field + 
 							new PBString(" NOT LIKE '") + as_zrange1 + new PBString(
-							"%')") + new PBString(") AND ") + as_field + new PBString(" > ") + as_zrange2 + 
+							"%')") + new PBString(") OR ") + as_field + new PBString(" > ") + as_zrange2 + 
 							new PBString(")");
 				}
 				else
 				{
 					as_zstmt = as_zstmt + new PBString(" OR ((") + as_field + new PBString(" < '") + 
-							as_zrange1 + new PBString("' OR (") + as_field + 
+							as_zrange1 + new PBString("' AND (") + as_field + 
 							new PBString(" NOT LIKE '") + as_zrange1 + new PBString(
-							"%')") + new PBString(") AND ") + new PBString("(") + as_field + 
+							"%')") + new PBString(") OR ") + new PBString("(") + as_field + 
 							new PBString(" > '") + as_zrange2 + new PBString(
-							"' OR (") + as_field + new PBString(" NOT LIKE '") + 
+							"' AND (") + as_field + new PBString(" NOT LIKE '") + 
 							as_zrange2 + new PBString("%')") + new PBString("))");
 				}
 			}
@@ -991,7 +991,7 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 			if (ab_opposite)
 			{
 				as_zstmt = as_zstmt + new PBString(" OR (") + as_field + new PBString(" > '") + 
-						as_token + new PBString("' OR (") + as_field + new PBString(
+						as_token + new PBString("' AND (") + as_field + new PBString(
 						" NOT LIKE '") + as_token + new PBString("%')") + new PBString(
 						")");
 			}

@@ -71,15 +71,18 @@ namespace JALRERA018.Tests
             }
         }
 
-        /// <summary>Range clauses of the SQL service, run on the database: a name with an apostrophe.</summary>
+        /// <summary>Range clauses of the SQL service, run on the database: a name with an apostrophe, negated ranges.</summary>
         [Fact]
-        public void RangeClausesQuoteAnApostrophe()
+        public void RangeClausesQuoteAnApostropheAndANegatedRangeMatchesWhatLiesOutside()
         {
             InService(() =>
             {
                 c__n_sys_sqlsrv sql = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getsqlsrv();
                 Assert.Equal("O'Brien", Matching("('O''Brien'), ('Otto')", sql.of_whereclausefromrange(new PBString("O'Brien"), new PBString("x"), new PBString("string"))));
                 Assert.Equal("O'Brien", Matching("('O''Brien'), ('Otto')", sql.of_findstmtfromrange(new PBString("O'Brien"), new PBString("x"), new PBString("string"))));
+                Assert.Equal("3,12", Matching("(3), (7), (12)", sql.of_whereclausefromrange(new PBString("5-10"), new PBString("x"), new PBString("number"), true)));
+                Assert.Equal("A,E", Matching("('A'), ('C'), ('Dx'), ('E')", sql.of_whereclausefromrange(new PBString("B-D"), new PBString("x"), new PBString("string"), true)));
+                Assert.Equal("C", Matching("('A'), ('C')", sql.of_whereclausefromrange(new PBString("-B"), new PBString("x"), new PBString("string"), true)));
             });
         }
 
