@@ -31,8 +31,8 @@ internal partial class c__err_net : c__err_sys
 		PBString ls_text2 = PBString.DefaultValue;
 		c__n_sys_stringsrv lnv_string = null;
 
-		// Only a lookup that returns c__const.error opens a box; a found message skips everything
-		// and returns li_return unchanged.
+		// A lookup that returns c__const.error opens a box of its own; a found message is filled
+		// with the values and shown, and li_return is returned unchanged.
 		if ((this.of_findmessage(as_messageid, ref ls_text) == c__const.error))
 		{
 			// A positive Number means a runtime error is set on this object, so its number,
@@ -81,6 +81,9 @@ internal partial class c__err_net : c__err_sys
 			return ((PBInt)(object)((PBInt)((int)c__const.error)));
 		}
 
+		lnv_string = c__sqdataserviceamor3.GetCurrentApplication().gsrv.of_getstringsrv();
+		lnv_string.of_substituteparms_2_1875022546(ref ls_text, aa_values);
+		c__sqdataserviceamor3.GetCurrentApplication().gmgr.msg.of_messagebox(ls_text);
 		return li_return;
 	}
 

@@ -86,6 +86,31 @@ namespace JALRERA018.Tests
             });
         }
 
+        private sealed class LogLines : JALRERA.Common.Interfaces.ILogOutput
+        {
+            public readonly System.Collections.Generic.List<string> Lines = new System.Collections.Generic.List<string>();
+            public void Write(string s) { Lines.Add(s); }
+        }
+
+        /// <summary>A message of the error service's catalog is shown (logged) with its values filled in.</summary>
+        [Fact]
+        public void AFoundErrorMessageIsLoggedWithItsValues()
+        {
+            LogLines log = new LogLines();
+            JALRERA.Common.Log.SetLogOutput(log);
+            try
+            {
+                InService(() =>
+                {
+                    c__err_net error = c__sqdataserviceamor3.GetCurrentApplication().error;
+                    Assert.True((bool)error.definemessage(new PBString("T35-W-NOPRICE"), new PBString("Kein Preis für Artikel %1")));
+                    error.of_appwarning(error, new PBString("test"), new PBString("T35-W-NOPRICE"), new PBAny(new PBString("4711")));
+                });
+            }
+            finally { JALRERA.Common.Log.SetLogOutput(null); }
+            Assert.Contains(log.Lines, l => l.Contains("Kein Preis für Artikel 4711"));
+        }
+
         /// <summary>The Barcode request behind its licence check: a GS1 code finds the client's article by its GTIN, in detail with its packs.</summary>
         [Fact]
         public void BarcodeHandlerFindsTheArticleOfAGs1Code()
