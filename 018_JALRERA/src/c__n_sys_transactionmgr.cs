@@ -396,6 +396,11 @@ internal partial class c__n_sys_transactionmgr : c__n_sys_basemgr {
     }
     public virtual PBInt of_savedbdata(c__tr_sys atr_trans, PBString as_user, PBString as_pass) {
         PBString ls_user = PBString.DefaultValue, ls_pass = PBString.DefaultValue;
+        // Stored encoded, as of_retrievedbdata decodes what it reads.
+        c__n_sys_cryptsrv lnv_cryptsrv = (c__n_sys_cryptsrv)PBSystemFunctions.PBCheckNull(c__sqdataserviceamor3.GetCurrentApplication().gobj.of_create(this, "n_sys_CryptSrv"));
+        ls_user = lnv_cryptsrv.of_encode(as_user);
+        ls_pass = lnv_cryptsrv.of_encode(as_pass);
+        c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lnv_cryptsrv);
         c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getregistrymgr().of_registryset(is_regsection + atr_trans.of_getsection(), c__reg.entry_info1, ls_pass);
         c__sqdataserviceamor3.GetCurrentApplication().gmgr.of_getregistrymgr().of_registryset(is_regsection + atr_trans.of_getsection(), c__reg.entry_info2, ls_user);
         return (PBInt)c__const.ok;
