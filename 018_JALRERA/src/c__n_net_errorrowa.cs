@@ -11,7 +11,7 @@ internal partial class c__n_net_errorrowa : c__n_net_error
     public static PowerBuilder.PBLong constrowaerror_barcodenotdecode = new PowerBuilder.PBInt((System.Int32)(1001));
 
     [PowerBuilder.PBConstant()]
-    public static PowerBuilder.PBLong constrowaerror_nowherebarcodetyp = new PowerBuilder.PBInt((System.Int32)(1001));
+    public static PowerBuilder.PBLong constrowaerror_nowherebarcodetyp = new PowerBuilder.PBInt((System.Int32)(1007));
 
     [PowerBuilder.PBConstant()]
     public static PowerBuilder.PBLong constrowaerror_kommbelnotfound = new PowerBuilder.PBInt((System.Int32)(1002));
