@@ -186,7 +186,7 @@ internal class c__n_net_abgangsbeleg : c__n_sys
 				}
 				// Sorting brings the merged rows back into document and position order before the
 				// XML is built. Requisition rows and issue rows come from separate retrieves.
-				lds_komdetail.SetSort("S2710KPO_ABG A, S2710KPO.POS A");
+				lds_komdetail.SetSort("ABG A, POS A");
 				lds_komdetail.Sort();
 				ll_pos = lds_komdetail.RowCount();
 				// If the retrieves found no rows, ls_return stays empty and no XML is built. An

@@ -160,14 +160,15 @@ Public Class OrdersTests
 
     <Fact>
     Public Sub AbgangspositionAnswersThePickingAndTheIssueLines()
-        OrdersRun.Sql("DELETE FROM s2710kpo WHERE abg = 'T16A3'; DELETE FROM s2700kko WHERE abg = 'T16A3'; DELETE FROM s2810apo WHERE abg = 'T16B1'; DELETE FROM s2800ako WHERE abg = 'T16B1'")
+        OrdersRun.Sql("DELETE FROM s2710kpo WHERE abg IN ('T16A3', 'T16A4'); DELETE FROM s2700kko WHERE abg = 'T16A3'; DELETE FROM s2810apo WHERE abg IN ('T16B1', 'T16A4'); DELETE FROM s2800ako WHERE abg = 'T16B1'")
         OrdersRun.Sql("INSERT INTO s2700kko (abg, mze, afs, dattermin, status) VALUES ('T16A3', 1601, 1601, '2026-12-16', 2); INSERT INTO s2800ako VALUES ('T16B1', 1601, 16, 1601, '2026-12-17', 4)")
-        OrdersRun.Sql("INSERT INTO s2710kpo (abg, pos, anf, anfpos, art, menge, lagfak, mengenach) VALUES ('T16A3', 1, '165003', 1, 100, 2, 10, 0), ('T16A3', 2, '165003', 2, 101, 3, 1, 1)")
-        OrdersRun.Sql("INSERT INTO s2810apo (abg, pos, anf, anfpos, art, menge, mengenach, lagfak) VALUES ('T16B1', 1, '165004', 1, 102, 4, 0, 5)")
+        OrdersRun.Sql("INSERT INTO s2710kpo (abg, pos, anf, anfpos, art, menge, lagfak, mengenach) VALUES ('T16A3', 1, '165003', 1, 100, 2, 10, 0), ('T16A3', 2, '165003', 2, 101, 3, 1, 1), ('T16A4', 2, '165005', 2, 103, 1, 1, 0)")
+        OrdersRun.Sql("INSERT INTO s2810apo (abg, pos, anf, anfpos, art, menge, mengenach, lagfak) VALUES ('T16B1', 1, '165004', 1, 102, 4, 0, 5), ('T16A4', 1, '165005', 1, 104, 1, 0, 1)")
         Using run As New OrdersRun()
             Dim lines = Function(answer As XElement) answer...<Abgangsposition>.Select(Function(a) a.<Abgangsbelegposition>.Value & ":" & a.<Anfordernummer>.Value & ":" & a.<Menge>.Value & ":" & a.<Status>.Value).ToArray()
             Assert.Equal({"1:165003:20:2", "2:165003:3:2"}, lines(run.Post("muse", "Abgangsposition", False, "Abgangsbelegnummer", "T16A3")))
             Assert.Equal({"1:165004:20:4"}, lines(run.Post("muse", "Abgangsposition", False, "Abgangsbelegnummer", "T16B1", "Abgangsbelegposition", "1")))
+            Assert.Equal({"1", "2"}, run.Post("muse", "Abgangsposition", False, "Abgangsbelegnummer", "T16A4")...<Abgangsbelegposition>.Select(Function(p) p.Value))
         End Using
     End Sub
 
