@@ -305,11 +305,11 @@ internal partial class c__n_mwi_preisfmgr_abgang : c__n_sys_basemgr
 					ll_prf = lds_s6612prf.of_find((PBString)"PRF = " + PBSystemFunctions.String(of_getfakturaprofil(an_preisfini)));
 					if(ll_prf > (PBLong)(new PBInt(0)))
 					{
-						// Only profiles with TRAEGER 0 take UNIABG from the article; ls_tax is
+						// Only profiles with TRAEGER 0 take the article's own tax code; ls_tax is
 						// still empty otherwise, so the TAXVK and input fallbacks follow.
 						if(lds_s6612prf.GetItemNumber(ll_prf, (PBString)"TRAEGER") == (PBDouble)(new PBInt(0)))
 						{
-							ls_tax = PBSystemFunctions.String(lds_s1000art.of_getartikelvalue(an_preisfini.il_artikel, an_preisfini.il_mandant, (PBString)"UNIABG"));
+							ls_tax = PBSystemFunctions.String(lds_s1000art.of_getartikelvalue(an_preisfini.il_artikel, an_preisfini.il_mandant, (PBString)"Tax"));
 						}
 						if(lnv_stringsrv.of_isempty(ls_tax))
 						{

@@ -4,7 +4,7 @@ Imports JALRERA.DataChannel.Common
 ''' <summary>
 ''' The BRIRIRA add-on as the data channel's host creates it (InitDB on an ini of the test database Z15T, which
 ''' .ci/run sets up), answering requests through MessageReceived. The master data it caches at the start go in first
-''' (client T15, partner P15, house HT21 with its invoicing profile, tax key 15); Execute puts the tests' own rows in.
+''' (client T15, partner P15, houses HT21 and HT22 with their invoicing profiles, tax key 15); Execute puts the tests' own rows in.
 ''' </summary>
 Public Class AddOnFixture
     Implements IDisposable
@@ -21,6 +21,9 @@ Public Class AddOnFixture
                 "INSERT INTO s6610hau (hau, abbr, des) VALUES (1521, 'HT21', 'Haus') ON CONFLICT DO NOTHING",
                 "INSERT INTO s6611ham (hau, mze, prf) VALUES (1521, 1515, 1521) ON CONFLICT DO NOTHING",
                 "INSERT INTO s6612prf (prf, preissys) VALUES (1521, 2) ON CONFLICT DO NOTHING",
+                "INSERT INTO s6610hau (hau, abbr, des) VALUES (1522, 'HT22', 'Haus 22') ON CONFLICT DO NOTHING",
+                "INSERT INTO s6611ham (hau, mze, prf) VALUES (1522, 1515, 1522) ON CONFLICT DO NOTHING",
+                "INSERT INTO s6612prf (prf, preissys, traeger) VALUES (1522, 2, 0) ON CONFLICT DO NOTHING",
                 "INSERT INTO x8023tax (tax, taxvk) VALUES ('15', '15') ON CONFLICT DO NOTHING",
                 "INSERT INTO x8028tad VALUES ('15', '2020-01-01', '2099-12-31', 19) ON CONFLICT DO NOTHING")
         Assert.Equal(1L, AddOn.InitDB(m_ini, "Database"))

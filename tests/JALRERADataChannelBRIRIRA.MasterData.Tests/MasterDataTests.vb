@@ -175,4 +175,24 @@ Public Class MasterDataTests
         Assert.Equal({"1.75", "2.5", "0.16"}, a...<PreisExklMwst>.Select(Function(p) p.Value))
         Assert.Equal("2.975", a...<PreisInklMwst>(1).Value)
     End Sub
+
+    ''' <summary>At the house HT22, whose invoicing profile has TRAEGER 0, gross adds the rate of the article's own tax key 16,
+    ''' not that of the key's sale variant 15.</summary>
+    <Fact>
+    Public Sub TaxOfAProfileWithTraegerZeroIsTheArticles()
+        AddOnFixture.Execute("DELETE FROM s1000art WHERE art = 1524", "DELETE FROM s1005arm WHERE art = 1524", "DELETE FROM s1010fvk WHERE art = 1524",
+                             "INSERT INTO s1000art (art, artbez, tax) VALUES (1524, 'D', 16)", "INSERT INTO s1005arm (art, mze, sta) VALUES (1524, 1515, 1515)",
+                             "INSERT INTO s1010fvk VALUES (1524, '2020-01-01', '2099-12-31', 2, 2.1)",
+                             "INSERT INTO x8023tax (tax, taxvk) VALUES ('16', '15') ON CONFLICT DO NOTHING",
+                             "INSERT INTO x8028tad VALUES ('16', '2020-01-01', '2099-12-31', 7) ON CONFLICT DO NOTHING")
+        Dim req = <Request><Type>GetVerrechnungspreise</Type>
+                      <ID><Key>Lieferstelle</Key><Value>T15</Value></ID><ID><Key>Haus</Key><Value>HT22</Value></ID>
+                      <Data><Artikel><IntArtNr>1524</IntArtNr></Artikel></Data>
+                  </Request>
+        Dim doc As New XmlDocument()
+        doc.LoadXml(req.ToString())
+        Dim partner As New CommunicationDataItem() With {.type = CommunicationDataType.ORBIS, .name = "T"}
+        partner.AddPartnerID("T")
+        Assert.Equal("2.14", XElement.Parse(f.AddOn.MessageReceived(doc, partner))...<PreisInklMwst>.Single().Value)
+    End Sub
 End Class
