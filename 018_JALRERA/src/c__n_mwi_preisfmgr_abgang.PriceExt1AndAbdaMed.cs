@@ -450,14 +450,17 @@ using Sybase.PowerBuilder;
                         c__sqdataserviceamor3.GetCurrentApplication().gobj.of_destroy(lds_konditionmatrix);
                     }//if
                 }//if
-                // Mode 1 reports price code 6 and any other mode reports 7. A caller that passes a
-                // non-zero al_preisfind skips the lookup above, so surcharge and discount stay 0.
+                // Mode 1 reads the official purchase price and reports price code 6, any other mode
+                // reads the official sale price and reports 7. A caller that passes a non-zero
+                // al_preisfind skips the lookup above, so surcharge and discount stay 0.
                 if (((PBBoolean) (al_preisfind == new PBInt(1))))
                 {
+                    ll_return = of_getpreisabdamed_apoek(an_preisini, ab_intern, ref ad_preis);
                     al_preiskennz = new PBInt(6);
                 }
                 else
                 {
+                    ll_return = of_getpreisabdamed_apovk(an_preisini, ab_intern, ref ad_preis);
                     al_preiskennz = new PBInt(7);
                 }//if
                 if (((PBBoolean) (ll_return == c__const.ok)))
