@@ -241,7 +241,7 @@ if( (ib_lieartnumlogic) )
 ab_perartnum_ok = of_fillstructperartnum_2_832189360( ll_row, ref lstr_ocidata ) == c__const.ok;
 }
 
-if( (ab_perartnum_ok) )
+if( !(ab_perartnum_ok) )
 {
 of_fillstructpergroup_2_832189360( ll_row, ref lstr_ocidata );
 }

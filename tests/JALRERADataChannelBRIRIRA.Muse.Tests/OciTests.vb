@@ -35,4 +35,27 @@ Public Class OciTests
       Assert.Contains(bes & "X", answer)
     End SyncLock
   End Sub
+
+  ''' <summary>A profile without supplier article numbers finds the article of a position through its material group and tax code.</summary>
+  <Fact>
+  Public Sub AProfileWithoutArticleNumbersFindsTheArticlesByTheMaterialGroupMap()
+    SyncLock MuseHandlerTests.Lock
+      Dim service = MuseHandlerTests.Service()
+      Dim bes = "B17-GRP-" & CInt(MuseHandlerTests.Sql("SELECT COUNT(*) + 1 FROM s2420bek"))
+      For Each row In {"s8040prf (prf, mze, dtint2) VALUES (1702, 1701, 0)", "s1200lie (lie, des) VALUES (1702, 'Lieferant 1702')", "s1207lrm (lie, mze, ociprf) VALUES (1702, 1701, 1702)",
+                       "s1000art (art, artnum, artcod) VALUES (17001, 'A-17001', 'NaCl 0,9%')", "s1005arm (art, mze) VALUES (17001, 1701)", "s1000art (art, artnum, artcod) VALUES (17002, 'A-17002', 'Spritze 10 ml')", "s1005arm (art, mze) VALUES (17002, 1701)",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1702, 8, 1, 'NEW_ITEM-VENDORMAT', 's6026alu.lieartnum')",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1702, 8, 2, 'NEW_ITEM-MATGROUP', 'Warengruppe')",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1702, 8, 3, 'NEW_ITEM-CUST_FIELD1', 'Steuerkennzeichen')",
+                       "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1702, 8, 4, 'NEW_ITEM-QUANTITY', 's2405bvp.menge')",
+                       "s8050var (prf, defkennz, sno, dtint1, dtch1, dtch2) VALUES (1702, 6, 1, 17001, 'G1', 'A')"}
+        MuseHandlerTests.Sql("INSERT INTO " & row & " ON CONFLICT DO NOTHING")
+      Next
+      MuseHandlerTests.Sql("INSERT INTO s2420bek (bes, mze, lie, afs, datbel, status, cur) VALUES (?, 1701, 1702, 1701, now(), 1, 'EUR')", bes)
+      Dim order = "<Request><Type>OciOrder</Type><Notify>True</Notify><ID><Key>ORDERID</Key><Value>" & bes & "</Value></ID><Data>" &
+                  "<Position><NEW_ITEM-VENDORMAT>K-1</NEW_ITEM-VENDORMAT><NEW_ITEM-MATGROUP>G1</NEW_ITEM-MATGROUP><NEW_ITEM-CUST_FIELD1>A</NEW_ITEM-CUST_FIELD1><NEW_ITEM-QUANTITY>2</NEW_ITEM-QUANTITY></Position></Data></Request>"
+      Assert.Contains("<Return>1</Return>", service.of_ocibestellung(order))
+      Assert.Equal("17001", CStr(MuseHandlerTests.Sql("SELECT string_agg(art::text, ' ' ORDER BY pos) FROM s2425bep WHERE bes = ?", bes)))
+    End SyncLock
+  End Sub
 End Class
