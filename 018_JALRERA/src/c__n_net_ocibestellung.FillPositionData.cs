@@ -199,11 +199,11 @@ internal partial class c__n_net_ocibestellung : c__n_sys
                 }
                 ((c__n_net_ocibestellung.c__str_ocidata)(PBObject)astr_posdata).l_nachbearb = (PBLong)new PBInt(1);
             }
-            // The filter is cleared only on this path. When no mapping was found, the wildcard
-            // filter and sort remain on ids_ocigrpmap_6.
-            ids_ocigrpmap_6.SetFilter((PBString)((PBString)""));
-            ids_ocigrpmap_6.Filter();
         }
+        // The filter is cleared on both paths, so the next position's exact search sees every
+        // row again. The wildcard sort remains on ids_ocigrpmap_6.
+        ids_ocigrpmap_6.SetFilter((PBString)((PBString)""));
+        ids_ocigrpmap_6.Filter();
         return ll_return;
     }
     /// <summary>

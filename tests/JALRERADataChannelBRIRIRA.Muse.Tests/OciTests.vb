@@ -36,7 +36,10 @@ Public Class OciTests
     End SyncLock
   End Sub
 
-  ''' <summary>A profile without supplier article numbers finds the article of a position through its material group and tax code.</summary>
+  ''' <summary>
+  ''' A profile without supplier article numbers finds the article of a position through its material group and tax code,
+  ''' also after a position that the map does not name (which gets no line and an error message).
+  ''' </summary>
   <Fact>
   Public Sub AProfileWithoutArticleNumbersFindsTheArticlesByTheMaterialGroupMap()
     SyncLock MuseHandlerTests.Lock
@@ -48,14 +51,15 @@ Public Class OciTests
                        "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1702, 8, 2, 'NEW_ITEM-MATGROUP', 'Warengruppe')",
                        "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1702, 8, 3, 'NEW_ITEM-CUST_FIELD1', 'Steuerkennzeichen')",
                        "s8050var (prf, defkennz, sno, dtch1, dtch2) VALUES (1702, 8, 4, 'NEW_ITEM-QUANTITY', 's2405bvp.menge')",
-                       "s8050var (prf, defkennz, sno, dtint1, dtch1, dtch2) VALUES (1702, 6, 1, 17001, 'G1', 'A')"}
+                       "s8050var (prf, defkennz, sno, dtint1, dtch1, dtch2) VALUES (1702, 6, 1, 17001, 'G1', 'A')", "s8050var (prf, defkennz, sno, dtint1, dtch1, dtch2) VALUES (1702, 6, 2, 17002, 'G2', 'B')"}
         MuseHandlerTests.Sql("INSERT INTO " & row & " ON CONFLICT DO NOTHING")
       Next
       MuseHandlerTests.Sql("INSERT INTO s2420bek (bes, mze, lie, afs, datbel, status, cur) VALUES (?, 1701, 1702, 1701, now(), 1, 'EUR')", bes)
+      Dim position = "<Position><NEW_ITEM-VENDORMAT>K-1</NEW_ITEM-VENDORMAT><NEW_ITEM-MATGROUP>{0}</NEW_ITEM-MATGROUP><NEW_ITEM-CUST_FIELD1>{1}</NEW_ITEM-CUST_FIELD1><NEW_ITEM-QUANTITY>2</NEW_ITEM-QUANTITY></Position>"
       Dim order = "<Request><Type>OciOrder</Type><Notify>True</Notify><ID><Key>ORDERID</Key><Value>" & bes & "</Value></ID><Data>" &
-                  "<Position><NEW_ITEM-VENDORMAT>K-1</NEW_ITEM-VENDORMAT><NEW_ITEM-MATGROUP>G1</NEW_ITEM-MATGROUP><NEW_ITEM-CUST_FIELD1>A</NEW_ITEM-CUST_FIELD1><NEW_ITEM-QUANTITY>2</NEW_ITEM-QUANTITY></Position></Data></Request>"
-      Assert.Contains("<Return>1</Return>", service.of_ocibestellung(order))
-      Assert.Equal("17001", CStr(MuseHandlerTests.Sql("SELECT string_agg(art::text, ' ' ORDER BY pos) FROM s2425bep WHERE bes = ?", bes)))
+                  String.Format(position, "G1", "A") & String.Format(position, "G9", "A") & String.Format(position, "G2", "B") & "</Data></Request>"
+      Assert.Contains("Der Artikel mit der internen Nummer", service.of_ocibestellung(order))
+      Assert.Equal("17001 17002", CStr(MuseHandlerTests.Sql("SELECT string_agg(art::text, ' ' ORDER BY pos) FROM s2425bep WHERE bes = ?", bes)))
     End SyncLock
   End Sub
 End Class
