@@ -91,10 +91,10 @@ internal partial class c__ds_sys_textobjects : c__ds_sys_base {
         // being appended. A missing id is not an error here and just means a fresh insert.
         li_rc = this.of_findtextbyid(as_id);
         if ((bool)(li_rc == c__const.ok)) {
-            // Only the first row's status decides the branch. Unchanged rows go to the Filter
-            // buffer, and rows already edited are discarded.
+            // Only the first row's status decides the branch. Unchanged rows go to the Delete
+            // buffer, so the next update deletes them, and rows already edited are discarded.
             if ((bool)(this.GetItemStatus(1, 0, Sybase.PowerBuilder.PBDWBuffer.Primary) == Sybase.PowerBuilder.PBDWItemStatus.NotModified)) {
-                this.RowsMove(1, this.RowCount(), Sybase.PowerBuilder.PBDWBuffer.Primary, (Sybase.PowerBuilder.IPBDataStore)(c__ds_sys_textobjects)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)this), 1, Sybase.PowerBuilder.PBDWBuffer.Filter);
+                this.RowsMove(1, this.RowCount(), Sybase.PowerBuilder.PBDWBuffer.Primary, (Sybase.PowerBuilder.IPBDataStore)(c__ds_sys_textobjects)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)this), 1, Sybase.PowerBuilder.PBDWBuffer.Delete);
             }
             else {
                 this.RowsDiscard(1, this.RowCount(), Sybase.PowerBuilder.PBDWBuffer.Primary);
@@ -216,7 +216,7 @@ internal partial class c__ds_sys_textobjects : c__ds_sys_base {
         ll_rc = this.of_findtextbyid(as_id);
         if ((bool)(ll_rc == c__const.ok)) {
             if ((bool)(this.GetItemStatus(1, 0, Sybase.PowerBuilder.PBDWBuffer.Primary) == Sybase.PowerBuilder.PBDWItemStatus.NotModified)) {
-                this.RowsMove(1, this.RowCount(), Sybase.PowerBuilder.PBDWBuffer.Primary, (Sybase.PowerBuilder.IPBDataStore)(c__ds_sys_textobjects)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)this), 1, Sybase.PowerBuilder.PBDWBuffer.Filter);
+                this.RowsMove(1, this.RowCount(), Sybase.PowerBuilder.PBDWBuffer.Primary, (Sybase.PowerBuilder.IPBDataStore)(c__ds_sys_textobjects)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull((Sybase.PowerBuilder.PBPowerObject)this), 1, Sybase.PowerBuilder.PBDWBuffer.Delete);
             }
             else {
                 this.RowsDiscard(1, this.RowCount(), Sybase.PowerBuilder.PBDWBuffer.Primary);
