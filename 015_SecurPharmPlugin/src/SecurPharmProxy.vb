@@ -140,7 +140,12 @@ Public Class SecurPharmProxy
     End Sub
 
     Private Sub ProcessNotifications()
-        For Each config As SecurPharmConfig In m_configList
+        ' A certificate download replaces entries of the list meanwhile.
+        Dim configs As SecurPharmConfig()
+        SyncLock m_configList
+            configs = m_configList.ToArray()
+        End SyncLock
+        For Each config As SecurPharmConfig In configs
 
             JALRERA.Common.Log.Info("SecurPharm: Abruf von Notifications für Mandant '" & config.Client & "'.")
 
@@ -214,7 +219,10 @@ Public Class SecurPharmProxy
     Private Sub RefreshHandlingMessage(Optional saveToDB As Boolean = True)
         ' Abruf nur über den ersten Mandanten möglich
         Dim service As New SecurPharmService
-        Dim config = m_configList.FirstOrDefault
+        Dim config As SecurPharmConfig
+        SyncLock m_configList
+            config = m_configList.FirstOrDefault
+        End SyncLock
 
         Try
             If Not config Is Nothing Then
@@ -317,7 +325,10 @@ Public Class SecurPharmProxy
                     xDocResponse.Add(New XElement(XName.Get("Response"), New XElement("SPPID", xDocRequ.Elements(XName.Get("Notification")).FirstOrDefault().Elements(XName.Get("SPPID")).FirstOrDefault().Value), New XElement("Status", "{0}"), New XElement("Msg", "{1}")))
 
                     If m_db.Notification(request, xmlNodeRequestRoot, parsingError) Then
-                        Dim config = m_configList.Find(Function(x) x.ClientId = request.ClientId)
+                        Dim config As SecurPharmConfig
+                        SyncLock m_configList
+                            config = m_configList.Find(Function(x) x.ClientId = request.ClientId)
+                        End SyncLock
 
                         If Not IsNothing(config) AndAlso String.IsNullOrEmpty(config.CertificateErrorMsg) Then
                             request.Origin = xmlNodeRequestRoot.Name
@@ -1042,12 +1053,14 @@ Public Class SecurPharmProxy
 
             If service.DownloadCertificate(config) Then
 
-                Dim c = m_configList.Find(Function(x) x.Id = config.Id)
-                If Not IsNothing(c) Then m_configList.Remove(c)
+                SyncLock m_configList
+                    Dim c = m_configList.Find(Function(x) x.Id = config.Id)
+                    If Not IsNothing(c) Then m_configList.Remove(c)
 
-                config.InitCertificate()
+                    config.InitCertificate()
 
-                m_configList.Add(config)
+                    m_configList.Add(config)
+                End SyncLock
 
             Else
                 successful = False

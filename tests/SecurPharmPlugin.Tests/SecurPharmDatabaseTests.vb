@@ -138,6 +138,20 @@ Public Class SecurPharmDatabaseTests
         Assert.Equal("SP-001", DbPluginHost.Exec("SELECT code FROM s9650spp WHERE sppid = " & (id + 1)))
     End Sub
 
+    ''' <summary>Certificate downloads for the profile while the cached-notification pass goes over the profiles.</summary>
+    <Fact>
+    Public Sub NgdaCertificate_RepeatedDuringTheCachedNotificationPass_ThePassGoesOn()
+        Dim until = Date.Now.AddSeconds(10)
+        While Date.Now < until
+            Assert.Equal("true", m_host.Send(<NGDA_Certificate><Id>1</Id><Client>Apotheke Test</Client><ClientId>7</ClientId>
+                                                 <CertificateServer><%= m_host.ServerUrl %></CertificateServer><CertificateId><%= PluginHost.CertificateId %></CertificateId>
+                                                 <CertificateTAN><%= PluginHost.CertificateTan %></CertificateTAN></NGDA_Certificate>).<Return>.<Status>.Value)
+        End While
+        Dim id = 800000 + New Random().Next(90000)
+        DbPluginHost.Exec(String.Format("INSERT INTO s9650spp (sppid, transclient, mze, ppn, pzn, datverch, chades, serialno, actioncode, status) VALUES ({0}, '{1}', 7, '110123456779', '01234567', '281231', 'LOT-A1', 'SN1000002', 2, 0)", id, Guid.NewGuid()))
+        Assert.Equal(1, CInt(WaitStatus(id)))
+    End Sub
+
     ''' <summary>Waits until the plugin's start has stored the profile's certificate file (SaveCertificate); its archive id.</summary>
     Private Shared Function ArchivedCertificate() As Integer
         For i = 1 To 60
