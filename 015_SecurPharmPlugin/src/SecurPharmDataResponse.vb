@@ -1,8 +1,8 @@
 Imports System.Net
 
 ''' <summary>
-''' Response of one verification or decommission call. Dates, Guids and the PZN each have a String
-''' twin that converts from the wire format on set.
+''' Response of one verification or decommission call. Dates and Guids each have a String twin
+''' that converts from the wire format on set; the PZN's twin keeps the text.
 ''' </summary>
 Public Class SecurPharmDataResponse
 
@@ -328,30 +328,29 @@ Public Class SecurPharmDataResponse
         End Set
     End Property
 
-    Private m_Pzn As Integer
-    Public Property Pzn() As Integer
+    Private m_Pzn As String
+    Public Property Pzn() As String
         Get
             Return m_Pzn
         End Get
-        Set(value As Integer)
+        Set(value As String)
             m_Pzn =value
         End Set
     End Property
 
     Public Property Pzn_String() As String
         Get
-            Return m_Pzn.ToString()
+            Return m_Pzn
         End Get
         Set(value As String)
             If String.IsNullOrEmpty(value) Then
                 ' Empty input is stored as 0, which the getter then returns as "0".
-                m_Pzn = 0
+                m_Pzn = "0"
                 Return
             End If
 
-            ' Stored as an integer, so leading zeros are lost. "01234567" is read back as
-            ' "1234567". Non-numeric text or values above Int32.MaxValue throw.
-            m_Pzn = Convert.ToInt32(value)
+            ' Stored as text, so the leading zero of "01234567" stays.
+            m_Pzn = value
         End Set
     End Property
 

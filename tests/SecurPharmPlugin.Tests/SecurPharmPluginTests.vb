@@ -92,7 +92,7 @@ Public Class SecurPharmPluginTests
         Dim service = Me.Service()
         Dim verify As New SecurPharmDataResponse
         Assert.True(service.SecurPharm(Pack("VERIFY", "SN1000002"), verify))
-        Assert.Equal({"SP-001", "ACTIVE"}, {verify.CodeRueckmeldung, verify.Status})
+        Assert.Equal({"SP-001", "ACTIVE", "01234567"}, {verify.CodeRueckmeldung, verify.Status, verify.Pzn_String})
 
         Dim dispense As New SecurPharmDataResponse
         Assert.True(service.SecurPharm(Pack("DISPENSE", "SN1000002"), dispense))
