@@ -86,7 +86,11 @@ Public Class SolraroHandler
             Return False
         Finally
             If client IsNot Nothing Then
-                client.Close()
+                Try
+                    client.Close()
+                Catch ex As Exception
+
+                End Try
             End If
         End Try
     End Function

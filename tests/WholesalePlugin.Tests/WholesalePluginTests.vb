@@ -39,6 +39,14 @@ Public Class WholesalePluginTests
     End Sub
 
     <Fact>
+    Public Sub Ping_Solraro_AnswersWithTheConnectionError()
+        ' Mono's WCF can't open the Solraro channel (see README): the ping answers that error, not the close's.
+        Dim r = m_host.Send(<Request><Type>Ping</Type><PartnerType>solraro</PartnerType></Request>)
+        Assert.Equal("Error", r.<Result>.Value)
+        Assert.NotEmpty(r.<ErrorDetail>.Value.Trim())
+    End Sub
+
+    <Fact>
     Public Sub Bestandsabfrage_TwoArticlesAndAnUnknownOne()
         Dim r = m_host.Send(<Request><Type>Bestandsabfrage</Type><PartnerType>msv3</PartnerType><Srv>1</Srv>
                                 <%= Pos("01234567", "5.0000") %><%= Pos("02345678", "4.0000") %><%= Pos("09999999", "1.0000") %>
