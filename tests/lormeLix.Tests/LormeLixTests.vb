@@ -37,6 +37,10 @@ Public Class LormeLixTests
             Assert.Contains("Arzneimitteldatenbank", first)
             Assert.Equal(first, AmdbSiteHost.ThroughProxy(port, "/"))
             Assert.Contains("<Feld Name=""pzn"">0815</Feld>", AmdbSiteHost.ThroughProxy(port, "/suche", "pzn=0815"))
+            ' The site's error status reaches the client with its page.
+            Dim notFound = Assert.Throws(Of Net.WebException)(Function() AmdbSiteHost.ThroughProxy(port, "/fehlt"))
+            Assert.Equal(Net.WebExceptionStatus.ProtocolError, notFound.Status)
+            Assert.Equal(Net.HttpStatusCode.NotFound, CType(notFound.Response, Net.HttpWebResponse).StatusCode)
             ' Enter ends the program.
             p.StandardInput.WriteLine()
             Assert.True(p.WaitForExit(20000))

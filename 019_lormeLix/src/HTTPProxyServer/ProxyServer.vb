@@ -530,6 +530,7 @@ Namespace HTTPProxyServer
        Log.Exception(exWeb.InnerException)
 
       End If
+      webResponse = DirectCast(exWeb.Response, HttpWebResponse)
      Finally
       If Server.ActivateLogging Then
        Log.InfoFormat("BelriNex: End: GetResponse(LF):{0}", remoteUri)
