@@ -697,7 +697,7 @@ Public Class RowaProxy
 
             Re_ConnectRowa()
 
-            If Not Me.m_workingOnTmpFiles Then
+            If Not Me.m_workingOnTmpFiles AndAlso Directory.Exists(Me.m_tmpPath) Then
                 SendTmpFiles()
             End If
 
@@ -715,37 +715,41 @@ Public Class RowaProxy
 
         For Each strFilePath As String In System.IO.Directory.GetFiles(Me.m_tmpPath, "*.rowa")
 
-            renameTheFile = False
-            strFileContentTmp = ""
+            Try
+                renameTheFile = False
+                strFileContentTmp = ""
 
-            strFileContentTmp = My.Computer.FileSystem.ReadAllText(strFilePath)
+                strFileContentTmp = My.Computer.FileSystem.ReadAllText(strFilePath)
 
-            Me.SendToZentenorService(strFileContentTmp.ToString, response, statusDesc)
+                Me.SendToZentenorService(strFileContentTmp.ToString, response, statusDesc)
 
-            Dim sendedType As String = XDocument.Parse(strFileContentTmp).Root.Element("Type").Value()
+                Dim sendedType As String = XDocument.Parse(strFileContentTmp).Root.Element("Type").Value()
 
-            Dim ret As Integer = Me.RequestOK(sendedType, response)
-            If ret = RET_NOK Then
-                Log.ErrorFormat("RowaProxy: Die bereits zwischengespeicherte Nachricht {0} konnte erneut nicht an das ZENTENOR-Service {1} versendet oder von diesem verarbeitet werden. Versandstatus: {2}", strFilePath, GetZENTENORServiceURL, statusDesc)
-            ElseIf ret = RET_RENAMEFILE Then
-                renameTheFile = True
-            Else
-                Try
-                    My.Computer.FileSystem.DeleteFile(strFilePath)
-                Catch ex As Exception
+                Dim ret As Integer = Me.RequestOK(sendedType, response)
+                If ret = RET_NOK Then
+                    Log.ErrorFormat("RowaProxy: Die bereits zwischengespeicherte Nachricht {0} konnte erneut nicht an das ZENTENOR-Service {1} versendet oder von diesem verarbeitet werden. Versandstatus: {2}", strFilePath, GetZENTENORServiceURL, statusDesc)
+                ElseIf ret = RET_RENAMEFILE Then
                     renameTheFile = True
-                    Log.ErrorFormat("RowaProxy: Die Datei {0} wurde an das ZENTENOR-Service gesendet, konnte aber nicht gelöscht werden: {1}", strFilePath, ex.Message)
-                End Try
-            End If
-            If renameTheFile Then
-                Try
-                    Dim strFileName As String = Path.GetFileName(strFilePath)
-                    My.Computer.FileSystem.RenameFile(strFilePath, strFileName & "_sended")
-                Catch ex As Exception
-                    renameTheFile = True
-                    Log.ErrorFormat("RowaProxy: Umbennung der Datei {0} fehlgeschlagen: {1}", strFilePath, ex.Message)
-                End Try
-            End If
+                Else
+                    Try
+                        My.Computer.FileSystem.DeleteFile(strFilePath)
+                    Catch ex As Exception
+                        renameTheFile = True
+                        Log.ErrorFormat("RowaProxy: Die Datei {0} wurde an das ZENTENOR-Service gesendet, konnte aber nicht gelöscht werden: {1}", strFilePath, ex.Message)
+                    End Try
+                End If
+                If renameTheFile Then
+                    Try
+                        Dim strFileName As String = Path.GetFileName(strFilePath)
+                        My.Computer.FileSystem.RenameFile(strFilePath, strFileName & "_sended")
+                    Catch ex As Exception
+                        renameTheFile = True
+                        Log.ErrorFormat("RowaProxy: Umbennung der Datei {0} fehlgeschlagen: {1}", strFilePath, ex.Message)
+                    End Try
+                End If
+            Catch ex As Exception
+                Log.ErrorFormat("RowaProxy: Die zwischengespeicherte Nachricht {0} konnte nicht verarbeitet werden: {1}", strFilePath, ex.Message)
+            End Try
         Next
 
         Me.m_workingOnTmpFiles = False

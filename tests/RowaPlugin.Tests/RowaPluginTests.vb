@@ -157,6 +157,22 @@ Public Class RowaPluginTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BufferedMessages_AnswerNotXml_IsKept_TheOthersAreSent()
+        m_host.Zentenor.Answer = Function(b) If(b.<OrderNumber>.Value = "TEXT-1", "OK", Nothing)
+        Dim text = Buffer("20260101_000003_RowaOutputRequestMessage.rowa", "TEXT-1")
+        Dim other = Buffer("20260101_000004_RowaOutputRequestMessage.rowa", "OTHER-1")
+        Try
+            Assert.True(RowaHost.WaitUntil(Function() Not File.Exists(other), 40), "the other file was not resent")
+            Assert.NotNull(m_host.Zentenor.WaitFor("RowaOutputRequestMessage", Function(b) b.<OrderNumber>.Value = "TEXT-1", 5))
+            Assert.True(File.Exists(text), "a file answered with plain text was deleted")
+            Assert.Equal("Ready", m_host.Send(<Request><Type>RowaState</Type></Request>).<State>.Value)
+        Finally
+            m_host.Zentenor.Answer = Nothing
+            File.Delete(text)
+        End Try
+    End Sub
+
     Private Function Buffer(name As String, order As String) As String
         Dim target = Path.Combine(m_host.BufferDir, name)
         File.WriteAllText(target & ".tmp", <Request><Type>RowaOutputRequestMessage</Type><OrderNumber><%= order %></OrderNumber></Request>.ToString())
