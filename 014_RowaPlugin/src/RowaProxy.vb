@@ -546,7 +546,7 @@ Public Class RowaProxy
     End Sub
 
     Private Function NotifyToFile(ByVal msgType As String, ByVal content As String, ByRef pathAndName As String) As Boolean
-        Dim strFilename As String = System.DateTime.Now.ToString("yyyyMMdd_HHmmss_") & msgType & ".rowa"
+        Dim strFilename As String = System.DateTime.Now.ToString("yyyyMMdd_HHmmss_") & Guid.NewGuid().ToString("N") & "_" & msgType & ".rowa"
 
         pathAndName = Me.m_tmpPath & "\" & strFilename
         ' speichern im Request-Datei-Verzeichnis

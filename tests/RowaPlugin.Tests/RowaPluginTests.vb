@@ -135,6 +135,24 @@ Public Class RowaPluginTests
     End Sub
 
     <Fact>
+    Public Sub PackInput_TwoPacksNotTaken_AreBufferedInTwoFiles()
+        ' Both RowaInputFinished are refused within the same second: each pack keeps its own buffer file.
+        m_host.Zentenor.Answer = Function(b) If(b.<Type>.Value <> "RowaInputFinished" OrElse Not b.<Pack>.<ArticleId>.Value.StartsWith("D-"), Nothing,
+            <Response><Return>-3</Return><ReturnMessage>Login ungueltig</ReturnMessage></Response>.ToString())
+        Dim files As String() = {}
+        Try
+            m_host.PutPack("D-1;L1;2028-01-31;|D-2;L1;2028-01-31;")
+            files = Directory.GetFiles(m_host.BufferDir, "*_RowaInputFinished.rowa")
+            Assert.Equal({"D-1", "D-2"}, files.Select(Function(f) XElement.Load(f).<Pack>.<ArticleId>.Value).OrderBy(Function(a) a).ToArray())
+        Finally
+            m_host.Zentenor.Answer = Nothing
+            For Each f In files
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BufferedMessages_RenamedOnStatus2_KeptWithoutReturn()
         m_host.Zentenor.Answer = Function(b)
                                      Select Case b.<OrderNumber>.Value
