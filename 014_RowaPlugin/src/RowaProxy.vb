@@ -718,6 +718,7 @@ Public Class RowaProxy
             Try
                 renameTheFile = False
                 strFileContentTmp = ""
+                response = ""
 
                 strFileContentTmp = My.Computer.FileSystem.ReadAllText(strFilePath)
 

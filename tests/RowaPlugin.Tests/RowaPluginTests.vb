@@ -191,6 +191,24 @@ Public Class RowaPluginTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BufferedMessages_SecondOfAPassRefusedWithError500_IsKept()
+        ' The first resend of the pass is taken, the second answered with an error status: that one stays.
+        Dim answered = 0
+        m_host.Zentenor.Status = Function(b) If(b.<OrderNumber>.Value.StartsWith("PAIR-") AndAlso Threading.Interlocked.Increment(answered) = 2, 500, 200)
+        Dim files = {Buffer("20260101_000005_RowaOutputRequestMessage.rowa", "PAIR-1"), Buffer("20260101_000006_RowaOutputRequestMessage.rowa", "PAIR-2")}
+        Try
+            Assert.True(RowaHost.WaitUntil(Function() answered >= 2 AndAlso Not files.All(AddressOf File.Exists), 40), "the files were not resent")
+            Threading.Thread.Sleep(1000)
+            Assert.Equal(1, files.Count(AddressOf File.Exists))
+        Finally
+            m_host.Zentenor.Status = Nothing
+            For Each f In files
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
     Private Function Buffer(name As String, order As String) As String
         Dim target = Path.Combine(m_host.BufferDir, name)
         File.WriteAllText(target & ".tmp", <Request><Type>RowaOutputRequestMessage</Type><OrderNumber><%= order %></OrderNumber></Request>.ToString())

@@ -1,7 +1,7 @@
 ' Test helper: the ZENTENOR service's message URL as the Rowa plugin posts to it, on a local port.
 ' Like the data channel, it serves only /ZENTENOR3Service/Message (case-sensitive, else 404).
 ' It keeps what it is sent and answers from it: a RowaInputRequest is allowed with the scan code as
-' article id, anything else is taken with Status 1, unless a test sets Answer. Down closes the
+' article id, anything else is taken with Status 1, unless a test sets Answer (and Status). Down closes the
 ' port (nothing listening), Up opens it again.
 Imports System.IO
 Imports System.Net
@@ -19,6 +19,8 @@ Public Class ZentenorListener
 
     ''' <summary>Answer for a request; Nothing gives the default answer.</summary>
     Public Property Answer As Func(Of XElement, String)
+    ''' <summary>HTTP status for a request; Nothing gives 200.</summary>
+    Public Property Status As Func(Of XElement, Integer)
     ''' <summary>Closes the port once a RowaInputRequest has been answered.</summary>
     Public Property DownAfterInputRequest As Boolean
 
@@ -61,6 +63,7 @@ Public Class ZentenorListener
                 Dim answerText = If(Answer?.Invoke(body), DefaultAnswer(body))
                 Dim bytes = Text.Encoding.UTF8.GetBytes(answerText)
                 ctx.Response.KeepAlive = False
+                ctx.Response.StatusCode = If(Status?.Invoke(body), 200)
                 ctx.Response.ContentType = "text/xml"
                 ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
                 ctx.Response.Close()
