@@ -103,21 +103,26 @@ Public Class RowaProxy
 
             XmlHelper.ChangeUserValue(xdStockRequest, Settings.String("Rowa-Plugin", "ZENTENOR Service: User", ""), Settings.String("Rowa-Plugin", "ZENTENOR Service: Pwd", ""))
 
-            SendToZentenorService(XmlHelper.ToXDocument(xdStockRequest).ToString, responsePack, statusDescription)
-            If (RequestOK(msgType, responsePack) = RET_OK AndAlso Me.InputGetHandling(responsePack, handlingZentenor, handlingMsg)) Then
-                If Not handlingZentenor = InputHandling.Rejected Then
-                    Dim xdResponse As XDocument = XDocument.Parse(responsePack)
-                    Dim articleId As String = xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("ArticleId")(0).Value
-                    Dim articleName As String = xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("ArticleName")(0).Value
-                    Dim dosageform As String = xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("DosageForm")(0).Value
+            Try
+                SendToZentenorService(XmlHelper.ToXDocument(xdStockRequest).ToString, responsePack, statusDescription)
+                If (RequestOK(msgType, responsePack) = RET_OK AndAlso Me.InputGetHandling(responsePack, handlingZentenor, handlingMsg)) Then
+                    If Not handlingZentenor = InputHandling.Rejected Then
+                        Dim xdResponse As XDocument = XDocument.Parse(responsePack)
+                        Dim articleId As String = xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("ArticleId")(0).Value
+                        Dim articleName As String = xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("ArticleName")(0).Value
+                        Dim dosageform As String = xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("DosageForm")(0).Value
 
-                    Dim Lagfak As String = xdResponse.Elements("Response").FirstOrDefault().Elements("Pack").FirstOrDefault().Elements("Lagfak").FirstOrDefault().Value & " " & xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("Uni")(0).Value
-                    Dim Verpackung As UInteger = Convert.ToUInt32(xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("Lagfak")(0).Value)
+                        Dim Lagfak As String = xdResponse.Elements("Response").FirstOrDefault().Elements("Pack").FirstOrDefault().Elements("Lagfak").FirstOrDefault().Value & " " & xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("Uni")(0).Value
+                        Dim Verpackung As UInteger = Convert.ToUInt32(xdResponse.Elements("Response")(0).Elements("Pack")(0).Elements("Lagfak")(0).Value)
 
-                    pack.SetArticleInformation(articleId, articleName, dosageform, Lagfak, Verpackung, Nothing, Nothing, False, Nothing)
-                    pack.SetPackInformation(pack.BatchNumber, "", Nothing, Verpackung, Nothing, Nothing)
+                        pack.SetArticleInformation(articleId, articleName, dosageform, Lagfak, Verpackung, Nothing, Nothing, False, Nothing)
+                        pack.SetPackInformation(pack.BatchNumber, "", Nothing, Verpackung, Nothing, Nothing)
+                    End If
                 End If
-            End If
+            Catch ex As Exception
+                handlingZentenor = InputHandling.Rejected
+                Log.ErrorFormat("RowaProxy: {0} konnte nicht verarbeitet werden: {1}", msgType, ex.Message)
+            End Try
             pack.SetHandling(handlingZentenor, handlingMsg)
         Next
         request.Finish()

@@ -91,10 +91,20 @@ Public Class RowaPluginTests
     <Fact>
     Public Sub PackInput_RefusedByTheDataChannel_IsRejected()
         ' The data channel's refusal (here: unknown user) has no Pack: the robot gets the refusal, not an error.
-        m_host.Zentenor.Answer = Function(b) If(b.<Type>.Value <> "RowaInputRequest", Nothing,
-            <Response><Return>-3</Return><ReturnMessage>Login ungueltig</ReturnMessage></Response>.ToString())
+        ' So does an answer without Pack (U-2) or not XML at all (U-3); the request is finished, U-4 is stored.
+        m_host.Zentenor.Answer = Function(b)
+                                     If b.<Type>.Value <> "RowaInputRequest" Then Return Nothing
+                                     Select Case b.<Pack>.<Scancode>.Value
+                                         Case "U-1" : Return <Response><Return>-3</Return><ReturnMessage>Login ungueltig</ReturnMessage></Response>.ToString()
+                                         Case "U-2" : Return <Response><Return><Status>1</Status><Msg/></Return></Response>.ToString()
+                                         Case "U-3" : Return "OK"
+                                     End Select
+                                     Return Nothing
+                                 End Function
         Try
             Assert.StartsWith("REJECTED Rejected", m_host.PutPack("U-1;L1;2028-01-31;"))
+            Dim answers = m_host.PutPack("U-2;L1;2028-01-31;|U-3;L1;2028-01-31;|U-4;L1;2028-01-31;").Split({" | "}, StringSplitOptions.None)
+            Assert.Equal({"REJECTED Rejected", "REJECTED Rejected", "STORED U-4"}, answers.Select(Function(a) String.Join(" ", a.Split(" "c).Take(2))).ToArray())
         Finally
             m_host.Zentenor.Answer = Nothing
         End Try
