@@ -24,6 +24,13 @@ Public Class ConsoleProcess
         AddHandler m_process.Exited, Sub(s, e) RaiseEvent Exited()
     End Sub
 
+    ''' <summary>The started program's process.</summary>
+    Public ReadOnly Property Process As Process
+        Get
+            Return m_process
+        End Get
+    End Property
+
     Public Sub Start()
         m_process.Start()
         m_process.BeginOutputReadLine()

@@ -100,6 +100,7 @@ Public Class MuseWorker
             ' "DBUPDATE" is passed as "/DBUPDATE".
             m_cp = New ConsoleProcess(Options.MuseWorkerDir, Options.MuseWorkerExePath, MuseWorkerParameter("/" + param))
             m_cp.Start()
+            m_procMuseWorker = m_cp.Process
         Catch ex As Exception
             Log.Error(ex, LogHelpers.CurrentMethodInfo(1), "")
             Return False
