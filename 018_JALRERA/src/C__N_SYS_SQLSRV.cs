@@ -1658,7 +1658,8 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 		for(li_i = new PBInt(1);li_i <= returnValue; li_i+=(PBLong)1)
 		{
 			lstr_value = (PBString)as_token[li_i];
-			if (ai_coltype == c__dw.number)
+			if (ai_coltype == c__dw.number | ai_coltype == c__dw.@decimal | ai_coltype == 
+					c__dw.@long | ai_coltype == c__dw.@ulong | ai_coltype == c__dw.real)
 			{
 				if (PBSystemFunctions.IsNumber(lstr_value))
 				{

@@ -71,7 +71,7 @@ namespace JALRERA018.Tests
             }
         }
 
-        /// <summary>Range clauses of the SQL service, run on the database: a name with an apostrophe, negated ranges.</summary>
+        /// <summary>Range clauses of the SQL service, run on the database: a name with an apostrophe, negated ranges, values on long, decimal and real columns.</summary>
         [Fact]
         public void RangeClausesQuoteAnApostropheAndANegatedRangeMatchesWhatLiesOutside()
         {
@@ -83,6 +83,10 @@ namespace JALRERA018.Tests
                 Assert.Equal("3,12", Matching("(3), (7), (12)", sql.of_whereclausefromrange(new PBString("5-10"), new PBString("x"), new PBString("number"), true)));
                 Assert.Equal("A,E", Matching("('A'), ('C'), ('Dx'), ('E')", sql.of_whereclausefromrange(new PBString("B-D"), new PBString("x"), new PBString("string"), true)));
                 Assert.Equal("C", Matching("('A'), ('C')", sql.of_whereclausefromrange(new PBString("-B"), new PBString("x"), new PBString("string"), true)));
+                foreach (PBLong type in new[] { c__dw.@long, c__dw.@decimal, c__dw.real })
+                {
+                    Assert.Equal("3,12", Matching("(3), (7), (12)", sql.of_getwhereclausefromrange(new PBString("3;12"), new PBString("x"), (PBInt)type, new PBInt(0))));
+                }
             });
         }
 
