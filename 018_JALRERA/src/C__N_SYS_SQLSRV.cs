@@ -1293,7 +1293,8 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 			}
 		}
 		else if (li_type == 
-				c__dw.number)
+				c__dw.number | li_type == c__dw.@decimal | li_type == c__dw.@long | 
+				li_type == c__dw.@ulong | li_type == c__dw.real)
 		{
 			if (PBSystemFunctions.IsNumber(as_rangenr1) & PBSystemFunctions.IsNumber(as_rangenr2))
 			{
@@ -1360,7 +1361,8 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 			}
 		}
 		else if (li_type == 
-				c__dw.number)
+				c__dw.number | li_type == c__dw.@decimal | li_type == c__dw.@long | 
+				li_type == c__dw.@ulong | li_type == c__dw.real)
 		{
 			if (PBSystemFunctions.IsNumber(as_token))
 			{
@@ -1417,7 +1419,8 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 			}
 		}
 		else if (li_type == 
-				c__dw.number)
+				c__dw.number | li_type == c__dw.@decimal | li_type == c__dw.@long | 
+				li_type == c__dw.@ulong | li_type == c__dw.real)
 		{
 			if (PBSystemFunctions.IsNumber(as_token))
 			{

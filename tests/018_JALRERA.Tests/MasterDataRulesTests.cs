@@ -71,7 +71,7 @@ namespace JALRERA018.Tests
             }
         }
 
-        /// <summary>Range clauses of the SQL service, run on the database: a name with an apostrophe, negated ranges, values on long, decimal and real columns.</summary>
+        /// <summary>Range clauses of the SQL service, run on the database: a name with an apostrophe, negated ranges, values and ranges on long, decimal and real columns.</summary>
         [Fact]
         public void RangeClausesQuoteAnApostropheAndANegatedRangeMatchesWhatLiesOutside()
         {
@@ -86,6 +86,7 @@ namespace JALRERA018.Tests
                 foreach (PBLong type in new[] { c__dw.@long, c__dw.@decimal, c__dw.real })
                 {
                     Assert.Equal("3,12", Matching("(3), (7), (12)", sql.of_getwhereclausefromrange(new PBString("3;12"), new PBString("x"), (PBInt)type, new PBInt(0))));
+                    Assert.Equal("3,7,12", Matching("(3), (7), (12)", sql.of_getwhereclausefromrange(new PBString("-3;5-8;10-"), new PBString("x"), (PBInt)type, new PBInt(0))));
                 }
             });
         }
