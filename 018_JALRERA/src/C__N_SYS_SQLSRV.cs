@@ -614,7 +614,7 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 		if (PBSystemFunctions.Lower(PBSystemFunctions.Left(as_token, new PBInt(
 				4))) == new PBString("fn::"))
 		{
-			as_zstmt = as_zstmt + new PBString(" OR ") + as_field + new PBString(" >= ") + PBSystemFunctions.Right(as_token, 
+			as_zstmt = as_zstmt + new PBString(" OR ") + as_field + (ab_opposite ? new PBString(" < ") : new PBString(" >= ")) + PBSystemFunctions.Right(as_token, 
 					PBSystemFunctions.Len(as_token) - new PBInt(4));
 			return as_zstmt;
 		}
@@ -947,7 +947,7 @@ if (!lnv_string.of_isempty(as_oldselect) & !lnv_string.of_isempty(as_whereclause
 		if (PBSystemFunctions.Lower(PBSystemFunctions.Left(as_token, new PBInt(
 				4))) == new PBString("fn::"))
 		{
-			as_zstmt = as_zstmt + new PBString(" OR ") + as_field + new PBString(" <= ") + PBSystemFunctions.Right(as_token, 
+			as_zstmt = as_zstmt + new PBString(" OR ") + as_field + (ab_opposite ? new PBString(" > ") : new PBString(" <= ")) + PBSystemFunctions.Right(as_token, 
 					PBSystemFunctions.Len(as_token) - new PBInt(4));
 			return as_zstmt;
 		}

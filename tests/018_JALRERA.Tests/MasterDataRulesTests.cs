@@ -83,6 +83,9 @@ namespace JALRERA018.Tests
                 Assert.Equal("3,12", Matching("(3), (7), (12)", sql.of_whereclausefromrange(new PBString("5-10"), new PBString("x"), new PBString("number"), true)));
                 Assert.Equal("A,E", Matching("('A'), ('C'), ('Dx'), ('E')", sql.of_whereclausefromrange(new PBString("B-D"), new PBString("x"), new PBString("string"), true)));
                 Assert.Equal("C", Matching("('A'), ('C')", sql.of_whereclausefromrange(new PBString("-B"), new PBString("x"), new PBString("string"), true)));
+                Assert.Equal("A", Matching("('A'), ('B'), ('Bx'), ('C')", sql.of_whereclausefromrange(new PBString("B-"), new PBString("x"), new PBString("string"), true)));
+                Assert.Equal("3", Matching("(3), (7), (12)", sql.of_whereclausefromrange(new PBString("fn::5-"), new PBString("x"), new PBString("number"), true)));
+                Assert.Equal("7,12", Matching("(3), (7), (12)", sql.of_whereclausefromrange(new PBString("-fn::5"), new PBString("x"), new PBString("number"), true)));
                 foreach (PBLong type in new[] { c__dw.@long, c__dw.@decimal, c__dw.real })
                 {
                     Assert.Equal("3,12", Matching("(3), (7), (12)", sql.of_getwhereclausefromrange(new PBString("3;12"), new PBString("x"), (PBInt)type, new PBInt(0))));
