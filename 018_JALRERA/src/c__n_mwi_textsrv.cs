@@ -594,7 +594,7 @@ internal partial class c__n_mwi_textsrv : c__n_sys_basesrv
 
   /// <summary>
   /// With ab_owntransaction false, the caller owns the transaction: nothing is committed or rolled
-  /// back here, and the raw save status is returned.
+  /// back here, and the raw save status (error when the delete fails) is returned.
   /// </summary>
   public virtual PBLong of_deletetextforid(PBString as_textid, PBBoolean ab_owntransaction)
   {
@@ -613,6 +613,10 @@ internal partial class c__n_mwi_textsrv : c__n_sys_basesrv
     if ((bool)(ids_textobjects.of_deletetextforid(as_textid) == c__const.ok))
     {
       ll_return = ids_textobjects.ue_save();
+    }
+    else
+    {
+      ll_return = c__const.error;
     }
     if ((bool)ab_owntransaction)
     {
