@@ -112,11 +112,11 @@ Public Class SolraroHandler
 
         SyncLock (m_sIniFile)
             ReadSettingsFromIni()
-            Dim Details = String.Format(xSolraRoConfDetailsSetup.ToString(), "Bestandsabfrage", m_sUsernameBestand, m_sPwdBestand, m_sServiceBestand) & _
-                            String.Format(xSolraRoConfDetailsSetup.ToString(), "Bestellung", m_sUsernameBestellung, m_sPwdBestellung, m_sServiceBestellung) & _
-                            String.Format(xSolraRoConfDetailsSetup.ToString(), "LieferscheinListe", m_sUsernameLieferscheinListe, m_sPwdLieferscheinListe, m_sServiceLieferscheinListe) & _
-                            String.Format(xSolraRoConfDetailsSetup.ToString(), "LieferscheinDetail", m_sUsernameLieferscheinDetail, m_sPwdLieferscheinDetail, m_sServiceLieferscheinDetail)
-            sResponse = String.Format(xSolraRoConfHeader.ToString(), m_sSystemId) & _
+            Dim Details = String.Format(xSolraRoConfDetailsSetup.ToString(), "Bestandsabfrage", System.Security.SecurityElement.Escape(m_sUsernameBestand), System.Security.SecurityElement.Escape(m_sPwdBestand), System.Security.SecurityElement.Escape(m_sServiceBestand)) & _
+                            String.Format(xSolraRoConfDetailsSetup.ToString(), "Bestellung", System.Security.SecurityElement.Escape(m_sUsernameBestellung), System.Security.SecurityElement.Escape(m_sPwdBestellung), System.Security.SecurityElement.Escape(m_sServiceBestellung)) & _
+                            String.Format(xSolraRoConfDetailsSetup.ToString(), "LieferscheinListe", System.Security.SecurityElement.Escape(m_sUsernameLieferscheinListe), System.Security.SecurityElement.Escape(m_sPwdLieferscheinListe), System.Security.SecurityElement.Escape(m_sServiceLieferscheinListe)) & _
+                            String.Format(xSolraRoConfDetailsSetup.ToString(), "LieferscheinDetail", System.Security.SecurityElement.Escape(m_sUsernameLieferscheinDetail), System.Security.SecurityElement.Escape(m_sPwdLieferscheinDetail), System.Security.SecurityElement.Escape(m_sServiceLieferscheinDetail))
+            sResponse = String.Format(xSolraRoConfHeader.ToString(), System.Security.SecurityElement.Escape(m_sSystemId)) & _
                         String.Format(xSolraRoConfDetails.ToString(), Details)
 
         End SyncLock

@@ -158,6 +158,14 @@ Public Class WholesalePluginTests
         Dim r = m_host.Send(<Request><Type>GetConfiguration</Type><PartnerList><Partner><Name>MSV3</Name><Srv>3</Srv></Partner><Partner><Name>SOLRARO</Name></Partner></PartnerList></Request>)
         Assert.Equal("apotheke3", r.<PartnerList>.<Partner>.<Username>.Value)
         Assert.Equal("Bestandsabfrage", r.<PartnerList>.<Partner>.<Details>.<Setup>.<Type>.First().Value)
+        ' A Solraro password and URL with & and < come back as they were set (then the shipped ones are restored).
+        Dim solraro = Function(pwd As String, url As String) <Request><Type>SetConfiguration</Type><PartnerList><Partner><Name>SOLRARO</Name><Header><SystemID>1234567</SystemID></Header>
+                                                                   <Details><Setup><Type>Bestandsabfrage</Type><Username>1234567</Username><Pwd><%= pwd %></Pwd><Service><%= url %></Service></Setup></Details></Partner></PartnerList></Request>
+        m_host.Send(solraro("a&b<c", "https://localhost:21002/webservice/baa/v1/WebServiceBestandsabfrageApotheke?x=1&y=2"))
+        Dim setup = m_host.Send(<Request><Type>GetConfiguration</Type><PartnerList><Partner><Name>SOLRARO</Name></Partner></PartnerList></Request>)...<Setup>.First()
+        m_host.Send(solraro("test2", "https://localhost:21002/webservice/baa/v1/WebServiceBestandsabfrageApotheke"))
+        Assert.Equal("a&b<c", setup.<Pwd>.Value)
+        Assert.EndsWith("?x=1&y=2", setup.<Service>.Value)
     End Sub
 
     <Fact>
