@@ -582,7 +582,7 @@ Public Class ZENTENOR3AppDomainWrapper
                 For Each posNode As XmlNode In nav(0).ChildNodes
                     Dim kostpos As New n_net_kostenstelleninventur_parm()
                     Dim interneArtikelnummer As String = XmlHelper.GetValue(posNode.Item("interne_Artikelnummer"), "")
-                    Dim menge As Double = XmlHelper.GetValueInt(posNode.Item("Menge"), 0)
+                    Dim menge As Double = Convert.ToDouble(XmlHelper.GetValueDecimal(posNode.Item("Menge")))
                     Dim bemerkungstext As String = XmlHelper.GetValue(posNode.Item("Bemerkungstext"), "")
                     Dim zaehler As String = XmlHelper.GetValue(posNode.Item("Zaehler"), "")
                     Dim freitext As String = XmlHelper.GetValue(posNode.Item("Freitext"), "")
