@@ -764,63 +764,67 @@ Public Class SecurPharmProxy
         End SyncLock
 
         If result Then
+            Try
 
-            Dim processingStart = DateTime.Now
+                Dim processingStart = DateTime.Now
 
-            Log.LogSecurPharm($"SPPID {request.Id.ToString} wird durch Thread {threadId.ToString} bearbeitet.")
-            If request.ClientTransaktionscode = Guid.Empty Then request.ClientTransaktionscode = Guid.NewGuid
+                Log.LogSecurPharm($"SPPID {request.Id.ToString} wird durch Thread {threadId.ToString} bearbeitet.")
+                If request.ClientTransaktionscode = Guid.Empty Then request.ClientTransaktionscode = Guid.NewGuid
 
-            dbResult = m_db.SecurPharmAPI(request, response, 2)
+                dbResult = m_db.SecurPharmAPI(request, response, 2)
 
-            'Any child request cannot be sent because of ZENTENOR contraints
-            If dbResult = SecurPharmDB.ConstReturn.Ok Then
-                If Not IsAllowedSendNGDA(request, response) Then dbResult = SecurPharmDB.ConstReturn.NotAllowed
-            End If
-
-            'Number of child requests exceeds ZENTENOR constraints 
-            If dbResult = SecurPharmDB.ConstReturn.Ok Then
-                dbResult = m_db.IsAllowedDecommission(request, response)
-
-                'Only for UndoDecommission needed
-                If dbResult = SecurPharmDB.ConstReturn.Ok AndAlso request.GetAPI = "UndoDecommission" Then
-                    dbResult = m_db.RefTransactionServer(request)
+                'Any child request cannot be sent because of ZENTENOR contraints
+                If dbResult = SecurPharmDB.ConstReturn.Ok Then
+                    If Not IsAllowedSendNGDA(request, response) Then dbResult = SecurPharmDB.ConstReturn.NotAllowed
                 End If
-            End If
 
-            Select Case dbResult
-                Case SecurPharmDB.ConstReturn.NotAllowed
-                    m_db.SecurPharmAPI(request, response, 4)
-                Case SecurPharmDB.ConstReturn.Ok
-                    Dim service As New SecurPharmService
+                'Number of child requests exceeds ZENTENOR constraints 
+                If dbResult = SecurPharmDB.ConstReturn.Ok Then
+                    dbResult = m_db.IsAllowedDecommission(request, response)
 
-                    service.ProxyServerAddress = ProxyServerAddress
-                    service.ProxyServerPort = ProxyServerPort
-                    service.ProxyServerUser = ProxyServerUser
-                    service.ProxyServerPwd = ProxyServerPwd
-                    service.Testsystem = Testsystem
-                    service.Url_AuthentifizierungsServer = UrlAuthentifizierungsServer
-                    service.Url_ApothekenServer = UrlApothekenServer
-                    service.CertificateCollection = config.CertificateCollection
-                    service.Token = config.Token
-
-                    service.SecurPharm(request, response)
-
-                    Dim threadStop = DateTime.Now
-
-                    response.Time = (threadStop.Subtract(processingStart)).TotalMilliseconds
-
-                    If response.XmlId = 1 Then
-                        m_db.SecurPharmAPI(request, response, 1)
-                    Else
-                        m_db.SecurPharmAPI(request, response, 3)
+                    'Only for UndoDecommission needed
+                    If dbResult = SecurPharmDB.ConstReturn.Ok AndAlso request.GetAPI = "UndoDecommission" Then
+                        dbResult = m_db.RefTransactionServer(request)
                     End If
-                Case SecurPharmDB.ConstReturn.NotificationAlreadyFinished ' Andere Anmeldung
-                    Log.LogSecurPharm($"SPPID {request.Id.ToString} wurde bereits durch einen anderen Thread auf 'InArbeit' oder 'Erledigt' gesetzt.")
-                Case SecurPharmDB.ConstReturn.PpnInProgress ' Gleiche Packung 
-                    Log.LogSecurPharm($"SPPID {request.Id.ToString}: Die selbe Packung (PPN,Charge,Seriennummer) wird bereits durch einen anderen Thread bearbeitet (SPPID <> {request.Id.ToString}, doppel gescannte Packung).")
-            End Select
+                End If
 
-            m_sppInWork.Remove(request.Id.ToString)
+                Select Case dbResult
+                    Case SecurPharmDB.ConstReturn.NotAllowed
+                        m_db.SecurPharmAPI(request, response, 4)
+                    Case SecurPharmDB.ConstReturn.Ok
+                        Dim service As New SecurPharmService
+
+                        service.ProxyServerAddress = ProxyServerAddress
+                        service.ProxyServerPort = ProxyServerPort
+                        service.ProxyServerUser = ProxyServerUser
+                        service.ProxyServerPwd = ProxyServerPwd
+                        service.Testsystem = Testsystem
+                        service.Url_AuthentifizierungsServer = UrlAuthentifizierungsServer
+                        service.Url_ApothekenServer = UrlApothekenServer
+                        service.CertificateCollection = config.CertificateCollection
+                        service.Token = config.Token
+
+                        service.SecurPharm(request, response)
+
+                        Dim threadStop = DateTime.Now
+
+                        response.Time = (threadStop.Subtract(processingStart)).TotalMilliseconds
+
+                        If response.XmlId = 1 Then
+                            m_db.SecurPharmAPI(request, response, 1)
+                        Else
+                            m_db.SecurPharmAPI(request, response, 3)
+                        End If
+                    Case SecurPharmDB.ConstReturn.NotificationAlreadyFinished ' Andere Anmeldung
+                        Log.LogSecurPharm($"SPPID {request.Id.ToString} wurde bereits durch einen anderen Thread auf 'InArbeit' oder 'Erledigt' gesetzt.")
+                    Case SecurPharmDB.ConstReturn.PpnInProgress ' Gleiche Packung 
+                        Log.LogSecurPharm($"SPPID {request.Id.ToString}: Die selbe Packung (PPN,Charge,Seriennummer) wird bereits durch einen anderen Thread bearbeitet (SPPID <> {request.Id.ToString}, doppel gescannte Packung).")
+                End Select
+            Finally
+                SyncLock m_lockSppInWork
+                    m_sppInWork.Remove(request.Id.ToString)
+                End SyncLock
+            End Try
 
         End If
 

@@ -138,6 +138,24 @@ Public Class SecurPharmDatabaseTests
         Assert.Equal("SP-001", DbPluginHost.Exec("SELECT code FROM s9650spp WHERE sppid = " & (id + 1)))
     End Sub
 
+    ''' <summary>An undo whose dispense row lacks the server's transaction number throws in the proxy; once the row has it, the same SPPID is handled.</summary>
+    <Fact>
+    Public Sub Notification_ThatThrew_IsHandledWhenSentAgain()
+        Dim insert = "INSERT INTO s9650spp (sppid, transclient, mze, ppn, pzn, datverch, chades, serialno, actioncode, status, code) VALUES ({0}, '{1}', 7, '110123456779', '01234567', '281231', 'LOT-A1', 'SN9000001', {2})"
+        Dim id = 700000 + New Random().Next(90000)
+        DbPluginHost.Exec(String.Format(insert, id, Guid.NewGuid(), "3, 1, 'SP-002'"), String.Format(insert, id + 1, Guid.NewGuid(), "4, 0, NULL"))
+        Assert.Equal("1", m_host.Send(<Notification><SPPID><%= id + 1 %></SPPID></Notification>).<Status>.Value)
+        For i = 1 To 60
+            If CInt(DbPluginHost.Exec("SELECT status FROM s9650spp WHERE sppid = " & (id + 1))) = 2 Then Exit For
+            Thread.Sleep(100)
+        Next
+        Thread.Sleep(3000)
+        DbPluginHost.Exec("UPDATE s9650spp SET transserver = '" & Guid.NewGuid().ToString() & "' WHERE sppid = " & id)
+        m_host.Send(<Notification><SPPID><%= id + 1 %></SPPID></Notification>)
+        WaitStatus(id + 1)
+        Assert.Equal("SP-102", DbPluginHost.Exec("SELECT code FROM s9650spp WHERE sppid = " & (id + 1)).ToString())
+    End Sub
+
     ''' <summary>Certificate downloads for the profile while the cached-notification pass goes over the profiles.</summary>
     <Fact>
     Public Sub NgdaCertificate_RepeatedDuringTheCachedNotificationPass_ThePassGoesOn()
