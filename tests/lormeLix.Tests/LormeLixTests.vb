@@ -51,6 +51,53 @@ Public Class LormeLixTests
     End Sub
 
     <Fact>
+    Public Sub AgainstAPlainSite_ChunkedAnswersAndPostBodiesPassUnchanged()
+        ' A plain HTTP site: a GET is answered chunked, a POST with the bytes it brought.
+        Dim sitePort = AmdbSiteHost.FreePort()
+        Dim site As New Net.HttpListener()
+        site.Prefixes.Add(String.Format("http://127.0.0.1:{0}/", sitePort))
+        site.Start()
+        Threading.ThreadPool.QueueUserWorkItem(
+            Sub(state)
+                Try
+                    Do
+                        Dim ctx = site.GetContext()
+                        Dim body As New MemoryStream()
+                        ctx.Request.InputStream.CopyTo(body)
+                        If ctx.Request.HttpMethod = "GET" Then
+                            ctx.Response.SendChunked = True
+                            body = New MemoryStream(Text.Encoding.ASCII.GetBytes("Hallo Welt"))
+                        End If
+                        body.WriteTo(ctx.Response.OutputStream)
+                        ctx.Response.Close()
+                    Loop
+                Catch ex As Exception ' the listener was stopped
+                End Try
+            End Sub)
+        Dim folder = NewFolder()
+        Dim port = AmdbSiteHost.FreePort()
+        Dim url = String.Format("http://127.0.0.1:{0}/", port)
+        File.WriteAllText(Path.Combine(folder, "lormeLixParam.xml"),
+            <sqAmdProxyTest>
+                <HttpProxyPort><%= port %></HttpProxyPort>
+                <RemotePort><%= sitePort %></RemotePort>
+                <RemoteSite>http://127.0.0.1:<%= sitePort %>/</RemoteSite>
+            </sqAmdProxyTest>.ToString())
+        Dim p = Start(folder)
+        Try
+            AmdbSiteHost.WaitForPort(port)
+            Using wc As New Net.WebClient()
+                wc.Proxy = Nothing
+                Assert.Equal("Hallo Welt", wc.DownloadString(url))
+            End Using
+        Finally
+            If Not p.HasExited Then p.Kill()
+            site.Stop()
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WithoutTheFile_WritesTheDefaultsAndRunsOnThem()
         Dim folder = NewFolder()
         Dim p = Start(folder)

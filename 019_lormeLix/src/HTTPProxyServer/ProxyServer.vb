@@ -727,7 +727,7 @@ Namespace HTTPProxyServer
      cookieKeyName = headerKey
      cookieKeyValues = response.Headers(headerKey)
 
-    Else
+    ElseIf headerKey.ToLower() <> "transfer-encoding" Then ' the response stream is already de-chunked
      responseHeaders.Add(New Tuple(Of String, String)(headerKey, response.Headers(headerKey)))
     End If
    Next
