@@ -89,6 +89,8 @@ Public Class LormeLixTests
             Using wc As New Net.WebClient()
                 wc.Proxy = Nothing
                 Assert.Equal("Hallo Welt", wc.DownloadString(url))
+                Dim data As Byte() = {&H61, &HFC, 0, &HFF, &HC3, &HB6}
+                Assert.Equal(data, wc.UploadData(url, data))
             End Using
         Finally
             If Not p.HasExited Then p.Kill()

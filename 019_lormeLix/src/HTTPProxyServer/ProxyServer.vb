@@ -372,7 +372,9 @@ Namespace HTTPProxyServer
    Dim clientStream As NetworkStream = client.GetStream()
    Dim clientStreamWriter As Stream = clientStream
    Dim remoteStream As SslStream = Nothing
-   Dim sr As New StreamReader(clientStream)
+   ' ISO-8859-1 reads one char per byte, so the POST body is counted in bytes and passed on
+   ' unchanged; the command and header lines are decoded from it as UTF-8.
+   Dim sr As New StreamReader(clientStream, Encoding.GetEncoding("ISO-8859-1"))
    Dim cachedResponse As CacheEntry = Nothing
    Dim cacheStream As MemoryStream = Nothing
    If Server.DumpHeaders OrElse Server.DumpPostData OrElse Server.DumpResponseData Then
@@ -393,7 +395,7 @@ Namespace HTTPProxyServer
     Catch ex As Exception
     End Try
     ' Break up the line into three components (method, remote URL & Http Version)
-    Dim splitBuffer As String() = httpCmd.Split(spaceSplit, 3)
+    Dim splitBuffer As String() = Encoding.UTF8.GetString(sr.CurrentEncoding.GetBytes(httpCmd)).Split(spaceSplit, 3)
 
 
     Dim method As String = splitBuffer(0)
@@ -461,7 +463,7 @@ Namespace HTTPProxyServer
      Dim totalBytesRead As Integer = 0
      Dim bytesRead As Integer
 
-     Dim swWebReq As StreamWriter = New StreamWriter(DirectCast(AttemptWebRequest(webReq, WebReqAction.GetRequestStream), Stream))
+     Dim swWebReq As StreamWriter = New StreamWriter(DirectCast(AttemptWebRequest(webReq, WebReqAction.GetRequestStream), Stream), sr.CurrentEncoding)
      Dim bytesToRead As Integer = bufferLength
 
      Threading.Thread.Sleep(3)
@@ -828,7 +830,7 @@ Namespace HTTPProxyServer
     If String.IsNullOrEmpty(sLine) Then
      Return contentLen
     End If
-    Dim headerParts As String() = sLine.Split(colonSpaceSplit, 2, StringSplitOptions.None)
+    Dim headerParts As String() = Encoding.UTF8.GetString(sr.CurrentEncoding.GetBytes(sLine)).Split(colonSpaceSplit, 2, StringSplitOptions.None)
 
     Select Case headerParts(0).ToLower()
      Case "host"
