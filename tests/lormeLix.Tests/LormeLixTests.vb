@@ -92,6 +92,14 @@ Public Class LormeLixTests
                 Dim data As Byte() = {&H61, &HFC, 0, &HFF, &HC3, &HB6}
                 Assert.Equal(data, wc.UploadData(url, data))
             End Using
+            ' A body sent in two parts with a pause between them arrives whole.
+            Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                Dim send = Sub(part As String) c.GetStream().Write(Text.Encoding.ASCII.GetBytes(part), 0, part.Length)
+                send("POST / HTTP/1.0" & vbCrLf & "Content-Length: 10" & vbCrLf & vbCrLf & "Hallo")
+                Threading.Thread.Sleep(1000)
+                send("Welt!")
+                Assert.EndsWith(vbLf & "HalloWelt!", New StreamReader(c.GetStream()).ReadToEnd())
+            End Using
         Finally
             If Not p.HasExited Then p.Kill()
             site.Stop()

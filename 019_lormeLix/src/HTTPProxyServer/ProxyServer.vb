@@ -496,7 +496,6 @@ Namespace HTTPProxyServer
        If Server.ActivateLogging Then
         Log.Info("contentlen-Error:" & contentLen & "/ totalBytesRead:" & totalBytesRead)
        End If
-       totalBytesRead = contentLen
       End If
      Loop  ' end of do while
      If Server.ActivateLogging Then
