@@ -52,7 +52,7 @@ Public Class LormeLixTests
 
     <Fact>
     Public Sub AgainstAPlainSite_ChunkedAnswersAndPostBodiesPassUnchanged()
-        ' A plain HTTP site: a GET is answered chunked, a POST with the bytes it brought.
+        ' A plain HTTP site: a GET is answered chunked and cacheable, a POST with the bytes it brought.
         Dim sitePort = AmdbSiteHost.FreePort()
         Dim site As New Net.HttpListener()
         site.Prefixes.Add(String.Format("http://127.0.0.1:{0}/", sitePort))
@@ -66,6 +66,7 @@ Public Class LormeLixTests
                         ctx.Request.InputStream.CopyTo(body)
                         If ctx.Request.HttpMethod = "GET" Then
                             ctx.Response.SendChunked = True
+                            ctx.Response.AddHeader("Cache-Control", "max-age=300")
                             body = New MemoryStream(Text.Encoding.ASCII.GetBytes("Hallo Welt"))
                         End If
                         body.WriteTo(ctx.Response.OutputStream)
@@ -89,6 +90,7 @@ Public Class LormeLixTests
             Using wc As New Net.WebClient()
                 wc.Proxy = Nothing
                 Assert.Equal("Hallo Welt", wc.DownloadString(url))
+                Assert.Equal("Hallo Welt", wc.DownloadString(url)) ' from the proxy's cache
                 Dim data As Byte() = {&H61, &HFC, 0, &HFF, &HC3, &HB6}
                 Assert.Equal(data, wc.UploadData(url, data))
             End Using

@@ -609,8 +609,9 @@ Namespace HTTPProxyServer
        End If
 
        clientStreamWriter.Flush()
-       If canCache Then
+       If canCache AndAlso webResponse.ContentLength >= 0 Then
         ' Only add it to the cache, if it is not already there. 
+        ' The entry holds the body only when its length was given (not so when chunked).
         ProxyCache.AddData(cacheEntry)
        End If
       Catch ex As Exception
